@@ -1,0 +1,28 @@
+''' <summary>
+''' A panel that draws a one-pixel rectangle in BorderColor, blue by default, after its normal
+''' painting.
+''' </summary>
+Class BorderPanel
+    Inherits Panel
+    Private clr As Color = Color.Blue
+    ' Adds Border Color Property to the Panel
+
+    Public Property BorderColor() As Color
+        Get
+            Return clr
+        End Get
+        Set(ByVal value As Color)
+            clr = value
+        End Set
+    End Property
+    ' Overrides the OnPaint Event and draws the Border
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        Dim rect As Rectangle = e.ClipRectangle
+        ' The rectangle follows e.ClipRectangle, so it outlines only the area being repainted. A
+        ' zero-width pen draws one pixel, and the minus 1 keeps the right and bottom edges
+        ' visible.
+        e.Graphics.DrawRectangle(New Pen(clr, 0), rect.X, rect.Y, rect.Width - 1, rect.Height - 1)
+    End Sub
+
+End Class
