@@ -465,6 +465,7 @@ Public Class BookSearch
             Dim f As Form = Nothing
             If Not .boo_ShowFormTure(frmtext, f) Then
                 frm = New SkyDriveManager.mainGUI
+                frm.Tag = "mySkyDrive"
                 frm.Show(G_Main.DockPanel)
             End If
         End With

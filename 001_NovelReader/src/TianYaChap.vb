@@ -101,7 +101,7 @@ Public Class TianYaChap
                 Me.TableLayoutPanel1.Visible = False
             End If
             If e.Result.ToString <> "" Then
-                Dim objCnreader As New BookGet
+                Dim objCnreader As New VIPSearch.BookGet
                 ' Records come back separated by "▓" and fields by "|". From the Rows.Add below: 0
                 ' type code, 1 title, 2 address, 3 author, 4 views, 5 replies, 6 date.
                 strContent = objCnreader.getTianYaChap(e.Result.ToString)

@@ -278,13 +278,13 @@ Public Class frmMain
     ''' ToolStrip1 starts hidden in the designer. These two handlers show it while the mouse is over
     ''' the bookmark list and hide it when the mouse leaves.
     ''' </summary>
-    Private Sub MyCollect1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MyCollect1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyCollect1.MouseLeave
         If ToolStrip1.Visible = True Then
             ToolStrip1.Visible = False
         End If
     End Sub
 
-    Private Sub MyCollect1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub MyCollect1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyCollect1.MouseMove
         If ToolStrip1.Visible = False Then
             ToolStrip1.Visible = True
         End If
@@ -465,7 +465,7 @@ Public Class frmMain
         getQuip(Nothing)
     End Sub
 
-    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtNovelDown.Click
         If PropertiesWindow.Visible = False Then
             PropertiesWindow.Show(G_Main.DockPanel, DockState.DockRight)
         End If
@@ -558,7 +558,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub XPanderPanel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub XPanderPanel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles XPanderPanel1.Click
 
     End Sub
 
@@ -586,6 +586,8 @@ Public Class frmMain
 
         Me.AutoUpdate1.startRunBGSearch()
 
+        get_Startup_path()
+        load_default_if_needed()
         get_Config(System.AppDomain.CurrentDomain.BaseDirectory & "config.ini")
         Call Hotkey_Load()
         ' The flag is set before the grant, so full ("F") rights on the program directory are
@@ -651,6 +653,7 @@ Public Class frmMain
         Dim myForm As Form = Nothing
         If G_Main.boo_ShowFormTure("mySkyDrive", myForm) = False Then
             Dim frmCurrent As New SkyDriveManager.mainGUI
+            frmCurrent.Tag = "mySkyDrive"
             frmCurrent.Show(Me.DockPanel)
         End If
     End Sub
@@ -720,7 +723,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub HomeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HomeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HomeButton.Click
         Me.boo_ShowFormTure("home")
     End Sub
 
@@ -729,7 +732,7 @@ Public Class frmMain
     ''' system's default ANSI code page, shows it in frmAllRead, records the book in TBOOK and saves
     ''' the page reached into B_DOWITH. The bookmark list is then refreshed.
     ''' </summary>
-    Private Sub OpenTxtButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenTxtButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenTxtButton.Click
         Dim openFile As New OpenFileDialog
         Dim savePath As String
         openFile.RestoreDirectory = True
@@ -769,7 +772,7 @@ Public Class frmMain
     ''' Hides the window without a toggle. Setting booHide first lets the tray icon or hotkey show
     ''' it again on their next use.
     ''' </summary>
-    Private Sub HideButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HideButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideButton.Click
         booHide = True
         Me.Hide()
     End Sub
@@ -777,7 +780,7 @@ Public Class frmMain
     ''' <summary>
     ''' Identical to MusicToolStripMenuItem_Click.
     ''' </summary>
-    Private Sub MusicSearchButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MusicSearchButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MusicSearchButton.Click
         Dim myForm As Form = Nothing
         If Me.boo_ShowFormTure("music", myForm) = False Then
             Dim frmCurrent As New frmMusicList
@@ -794,10 +797,11 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub SkyDriveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SkyDriveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SkyDriveButton.Click
         Dim myForm As Form = Nothing
         If G_Main.boo_ShowFormTure("mySkyDrive", myForm) = False Then
             Dim frmCurrent As New SkyDriveManager.mainGUI
+            frmCurrent.Tag = "mySkyDrive"
             frmCurrent.Show(Me.DockPanel)
         End If
 
@@ -806,7 +810,7 @@ Public Class frmMain
     ''' <summary>
     ''' This button opens the news window (tag "NEWS").
     ''' </summary>
-    Private Sub ImageButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImageButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageButton.Click
         Dim myForm As Form = Nothing
         If G_Main.boo_ShowFormTure("NEWS", myForm) = False Then
             Dim frmCurrent As New frmCurrentNews
@@ -815,7 +819,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub WorkToolButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WorkToolButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WorkToolButton.Click
         Dim myForm As Form = Nothing
         If Me.boo_ShowFormTure("diary", myForm) = False Then
             Dim frmCurrent As New frmDiary
@@ -827,7 +831,7 @@ Public Class frmMain
     ''' <summary>
     ''' Despite its name, this opens the money form; its caption in the designer is "日常记帐".
     ''' </summary>
-    Private Sub HelpGoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HelpGoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpGoButton.Click
         Dim myForm As Form = Nothing
         If G_Main.boo_ShowFormTure("money", myForm) = False Then
             Dim frmCurrent As New frmMoney
@@ -870,11 +874,11 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub ExitTooItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitTooItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitTooItem.Click
         Me.Close()
     End Sub
 
-    Private Sub MenuStrip_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub MenuStrip_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles MenuStrip.ItemClicked
 
     End Sub
 
@@ -883,7 +887,7 @@ Public Class frmMain
     ''' Reuses the help handler, so the menu item and the help tab share one frmWeb keyed by the
     ''' help URL.
     ''' </summary>
-    Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndexToolStripMenuItem.Click
         HelpToolStripButton_Click(Nothing, Nothing)
     End Sub
 
@@ -891,7 +895,7 @@ Public Class frmMain
     ''' Opens the site in Internet Explorer rather than in a frmWeb tab. Any failure to start it is
     ''' ignored.
     ''' </summary>
-    Private Sub SearchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SearchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SearchToolStripMenuItem.Click
         Try
             System.Diagnostics.Process.Start("IExplore.exe", "http://www.novelsite.example")
         Catch ex As Exception
@@ -899,7 +903,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Dim mfrm As New frmAbout
         mfrm.ShowDialog()
         mfrm.Dispose()
@@ -909,19 +913,19 @@ Public Class frmMain
     ''' Opens the hotkey settings modally. Nothing here registers the hotkey again after the dialog
     ''' closes.
     ''' </summary>
-    Private Sub OptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
         Dim mfrm As New frmKeyConfig
         mfrm.ShowDialog()
     End Sub
 
-    Private Sub YasuoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub YasuoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YasuoToolStripMenuItem.Click
         CompactAccessDB("", "")
     End Sub
 
     ''' <summary>
     ''' Same backup copy as SaveDbItem_Click, reached from the 备份数据库 menu item (Ctrl+S).
     ''' </summary>
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
 
         Dim SaveFileDialog As New SaveFileDialog()
         SaveFileDialog.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
@@ -933,7 +937,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub VesionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VesionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VesionToolStripMenuItem.Click
         Try
             If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "VersionControl.exe") Then
                 Shell(System.AppDomain.CurrentDomain.BaseDirectory & "VersionControl.exe", AppWinStyle.NormalFocus)

@@ -434,6 +434,7 @@ Public Class myCollect
                 ' visited. Each deleted book loses its TBOOK_CONTENT chapters before its TBOOK
                 ' row.
                 For c As Integer = Me.DVList.Rows.Count - 1 To 0 Step -1
+                    Me.DVList.Rows(c).Cells(0).Tag = "del"
                     If Me.DVList.Rows(c).Cells(0).Tag.ToString = "del" Then
                         mSQL = "delete from TBOOK_CONTENT where BC_BOOK='" & Me.DVList.Rows(c).Cells(3).Value.ToString.Replace("'", "''") & "'"
                         DBBase.AppDB.ExecuteSql(sysParams, mSQL)

@@ -1,0 +1,16 @@
+''' <summary>
+''' 我的音乐, docked at the right of the main window: the player and the music download list.
+''' Placeholder of the music issue, holding only what its callers use now (MusicPlay1, G_Music).
+''' </summary>
+Public Class frmMusic
+    Inherits WeifenLuo.WinFormsUI.DockContent
+
+    Friend WithEvents MusicPlay1 As New MusicPlay
+
+    Public Sub New()
+        Me.Text = "我的音乐"
+        MusicPlay1.Dock = DockStyle.Fill
+        Me.Controls.Add(MusicPlay1)
+        G_Music = Me
+    End Sub
+End Class

@@ -1,0 +1,34 @@
+''' <summary>
+''' The home tab (Tag "home"): the search bar BookSearch1, the 下载榜 grid DVList that the search
+''' bar fills and toggles, and the tieba, QiDian, Sina, Sohu and news lists. The lists only wire
+''' their workers when they load, so their first fetches are started once the tab is shown.
+''' </summary>
+Public Class frmStartNew
+
+    Private Sub frmStartNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        BookSearch1.NewfrmStartNew = Me
+        BaiduBook1.mFrmStart = Me
+        QiDianNew1.mFrmStart = Me
+        Sina1.mFrmStart = Me
+        Sohu1.mFrmStart = Me
+        BaiduNews1.mFrmStart = Me
+    End Sub
+
+    Private Sub frmStartNew_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        BaiduBook1.startRunBGSearch()
+        QiDianNew1.startRunBGSearch()
+        Sina1.startRunBGSearch()
+        Sohu1.startRunBGSearch()
+        BaiduNews1.startRunBGSearch()
+    End Sub
+
+    ''' <summary>
+    ''' A name picked from the ranking is searched like a name typed into the search box.
+    ''' </summary>
+    Private Sub DVList_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVList.CellContentClick
+        If e.RowIndex < 0 Then Exit Sub
+        DVList.Visible = False
+        BookSearch1.TextBoxKey.Text = DVList.Rows(e.RowIndex).Cells(1).Value.ToString
+        BookSearch1.Button1_Click(Nothing, Nothing)
+    End Sub
+End Class
