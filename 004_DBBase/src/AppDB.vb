@@ -419,12 +419,12 @@ Public Class AppDB
             If sysParams(2).IndexOf("Provider") >= 0 Then
                 If Query = "" Then
                     If Not BooNumber Then
-                        sqlString = "delete * from " & Table & " where " & Field & "='" & Replace(Value, "'", "''") & "'"
+                        sqlString = "delete from " & Table & " where " & Field & "='" & Replace(Value, "'", "''") & "'"
                     Else
-                        sqlString = "delete * from " & Table & " where " & Field & "=" & ToSqlNumber(Value)
+                        sqlString = "delete from " & Table & " where " & Field & "=" & ToSqlNumber(Value)
                     End If
                 Else
-                    sqlString = "delete * from " & Table & " where 1=1 " & Query
+                    sqlString = "delete from " & Table & " where 1=1 " & Query
                 End If
             Else
                 If Query = "" Then

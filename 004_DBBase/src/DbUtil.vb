@@ -1,5 +1,8 @@
 Imports System.Data
-Imports System.Data.OleDb
+Imports OleDbConnection = Mono.Data.Sqlite.SqliteConnection
+Imports OleDbCommand = Mono.Data.Sqlite.SqliteCommand
+Imports OleDbDataAdapter = Mono.Data.Sqlite.SqliteDataAdapter
+Imports OleDbCommandBuilder = Mono.Data.Sqlite.SqliteCommandBuilder
 Imports System.Data.SqlClient
 Imports System.Text
 
@@ -562,7 +565,7 @@ Public Class DbUtil
         Dim rd As IDataReader = Nothing
         Try
             If CType(sysParams(2), String).IndexOf("Provider") >= 0 Then
-                rd = GetDataReader(sysParams, "SELECT now()")
+                rd = GetDataReader(sysParams, "SELECT datetime('now','localtime')")
             Else
                 rd = GetDataReader(sysParams, "SELECT GetDate()")
             End If
