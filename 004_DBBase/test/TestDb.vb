@@ -1,5 +1,8 @@
 Imports Mono.Data.Sqlite
 
+'the log file and the TipMessage cache are shared by all tests
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' A fresh database made from 001's schema NovelBook.sql, and sysParams that point at it the way the program does.
 ''' </summary>
