@@ -62,7 +62,10 @@ namespace BSE.Windows.Forms
         public Color ValueColor { get { return Bar.ValueColor; } set { Bar.ValueColor = value; } }
     }
 
-    public class Splitter : System.Windows.Forms.Splitter { }
+    public class Splitter : System.Windows.Forms.Splitter
+    {
+        public Splitter() { SetStyle(ControlStyles.SupportsTransparentBackColor, true); }
+    }
 
     public class ProfessionalColorTable : System.Windows.Forms.ProfessionalColorTable { }
 }
