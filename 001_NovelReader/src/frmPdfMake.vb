@@ -123,7 +123,7 @@ Public Class frmPdfMake
                     Dim pText1 As iTextSharp.text.Paragraph = New iTextSharp.text.Paragraph(vbCrLf & "该章节为图片，请点击下面的链接阅读（阅读时不用担心不小心点到广告，在线阅读），如果你不喜欢看图片请重新搜索小说下载别的文字版本：" & vbCrLf, pdfFont)
                     titlechapter.Add(pText1)
                     Dim myAnchor As Anchor = New Anchor("website", _
-                        FontFactory.GetFont("Helvetica", 12, iTextSharp.text.Font.UNDERLINE, New Color(0, 0, 255)))
+                        FontFactory.GetFont("Helvetica", 12, iTextSharp.text.Font.UNDERLINE, New BaseColor(0, 0, 255)))
                     ' The link target comes from the column at index 7, while the visible text is
                     ' always "website".
                     myAnchor.Reference = _frmNC.DVList.Rows(i).Cells(7).Value.ToString
