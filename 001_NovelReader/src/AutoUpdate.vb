@@ -48,7 +48,7 @@ Public Class AutoUpdate
     Public Shared Function isNewer(ByVal page As String) As Boolean
         Dim v As Version = Nothing
         If page.IndexOf("<!-- v", StringComparison.OrdinalIgnoreCase) < 0 Then Return False
-        Return Version.TryParse(getVersion(page).Trim, v) AndAlso v > My.Application.Info.Version
+        Return Version.TryParse(getVersion(page).Trim, v) AndAlso v > GetType(AutoUpdate).Assembly.GetName().Version
     End Function
 
     ''' <summary>Absolute address of the setup file the version page links to.</summary>

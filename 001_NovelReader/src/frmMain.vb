@@ -586,7 +586,6 @@ Public Class frmMain
 
         Me.AutoUpdate1.startRunBGSearch()
 
-        get_Startup_path()
         load_default_if_needed()
         get_Config(System.AppDomain.CurrentDomain.BaseDirectory & "config.ini")
         Call Hotkey_Load()

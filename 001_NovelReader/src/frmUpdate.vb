@@ -12,7 +12,7 @@ Public Class frmUpdate
     Private WithEvents mClient As New Net.WebClient
 
     Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Label1.Text = "当前版本：V" & My.Application.Info.Version.ToString(3)
+        Label1.Text = "当前版本：V" & GetType(frmUpdate).Assembly.GetName().Version.ToString(3)
         Label2.Text = "正在检查新版本……"
         Button1.Enabled = False
         m_AsyncWorkerSearch.RunWorkerAsync()

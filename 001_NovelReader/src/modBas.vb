@@ -28,7 +28,8 @@ Public Module modBas
     Public G_SORT_COUNT As Integer = 0
 
 #Region "config.ini"
-    Public Startup_path As String = ""
+    ''' <summary>The program's folder, ending with its separator; config.ini lies in it.</summary>
+    Public Startup_path As String = AppDomain.CurrentDomain.BaseDirectory
     Public Dir_Path As String = ""
     Public Prefix_fn As String = ""
     Public Subfix_fn As String = ""
