@@ -34,6 +34,23 @@ Public Class BookmarkListTests
     End Sub
 
     <Fact>
+    Public Sub NameOfAWebBook_OpensItsBookTabOnce()
+        NewDatabase(Book("B01", "斗破苍穹 天蚕土豆", 1, "2026-01-01 10:00:00", "http://www.pashu.org/book/7/"))
+        Run(Sub()
+                Dim frm As frmMain = StartMain()
+                Dim list As myCollect = frm.MyCollect1
+                For i As Integer = 1 To 2
+                    GetType(myCollect).GetMethod("DVList_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {list.DVList, New DataGridViewCellEventArgs(1, 0)})
+                Next
+                Dim book As frmNovelConetnt = frm.MdiChildren.OfType(Of frmNovelConetnt).Single
+                Assert.Equal("http://www.pashu.org/book/7/", book.Tag.ToString)
+                Assert.Equal("斗破苍穹", book.TabText)
+                Assert.Equal("B01", book.BOOKID)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UpdateFlagColumn_TogglesB_FLAG()
         NewDatabase(Book("B01", "书签", 1, "2026-01-01 10:00:00"))
         Run(Sub()
