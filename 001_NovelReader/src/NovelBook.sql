@@ -53,3 +53,8 @@ INSERT INTO TIDF VALUES ('M_ID', 'TMUSIC', '', 'M', '', 8, 0, 1);
 INSERT INTO TIDF VALUES ('D_ID', 'TDOWNLOAD', '', 'D', '', 8, 0, 1);
 INSERT INTO TIDF VALUES ('IC_ID', 'TIC_CRM', '', 'IC', '', 8, 0, 1);
 INSERT INTO TIDF VALUES ('WL_ID', 'TWORK_LOG', '', 'WL', '', 8, 0, 1);
+
+-- Quips for the title bar (frmMain.getQuip).
+INSERT INTO TQUIP VALUES ('书山有路勤为径，学海无涯苦作舟。');
+INSERT INTO TQUIP VALUES ('读书破万卷，下笔如有神。');
+INSERT INTO TQUIP VALUES ('开卷有益。');
