@@ -34,11 +34,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Start_PutsAQuipFromTQUIPIntoTheTitle()
-        NewDatabase("INSERT INTO TQUIP VALUES ('书山有路勤为径')")
+        NewDatabase("DELETE FROM TQUIP", "INSERT INTO TQUIP VALUES ('书山有路勤为径')")
         Run(Sub()
                 Dim frm As frmMain = StartMain()
-                Assert.True(WaitFor(Function() frm.Text.EndsWith(" 书山有路勤为径")), frm.Text)
-                Assert.StartsWith(frm.Tag.ToString, frm.Text)
+                Assert.True(WaitFor(Function() frm.Text = frm.Tag.ToString & " 书山有路勤为径"), frm.Text)
                 frm.Close()
             End Sub)
     End Sub
