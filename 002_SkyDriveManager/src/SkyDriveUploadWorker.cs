@@ -19,6 +19,11 @@ namespace SkyDriveManager
     class SkyDriveUploadWorker : baseHttpAbstract
     {
         /// <summary>
+        /// 上传网址: the folder's upload.aspx address with ?ref=1 and the home page's query
+        /// </summary>
+        string uploadURL;
+
+        /// <summary>
         /// 上传实例操作类构造函数
         /// </summary>
         /// <param name="_sender">发送者</param>

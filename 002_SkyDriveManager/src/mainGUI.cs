@@ -293,24 +293,18 @@ namespace SkyDriveManager
         /// Callback signature that reports an account's used and total space as two doubles, the
         /// same two values setSpaceInfo takes.
         /// </summary>
-        private delegate void reportAccountSpace(accountInstance sender, double usedSize, double totalSize);
         private reportAccountSpace _reportAccountSpace;
 
         /// <summary>
         /// Callback signature for a login outcome: the account, an id, a success flag, an error
         /// type and a message text.
         /// </summary>
-        private delegate void reportLoginMessage(accountInstance sender, int id, bool result, 
-            int errorType, string message);
         private reportLoginMessage _reportLoginMessage;
 
-        private delegate void returnCookieSession(accountInstance sender, CookieContainer cookieSession);
         private returnCookieSession _returnCookieSession;
 
-        private delegate void returnHomeUrl(accountInstance sender, string homeUrl);
         private returnHomeUrl _returnHomeUrl;
 
-        private delegate void completedLogin(StringBuilder m);
         private completedLogin _completedLogin;
 
         
@@ -346,16 +340,12 @@ namespace SkyDriveManager
 
         private bool processing = false;
 
-        private delegate void uploadProgressDelegate(int id, uint complete, uint total);
         private uploadProgressDelegate uploadProgress;
 
-        private delegate void uploadMessageDelegate(string message);
         private uploadMessageDelegate uploadMessage;
 
-        private delegate void uploadDataUpdateDelegate(int id, long byteSend, long totalSize);
         private uploadDataUpdateDelegate uploadDataUpdate;
 
-        private delegate void uploadCompletedDelegate(int id);
         private uploadCompletedDelegate uploadCompleted;
 
         private bool savingCompletedUploadQueue = false;
@@ -370,10 +360,8 @@ namespace SkyDriveManager
         private int deleteObjectCounter = 0;
         private bool savingDeleteQueue = false;
 
-        private delegate void deleteMessageDelegate(string message);
         private deleteMessageDelegate deleteMessage;
 
-        private delegate void deleteCompletedDelegate(int id);
         private deleteCompletedDelegate deleteCompleted;
 
 
@@ -391,16 +379,12 @@ namespace SkyDriveManager
         private int downloadObjectCounter = 0;
         private bool savingDownloadQueue = false;
 
-        private delegate void downloadProgressDelegate(int id, int complete, int total);
         private downloadProgressDelegate downloadProgress;
 
-        private delegate void downloadMessageDelegate(int id, string message);
         private downloadMessageDelegate downloadMessage;
 
-        private delegate void downloadDataUpdateDelegate(int id, long byteSend, long totalSize);
         private downloadDataUpdateDelegate downloadDataUpdate;
 
-        private delegate void downloadCompletedDelegate(int id);
         private downloadCompletedDelegate downloadCompleted;
 
         //==============================================================================================================================================================================
