@@ -284,7 +284,7 @@ namespace SkyDriveManager
             catch (Exception ex)
             {
                 OnReportMessage(1, "未知的错误: " + ex.Message + "\r\nSource: " + ex.Source + "\r\nStackTrace: " + ex.StackTrace);
-                OnUploadCompleted(false);
+                OnCompletedLogin(false);
             }
         }
 
