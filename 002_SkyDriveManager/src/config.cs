@@ -4,6 +4,8 @@
  * in minutes; baseHttpAbstract.setConfig converts them. The defaults are the ones a first start
  * writes, and none of the limits may be zero.
  */
+using System.ComponentModel;
+
 namespace SkyDriveManager
 {
     /// <summary>
@@ -27,37 +29,46 @@ namespace SkyDriveManager
             MaxDeleteThread = 2;
         }
 
-        /// <summary>重试次数</summary>
+        [Description("重试次数")]
         public int MaxRetry { get; set; }
-        /// <summary>重试等候秒数</summary>
+        [Description("重试等候秒数")]
         public int RetryDelay { get; set; }
-        /// <summary>联机逾时秒数</summary>
+        [Description("联机逾时秒数")]
         public int MaxTimeout { get; set; }
-        /// <summary>下载缓冲 (KB)</summary>
+        [Description("下载缓冲 (KB)")]
         public int MaxDownloadBufferSize { get; set; }
-        /// <summary>上传缓冲 (KB)</summary>
+        [Description("上传缓冲 (KB)")]
         public int MaxUploadBufferSize { get; set; }
 
-        /// <summary>0 直接联机, 1 系统 Proxy, 2 ProxyAddress</summary>
+        [Description("0 直接联机, 1 系统 Proxy, 2 ProxyAddress")]
         public int ProxyMode { get; set; }
+        [Description("Proxy 网址, 如 http://127.0.0.1:8089")]
         public string ProxyAddress { get; set; }
+        [Description("Proxy 验证 (选填)")]
         public string ProxyDomain { get; set; }
+        [Description("Proxy 验证 (选填)")]
         public string ProxyUserName { get; set; }
+        [Description("Proxy 验证 (选填)")]
         public string ProxyPassword { get; set; }
 
-        /// <summary>启动时登入所有账号</summary>
+        [Description("启动时登入所有账号")]
         public bool AutoLogin { get; set; }
+        [Description("定时储存账号与上传下载队列")]
         public bool AutoSave { get; set; }
-        /// <summary>自动储存间隔 (分钟)</summary>
+        [Description("自动储存间隔 (分钟)")]
         public int AutoSaveInterval { get; set; }
 
-        /// <summary>每个账号各自限制上传数</summary>
+        [Description("每个账号各自限制上传数")]
         public bool EachAccount { get; set; }
+        [Description("每个账号各自限制时的总上传数")]
         public int TotalMaxUploadThread { get; set; }
+        [Description("同时上传数 (每个账号各自限制时为每个账号的上传数)")]
         public int MaxUploadThread { get; set; }
+        [Description("同时下载数")]
         public int MaxDownloadThread { get; set; }
+        [Description("同时删除数")]
         public int MaxDeleteThread { get; set; }
-        /// <summary>上传完成后移至已完成清单</summary>
+        [Description("上传完成后移至已完成清单")]
         public bool AutoMoveCompleteUpload { get; set; }
     }
 }
