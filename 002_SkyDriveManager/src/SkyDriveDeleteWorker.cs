@@ -1,13 +1,18 @@
 /*
- * The delete queue's worker: deletes one queued file of a signed-in account on a background thread
- * and ends with OnDeleteCompleted. Only what mainGUI calls is here so far; the deletion itself
- * comes with the queues (issue 8). Until then every job ends at once, unsuccessful.
+ * The delete queue's worker: deletes one queued file of a signed-in account on a background thread,
+ * with the account's session cookies. The file's page address (self.aspx) gives its delete form
+ * (delete.aspx); delete scrapes the form's __VIEWSTATE and canary, posts them back, reads the home
+ * page again for the used space and ends with OnDeleteCompleted.
  */
 using System;
+using System.Web;
 using System.Windows.Forms;
 
 namespace SkyDriveManager
 {
+    /// <summary>
+    /// 删除实例操作类
+    /// </summary>
     class SkyDriveDeleteWorker : baseHttpAbstract
     {
         public SkyDriveDeleteWorker(ContainerControl _sender, Delegate _deleteMessage, Delegate _deleteCompleted,
@@ -20,6 +25,9 @@ namespace SkyDriveManager
             returnCookieSession = _returnCookieSession;
             mDeleteInstance = _deleteInstance;
             mAccountInstance = _accountInstance;
+
+            // Requests go out with the account's session cookies, as in the upload worker.
+            mCookieList = mAccountInstance.MySession;
         }
 
         public override void OnReportMessage(int messageType, string message)
@@ -36,7 +44,46 @@ namespace SkyDriveManager
         /// </summary>
         public void delete()
         {
-            OnDeleteCompleted(false);
+            try
+            {
+                OnReportMessage(0, "开始删除");
+                string deleteUrl = mDeleteInstance.Url.Replace("/self.aspx/", "/delete.aspx/");
+                if (!GetHtml(deleteUrl, "GET"))
+                {
+                    OnDeleteCompleted(false);
+                    return;
+                }
+
+                string viewState = getString("name=\"__VIEWSTATE\".+?value=\"([^\"]+)\"");
+                string canary = getString("name=\"canary\".+?value=\"([^\"]+)\"");
+                if (string.IsNullOrEmpty(viewState) || string.IsNullOrEmpty(canary))
+                {
+                    OnReportMessage(1, "找不到 VIEWSTATE/canary 字段");
+                    OnDeleteCompleted(false);
+                    return;
+                }
+
+                postData = "__VIEWSTATE=" + HttpUtility.UrlEncode(viewState) + "&canary=" + HttpUtility.UrlEncode(canary) + "&DeleteItem=" + HttpUtility.UrlEncode("删除");
+                if (!GetHtml(deleteUrl, "POST"))
+                {
+                    OnDeleteCompleted(false);
+                    return;
+                }
+
+                OnReportMessage(0, "获取网络硬盘使用状态...");
+                if (!GetHtml(mAccountInstance.HomeUrl, "GET") || !getSize())
+                {
+                    OnDeleteCompleted(false);
+                    return;
+                }
+                OnReportAccountSpace(usedSize, totalSize);
+                OnDeleteCompleted(true);
+            }
+            catch (Exception ex)
+            {
+                OnReportMessage(1, "未知的错误: " + ex.Message + "\r\nSource: " + ex.Source + "\r\nStackTrace: " + ex.StackTrace);
+                OnDeleteCompleted(false);
+            }
         }
     }
 }

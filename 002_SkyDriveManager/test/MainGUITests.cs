@@ -14,7 +14,7 @@ using Xunit;
 
 namespace SkyDriveManager.Tests
 {
-    public class MainGUITests : IDisposable
+    public partial class MainGUITests : IDisposable
     {
         const string Account = "user@example.com";
         const string Password = "secret1";
@@ -25,10 +25,28 @@ namespace SkyDriveManager.Tests
         {
             Directory.CreateDirectory(dir);
             server = new DriveServer(Path.Combine(dir, "drive"), new Dictionary<string, string> { { Account, Password } });
-            int port = server.Start(0);
+            server.Start(0);
+            SetConfig("");
+        }
+
+        /// <summary>Writes config.xml: the stand-in as proxy, no retries, plus the given settings.</summary>
+        void SetConfig(string settings)
+        {
             File.WriteAllText(Path.Combine(dir, "config.xml"),
-                "<config><ProxyMode>2</ProxyMode><ProxyAddress>http://127.0.0.1:" + port + "</ProxyAddress>" +
-                "<MaxRetry>0</MaxRetry><RetryDelay>0</RetryDelay></config>");
+                "<config><ProxyMode>2</ProxyMode><ProxyAddress>http://127.0.0.1:" + server.Port + "</ProxyAddress>" +
+                "<MaxRetry>0</MaxRetry><RetryDelay>0</RetryDelay>" + settings + "</config>");
+        }
+
+        /// <summary>Lets the window run (its timer, the workers' reports) until done or 30 s.</summary>
+        static void WaitFor(Func<bool> done)
+        {
+            DateTime end = DateTime.Now.AddSeconds(30);
+            while (!done() && DateTime.Now < end)
+            {
+                Application.DoEvents();
+                Thread.Sleep(20);
+            }
+            Application.DoEvents();
         }
 
         public void Dispose()
@@ -72,13 +90,7 @@ namespace SkyDriveManager.Tests
             AddAccount(gui, Account, password, "");
             Get<ToolStripButton>(gui, "loginToolStripButton").PerformClick();
             accountInstance account = Get<List<accountInstance>>(gui, "accountInstanceList")[0];
-            DateTime end = DateTime.Now.AddSeconds(30);
-            while ((account.Status == 4 || account.Status == 1) && DateTime.Now < end)
-            {
-                Application.DoEvents();
-                Thread.Sleep(20);
-            }
-            Application.DoEvents();
+            WaitFor(() => account.Status != 4 && account.Status != 1);
             return account;
         }
 

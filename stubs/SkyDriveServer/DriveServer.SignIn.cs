@@ -218,11 +218,13 @@ namespace SkyDriveServer
             return Response.Redirect("/upload.aspx/" + Uri.EscapeDataString(name) + "?ref=1");
         }
 
-        /// <summary>The upload form of a folder (GET); the upload itself belongs to the queues.</summary>
+        /// <summary>The upload form of a folder (GET); a POST is the upload itself (DriveServer.Transfer.cs).</summary>
         private Response UploadForm(Request r)
         {
             string account = Session(r);
             if (account == null) return SignInAgain();
+            if (r.Method == "POST") return Upload(r, account);
+            if (!Directory.Exists(LocalPath(r, account))) return NotFound();
             return Response.Html(FormPage(r, r.Url.PathAndQuery, "<input type=\"hidden\" name=\"hiddenInput\" value=\"\" />" +
                 "<input type=\"file\" name=\"fileUpload1\" />"));
         }

@@ -84,6 +84,7 @@ namespace SkyDriveServer
                 Directory.CreateDirectory(DriveFolder(a.Key));
             }
             RegisterSignIn();
+            RegisterTransfer();
         }
 
         public int Port { get; private set; }
@@ -145,10 +146,7 @@ namespace SkyDriveServer
                     bestLength = length;
                 }
             }
-            if (best != null) return best(request);
-            Response notFound = Response.Html("<html><body>404 Not Found</body></html>");
-            notFound.Status = 404;
-            return notFound;
+            return best != null ? best(request) : NotFound();
         }
 
         private void AcceptLoop()
