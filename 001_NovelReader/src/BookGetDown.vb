@@ -303,7 +303,8 @@ Public Class BookGetDown
             Dim R_ID As String = DS.Tables(0).Rows(0).Item("D_ID").ToString
             ' This points the downloader at its last existing row before the new row is added:
             ' with three rows mRow becomes 2, and with an empty grid it becomes -1.
-            G_Main.PropertiesWindow.Download1.mRow = G_Main.PropertiesWindow.Download1.DVList.RowCount - 1
+            ' Not while a download runs: its handlers find the active row at mRow - 1.
+            If Not G_Main.PropertiesWindow.Download1.downloader.IsRunning Then G_Main.PropertiesWindow.Download1.mRow = G_Main.PropertiesWindow.Download1.DVList.RowCount - 1
             G_Main.PropertiesWindow.Download1.stratDownFile()
             With G_Main.PropertiesWindow.Download1.DVList.Rows
                 ' The downloader row holds image 0, name, format, record id, download address, an

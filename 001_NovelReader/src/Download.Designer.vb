@@ -320,7 +320,7 @@
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ImageListFlag As System.Windows.Forms.ImageList
     Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
-    Private WithEvents downloader As Downloader.Core.Downloader
+    Friend WithEvents downloader As Downloader.Core.Downloader
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents PathToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

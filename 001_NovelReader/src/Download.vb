@@ -213,13 +213,13 @@ Public Class Download
         If Not _IsPaused Then Return
         If mCancel Then Return
         If Not downloader.IsRunning Then
+            If mRow < 0 Then mRow = 0
             If mRow <= DVList.RowCount - 1 Then
                 Dim mFileURL As String = "", sPath As String
-                If mRow < 0 Then mRow = 0
                 ' Skips rows that are not pending. If the last row is reached without finding one,
-                ' it returns with mRow left at the last index, so later ticks scan only that row.
+                ' it returns with mRow back at 0, so the next tick finds a row queued again above.
                 Do While (DVList.Rows(mRow).Cells(6).Value.ToString <> "0")
-                    If mRow >= DVList.RowCount - 1 Then Return
+                    If mRow >= DVList.RowCount - 1 Then mRow = 0 : Return
                     mRow = mRow + 1
                 Loop
                 mFileURL = DVList.Rows(mRow).Cells(4).Value.ToString
