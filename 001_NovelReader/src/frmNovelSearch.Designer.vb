@@ -151,7 +151,7 @@ Partial Class frmNovelSearch
         Me.ToolStripButton2.Size = New System.Drawing.Size(97, 22)
         Me.ToolStripButton2.Text = " 搜索电子书 "
         Me.ToolStripButton2.ToolTipText = " 搜索 "
-        Me.ToolStripButton2.Visible = False
+        Me.ToolStripButton2.Visible = True
         '
         'ToolStripLabel3
         '

@@ -669,8 +669,18 @@ Public Class frmNovelSearch
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 搜索电子书: the keyword's file search goes to the search part of 小说下载 (BookGetDown1), shown first so
+    ''' that it is loaded; a new search starts from its first row.
+    ''' </summary>
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-
+        G_Main.PropertiesWindow.Show(G_Main.DockPanel, WeifenLuo.WinFormsUI.DockState.DockRight)
+        With G_Main.PropertiesWindow.BookGetDown1
+            .mType = ""
+            .mRow = 0
+            .URL = "http://www.sogou.com/file?query=" & getURLEncode(_KeyWord)
+            .startRunBGSearch()
+        End With
     End Sub
 
     ''' <summary>
