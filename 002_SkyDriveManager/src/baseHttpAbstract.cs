@@ -1901,6 +1901,20 @@ namespace SkyDriveManager
 			}
 			else return false;
 		}
+		/// <summary>
+		/// 提交表单: GETs the form page, scrapes its __VIEWSTATE and canary and POSTs them back to
+		/// the same address with fields (already URL-encoded form text), following the redirect.
+		/// currentUrl then names the page the site went on to; false when a request fails.
+		/// </summary>
+		public bool postForm(string formUrl, string fields)
+		{
+			if (!GetHtml(formUrl, "GET"))
+				return false;
+			string VIEWSTATE = HttpUtility.UrlEncode(getString("name=\"__VIEWSTATE\" id=\"__VIEWSTATE\" value=\"([^\"]+)\""));
+			string canary = HttpUtility.UrlEncode(getString("name=\"canary\" value=\"([^\"]+)\""));
+			postData = "__VIEWSTATE=" + VIEWSTATE + "&canary=" + canary + "&" + fields;
+			return GetHtml(formUrl, "POST");
+		}
 		#endregion
 		#region 传递讯息
 		/// <summary>

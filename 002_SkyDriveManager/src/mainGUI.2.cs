@@ -584,7 +584,7 @@ namespace SkyDriveManager
         /// </summary>
         private void moveOldFolder()
         {
-            if (myTreeView1.SelectedNode.ImageIndex == 3)
+            if (myTreeView1.SelectedNode == null || myTreeView1.SelectedNode.ImageIndex == 3)
             {
                 if (myTreeView1.SelectedNode != null)
                 {
@@ -708,9 +708,11 @@ namespace SkyDriveManager
             {
                 // After a confirmed move, the recorded indices are removed from the file data and
                 // the virtual size shrinks by the number of checked files.
-                foreach (int _location in fileIndexList)
+                // Last index first, so the ones before it stay where they were; the rows go too.
+                for (int i = fileIndexList.Count - 1; i >= 0; i--)
                 {
-                    virtualFileInstanceList.RemoveAt(_location);
+                    virtualFileInstanceList.RemoveAt(fileIndexList[i]);
+                    virtualFileInstanceItemList.RemoveAt(fileIndexList[i]);
                 }
                 myListView7.VirtualListSize = myListView7.VirtualListSize - checkedItemsCounter;
                 myListView7.Refresh();

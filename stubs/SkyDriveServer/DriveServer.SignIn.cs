@@ -4,8 +4,8 @@
  *   front page (tracking images, sign-in link) -> sign-in form (srf_uPost, PPFT) -> credential
  *   POST (refused with the form again on a wrong account or password) -> confirm page (fmHF form
  *   carrying the one-time token t) -> fmHF POST (sets the drive session cookie SDAuth) ->
- *   cid-<id>.skydrive.live.com/home.aspx (used space, top-level folders) and the new-folder form
- *   that makes the public folder.
+ *   cid-<id>.skydrive.live.com/home.aspx (used space, top-level folders); the new-folder form
+ *   that makes the public folder is in DriveServer.Manage.cs.
  * A drive page asked for without a valid session for its cid redirects to login.srf, which makes
  * the manager sign in again. Session() gives the later drive pages the signed-in account.
  */
@@ -34,6 +34,7 @@ namespace SkyDriveServer
             Route("login.live.com", "/ppsecure/sha1auth.srf", Confirm);
             Route("skydrive.live.com", "/wlsignin.aspx", OpenSession);
             Route("cid", "/home.aspx", Home);
+            Route("cid", "/summary.aspx", Home);
             Route("cid", "/newlivefolder.aspx", NewFolder);
             Route("cid", "/upload.aspx/", UploadForm);
         }
@@ -175,19 +176,17 @@ namespace SkyDriveServer
             return (bytes / 1e3).ToString("0.00", c) + "&#32;KB";
         }
 
+        /// <summary>The quota image the manager reads the used space from.</summary>
+        private string Quota(string account)
+        {
+            return "<div id=\"quota\"><img id=\"fillingImg\" class=\"filling\" src=\"/img/filling.gif\" alt=\"已使用 " + UsedSpace(account) + "\" /></div>\r\n";
+        }
+
         private Response Home(Request r)
         {
             string account = Session(r);
-            if (account == null) return SignInAgain();
-            StringBuilder folders = new StringBuilder();
-            foreach (string dir in Directory.GetDirectories(DriveFolder(account)))
-            {
-                string name = System.IO.Path.GetFileName(dir);
-                folders.Append("<a class=\"tvLink\" title=\"" + WebUtility.HtmlEncode(name) + "\" href=\"" + DriveUrl(account) + "/browse.aspx/" +
-                    Uri.EscapeDataString(name) + "\"><span class=\"tvItemText\">" + WebUtility.HtmlEncode(name) + "</span></a>\r\n");
-            }
-            return Response.Html(Page("<div id=\"quota\"><img id=\"fillingImg\" class=\"filling\" src=\"/img/filling.gif\" alt=\"已使用 " +
-                UsedSpace(account) + "\" /></div>\r\n<div id=\"folders\">\r\n" + folders + "</div>"));
+            if (account == null) return Denied(r, "");
+            return Response.Html(Page(Quota(account) + Tree(account, "")));
         }
 
         private string FormPage(Request r, string action, string fields)
@@ -195,27 +194,6 @@ namespace SkyDriveServer
             return Page("<form method=\"post\" action=\"" + action + "\">\r\n" +
                 "<input type=\"hidden\" name=\"__VIEWSTATE\" id=\"__VIEWSTATE\" value=\"" + NewToken() + "\" />\r\n" +
                 "<input type=\"hidden\" name=\"canary\" value=\"" + Canary(r) + "\" />\r\n" + fields + "\r\n</form>");
-        }
-
-        /// <summary>
-        /// GET: the new-folder form. POST: makes the folder LiveFolderName at the drive's top
-        /// level and redirects to its upload page.
-        /// </summary>
-        private Response NewFolder(Request r)
-        {
-            string account = Session(r);
-            if (account == null) return SignInAgain();
-            if (r.Method == "GET")
-            {
-                return Response.Html(FormPage(r, "newlivefolder.aspx?ct=skydrive", "<input type=\"text\" name=\"LiveFolderName\" />"));
-            }
-            string name = r.Form["LiveFolderName"] ?? "";
-            if (r.Form["canary"] != Canary(r) || name.Trim().Length == 0 || name.IndexOfAny(System.IO.Path.GetInvalidFileNameChars()) != -1)
-            {
-                return Response.Html(Page("无法新增文件夹"));
-            }
-            Directory.CreateDirectory(System.IO.Path.Combine(DriveFolder(account), name));
-            return Response.Redirect("/upload.aspx/" + Uri.EscapeDataString(name) + "?ref=1");
         }
 
         /// <summary>The upload form of a folder (GET); the upload itself belongs to the queues.</summary>

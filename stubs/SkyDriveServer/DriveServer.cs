@@ -84,6 +84,7 @@ namespace SkyDriveServer
                 Directory.CreateDirectory(DriveFolder(a.Key));
             }
             RegisterSignIn();
+            RegisterManage();
         }
 
         public int Port { get; private set; }
