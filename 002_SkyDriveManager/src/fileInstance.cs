@@ -140,9 +140,11 @@ namespace SkyDriveManager
                 lvStr += "(" + getStatus() + ")";
 
             // Cells are positional: name, page link, direct link.
+            // The row keeps the file's check, so a rebuilt row (a new name or direct link) stays checked.
             return new ListViewItem(lvStr)
             {
-                SubItems = { FileName, Url, RealUrl}
+                SubItems = { FileName, Url, RealUrl},
+                Checked = check
             };
         }
     }

@@ -325,6 +325,7 @@ namespace SkyDriveManager
                         virtualFileInstanceList[i].Url = newFileUrl;
                         // The display row is rebuilt from the updated instance because the old
                         // ListViewItem still shows the previous values.
+                        virtualFileInstanceList[i].Check = virtualFileInstanceItemList[i].Checked;
                         virtualFileInstanceItemList[i] = virtualFileInstanceList[i].GetFileItem();
                         myListView7.Refresh();
                         break;
@@ -397,6 +398,7 @@ namespace SkyDriveManager
                     if (virtualFileInstanceList[i].Url == url)
                     {
                         virtualFileInstanceList[i].RealUrl = realUrl;
+                        virtualFileInstanceList[i].Check = virtualFileInstanceItemList[i].Checked;
                         virtualFileInstanceItemList[i] = virtualFileInstanceList[i].GetFileItem();
                         myListView7.Refresh();
                         break;
