@@ -1,5 +1,5 @@
 /*
- * Tests of 002's accounts, sign-in and settings, driven through the real mainGUI under Xvfb with
+ * Tests of 002's accounts, sign-in, settings and manage tab, driven through the real mainGUI under Xvfb with
  * the stand-in SkyDriveServer on loopback. Each test gives the window its own folder for the files
  * it keeps beside the program (config.xml, accountData.xml, the queues).
  */
@@ -164,6 +164,119 @@ namespace SkyDriveManager.Tests
             Assert.False(loaded.AutoSave);
             Assert.Equal(7, loaded.MaxUploadThread);
             Assert.Equal(3, loaded.MaxRetry);
+        }
+
+        /// <summary>Waits for the manage tab's command to end and its callbacks to arrive.</summary>
+        static void WaitManage(mainGUI gui)
+        {
+            DateTime end = DateTime.Now.AddSeconds(30);
+            do
+            {
+                Application.DoEvents();
+                Thread.Sleep(20);
+            } while (Get<Thread>(gui, "skyDriveManageWorkerThread").IsAlive && DateTime.Now < end);
+            for (int i = 0; i < 5; i++)
+            {
+                Application.DoEvents();
+                Thread.Sleep(10);
+            }
+        }
+
+        /// <summary>
+        /// Signs in, uses the session on the manage tab (its tree then shows the drive's top) and
+        /// double-clicks the folder docs, which holds a.txt and b.txt.
+        /// </summary>
+        mainGUI OpenDocs()
+        {
+            Directory.CreateDirectory(Path.Combine(dir, "drive", Account, "docs", "inner"));
+            Directory.CreateDirectory(Path.Combine(dir, "drive", Account, "other"));
+            File.WriteAllText(Path.Combine(dir, "drive", Account, "docs", "a.txt"), "a");
+            File.WriteAllText(Path.Combine(dir, "drive", Account, "docs", "b.txt"), "b");
+            mainGUI gui = Open();
+            SignIn(gui, Password);
+            Get<ListView>(gui, "myListView1").Items[0].Selected = true;
+            Get<ToolStripButton>(gui, "useSessionToolStripButton").PerformClick();
+            WaitManage(gui);
+            // Under Mono the file list repaints itself without end once rows show (its DrawItem sets
+            // Checked, which invalidates the row), so DoEvents would never return: go on hidden.
+            gui.Hide();
+            TreeView tree = Get<TreeView>(gui, "myTreeView1");
+            foreach (TreeNode node in tree.Nodes)
+                if (node.Text == "docs") tree.SelectedNode = node;
+            typeof(mainGUI).GetMethod("myTreeView1_DoubleClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(gui, new object[] { tree, EventArgs.Empty });
+            WaitManage(gui);
+            return gui;
+        }
+
+        static List<ListViewItem> Rows(mainGUI gui)
+        {
+            return Get<List<ListViewItem>>(gui, "virtualFileInstanceItemList");
+        }
+
+        [Fact]
+        public void UsingTheSessionShowsTheDrivesFoldersAndAFolderDoubleClickedShowsItsFiles()
+        {
+            mainGUI gui = OpenDocs();
+            TreeView tree = Get<TreeView>(gui, "myTreeView1");
+            string[] top = new string[tree.Nodes.Count];
+            for (int i = 0; i < top.Length; i++) top[i] = tree.Nodes[i].Text;
+            string inner = tree.SelectedNode.Nodes[0].Text;
+            List<ListViewItem> rows = Rows(gui);
+            bool editable = Get<ToolStripButton>(gui, "toolStripButton18").Enabled && Get<Button>(gui, "browseBtn").Enabled;
+            gui.Close();
+
+            Assert.Equal(new[] { "docs", "other", "public" }, top);
+            Assert.Equal("inner", inner);
+            Assert.Equal(new[] { "a.txt", "b.txt" }, new[] { rows[0].SubItems[1].Text, rows[1].SubItems[1].Text });
+            Assert.True(editable);
+        }
+
+        [Fact]
+        public void DirectLinksOfCheckedFilesAreResolvedAndTheFilesStayCheckedForCopying()
+        {
+            mainGUI gui = OpenDocs();
+            Rows(gui)[0].Checked = Rows(gui)[1].Checked = true;
+            Get<ToolStripButton>(gui, "toolStripButton21").PerformClick();
+            WaitManage(gui);
+            bool[] stillChecked = { Rows(gui)[0].Checked, Rows(gui)[1].Checked };
+            string realLink = Rows(gui)[0].SubItems[3].Text;
+            gui.Close();
+
+            Assert.Equal(new[] { true, true }, stillChecked);
+            Assert.Equal("http://" + DriveServer.Cid(Account) + ".livefilestore.com/docs/a.txt", realLink);
+        }
+
+        [Fact]
+        public void CheckedFilesMovedThroughTheDialogLeaveTheFileList()
+        {
+            mainGUI gui = OpenDocs();
+            Rows(gui)[0].Checked = true;
+            // The dialog is modal: a timer picks the folder "other" in it once it has listed the top.
+            System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
+            timer.Tick += delegate
+            {
+                foreach (Form form in Application.OpenForms)
+                {
+                    newMoveGUI dialog = form as newMoveGUI;
+                    ListView list = dialog == null ? null : Get<ListView>(dialog, "listView1");
+                    if (list != null && list.Enabled && list.Items.Count > 0)
+                    {
+                        timer.Stop();
+                        foreach (ListViewItem item in list.Items) item.Selected = item.Text == "other";
+                        Get<Button>(dialog, "okBtn").PerformClick();
+                        return;
+                    }
+                }
+            };
+            timer.Start();
+            Get<ToolStripButton>(gui, "toolStripButton13").PerformClick();
+            string[] left = Rows(gui).ConvertAll(r => r.SubItems[1].Text).ToArray();
+            int shown = Get<ListView>(gui, "myListView7").VirtualListSize;
+            gui.Close();
+
+            Assert.True(File.Exists(Path.Combine(dir, "drive", Account, "other", "a.txt")));
+            Assert.Equal(new[] { "b.txt" }, left);
+            Assert.Equal(1, shown);
         }
     }
 }
