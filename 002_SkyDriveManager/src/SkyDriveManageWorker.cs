@@ -155,7 +155,7 @@ namespace SkyDriveManager
         /// </summary>
         private bool deleteRemote(string url, string page)
         {
-            if (!postForm(url.Replace(page, "/delete.aspx/"), "DeleteButton=1"))
+            if (!postForm(url.Replace(page, "/delete.aspx/"), "DeleteItem=1"))
                 return false;
             if (currentUrl.IndexOf("/delete.aspx/") != -1)
             {

@@ -177,7 +177,7 @@ namespace SkyDriveManager.Tests
         {
             Run("getreallink " + Url("self.aspx", "docs/a.txt") + "|" + Url("self.aspx", "docs/sub/c.txt") + "|", -1);
 
-            string store = "http://" + DriveServer.Cid(Account) + ".livefilestore.com/";
+            string store = "http://storage.livefilestore.com/" + DriveServer.Cid(Account) + "/";
             Assert.Equal(new[] {
                 "reallink " + Url("self.aspx", "docs/a.txt") + " " + store + "docs/a.txt",
                 "reallink " + Url("self.aspx", "docs/sub/c.txt") + " " + store + "docs/sub/c.txt" }, calls);

@@ -2,10 +2,10 @@
  * The drive's folder and file pages, for 002_SkyDriveManager's manage tab and its move/copy dialog,
  * in the shapes baseHttpAbstract's parsers read. <path> is a path in the account's drive folder.
  *   browse.aspx/<path>     a folder: its subfolders as tree entries (getFolderList: tvLink and the
- *                          tvItemSecIcon offset) and its files (getFileList)
- *   self.aspx/<path>       a file's page, its direct livefilestore link first on its line
- *   newfolder.aspx/<path>, rename.aspx/<path>, delete.aspx/<path>: forms (GET) whose POST acts and
- *                          redirects to the page of the result
+ *                          tvItemSecIcon offset) and its files (getFileList), linked to their
+ *                          self.aspx pages (DriveServer.Transfer.cs), which give the direct links
+ *   newfolder.aspx/<path>, rename.aspx/<path>, delete.aspx/<path> (a file or a folder): forms (GET)
+ *                          whose POST acts and redirects to the page of the result
  *   movecopyhome.aspx, movecopy.aspx/<path>: the move/copy dialog's target folder: the way to it
  *                          (getDirectoryList), its subfolders (getMoveFolderList), and a form that
  *                          moves the item mcItem (a browse.aspx or self.aspx address) there, or
@@ -26,7 +26,6 @@ namespace SkyDriveServer
         private void RegisterManage()
         {
             Route("cid", "/browse.aspx/", Browse);
-            Route("cid", "/self.aspx/", FileLinkPage);
             Route("cid", "/newfolder.aspx/", NewFolder);
             Route("cid", "/rename.aspx/", Rename);
             Route("cid", "/delete.aspx/", Delete);
@@ -35,7 +34,7 @@ namespace SkyDriveServer
         }
 
         /// <summary>The drive path after the page name: "/browse.aspx/A/B" gives "A/B", "/home.aspx" "".</summary>
-        private static string DrivePath(string urlPath)
+        private static string PagePath(string urlPath)
         {
             int slash = urlPath.IndexOf('/', 1);
             return slash == -1 ? "" : urlPath.Substring(slash + 1).Trim('/');
@@ -95,29 +94,16 @@ namespace SkyDriveServer
             return name;
         }
 
-        private static Response Missing(string what)
-        {
-            Response r = Response.Html(Page(Refs(what)));
-            r.Status = 404;
-            return r;
-        }
-
-        private string Owner(Request r)
-        {
-            string account;
-            return accountOfCid.TryGetValue(r.Host.Substring(4, r.Host.IndexOf('.') - 4), out account) ? account : null;
-        }
-
         /// <summary>
         /// Null when the request may read path; else the answer: the sign-in page without a live
         /// session, "not found" when signed in to another drive (signing in again would not help).
         /// </summary>
         private Response Denied(Request r, string path)
         {
-            if (Owner(r) == null) return Missing("找不到");
+            if (HostAccount(r) == null) return NotFound();
             if (Session(r) != null || path.Split('/')[0].Equals("public", StringComparison.OrdinalIgnoreCase)) return null;
             string session;
-            return r.Cookies.TryGetValue("SDAuth", out session) && sessions.ContainsKey(session) ? Missing("无权访问") : SignInAgain();
+            return r.Cookies.TryGetValue("SDAuth", out session) && sessions.ContainsKey(session) ? NotFound() : SignInAgain();
         }
 
         /// <summary>
@@ -142,11 +128,11 @@ namespace SkyDriveServer
 
         private Response Browse(Request r)
         {
-            string path = DrivePath(r.Path);
+            string path = PagePath(r.Path);
             Response denied = Denied(r, path);
             if (denied != null) return denied;
-            string account = Owner(r), dir = Local(account, path);
-            if (dir == null || !Directory.Exists(dir)) return Missing("找不到文件夹");
+            string account = HostAccount(r), dir = Local(account, path);
+            if (dir == null || !Directory.Exists(dir)) return NotFound();
             StringBuilder files = new StringBuilder("<ul id=\"files\">\r\n");
             string[] names = Array.ConvertAll(Directory.GetFiles(dir), System.IO.Path.GetFileName);
             Array.Sort(names, StringComparer.Ordinal);
@@ -156,18 +142,6 @@ namespace SkyDriveServer
                     "\"><span class=\"tvItemText\">" + Refs(name) + "</span></a></li>\r\n");
             }
             return Response.Html(Page((Session(r) != null ? Quota(account) : "") + Tree(account, path) + "\r\n" + files + "</ul>"));
-        }
-
-        /// <summary>A file's page, with its direct link.</summary>
-        private Response FileLinkPage(Request r)
-        {
-            string path = DrivePath(r.Path);
-            Response denied = Denied(r, path);
-            if (denied != null) return denied;
-            string account = Owner(r), file = Local(account, path);
-            if (file == null || !File.Exists(file)) return Missing("找不到文件");
-            return Response.Html(Page("<h1>" + Refs(path) + "</h1>\r\n<a href=\"http://" + Cid(account) + ".livefilestore.com/" + Escape(path) +
-                "?download\">下载</a>"));
         }
 
         /// <summary>
@@ -184,7 +158,7 @@ namespace SkyDriveServer
                 try
                 {
                     if (r.Form["canary"] != Canary(r)) throw new IOException("canary 不符");
-                    return Response.Redirect(act(account, DrivePath(r.Path), r));
+                    return Response.Redirect(act(account, PagePath(r.Path), r));
                 }
                 catch (Exception ex)
                 {
@@ -228,16 +202,19 @@ namespace SkyDriveServer
             });
         }
 
-        /// <summary>Deletes a file, or a folder with all it holds, and goes on to the folder it was in.</summary>
+        /// <summary>
+        /// Deletes a file, or a folder with all it holds, and goes on to the folder it was in. A
+        /// missing one is "not found", which the delete queue's worker takes as a failure.
+        /// </summary>
         private Response Delete(Request r)
         {
-            return FormAction(r, "<input type=\"submit\" name=\"DeleteButton\" value=\"删除\" />", delegate(string account, string path, Request q)
+            string path = PagePath(r.Path), owner = Session(r), target = owner == null ? null : Local(owner, path);
+            if (owner != null && (target == null || !File.Exists(target) && (path.Length == 0 || !Directory.Exists(target)))) return NotFound();
+            return FormAction(r, "<input type=\"submit\" name=\"DeleteItem\" value=\"删除\" />", delegate(string account, string at, Request q)
             {
-                string target = Local(account, path);
                 if (File.Exists(target)) File.Delete(target);
-                else if (path.Length > 0 && Directory.Exists(target)) Directory.Delete(target, true);
-                else throw new IOException("找不到: " + path);
-                return FolderUrl(Parent(path));
+                else Directory.Delete(target, true);
+                return FolderUrl(Parent(at));
             });
         }
 
@@ -249,8 +226,8 @@ namespace SkyDriveServer
         {
             string account = Session(r);
             if (account == null) return Denied(r, "");
-            string path = DrivePath(r.Path), dir = Local(account, path);
-            if (dir == null || !Directory.Exists(dir)) return Missing("找不到文件夹");
+            string path = PagePath(r.Path), dir = Local(account, path);
+            if (dir == null || !Directory.Exists(dir)) return NotFound();
             StringBuilder page = new StringBuilder("<div id=\"trail\">\r\n<a href=\"" + Refs(DriveUrl(account) + "/movecopyhome.aspx?ref=1") + "\">根目录</a>\r\n");
             string way = "";
             foreach (string part in path.Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries))
@@ -271,7 +248,7 @@ namespace SkyDriveServer
             return FormAction(r, page.ToString(), delegate(string owner, string target, Request q)
             {
                 Uri item = new Uri(q.Form["mcItem"] ?? "");
-                string itemPath = DrivePath(Uri.UnescapeDataString(item.AbsolutePath)), from = Local(owner, itemPath);
+                string itemPath = PagePath(Uri.UnescapeDataString(item.AbsolutePath)), from = Local(owner, itemPath);
                 if (item.Host != q.Host || itemPath.Length == 0 || from == null) throw new IOException("无法处理: " + item);
                 string to = System.IO.Path.Combine(Local(owner, target), System.IO.Path.GetFileName(from));
                 bool copy = q.Form["mcAction"] == "copy";

@@ -196,11 +196,13 @@ namespace SkyDriveServer
                 "<input type=\"hidden\" name=\"canary\" value=\"" + Canary(r) + "\" />\r\n" + fields + "\r\n</form>");
         }
 
-        /// <summary>The upload form of a folder (GET); the upload itself belongs to the queues.</summary>
+        /// <summary>The upload form of a folder (GET); a POST is the upload itself (DriveServer.Transfer.cs).</summary>
         private Response UploadForm(Request r)
         {
             string account = Session(r);
             if (account == null) return SignInAgain();
+            if (r.Method == "POST") return Upload(r, account);
+            if (!Directory.Exists(LocalPath(r, account))) return NotFound();
             return Response.Html(FormPage(r, r.Url.PathAndQuery, "<input type=\"hidden\" name=\"hiddenInput\" value=\"\" />" +
                 "<input type=\"file\" name=\"fileUpload1\" />"));
         }

@@ -85,6 +85,7 @@ namespace SkyDriveServer
             }
             RegisterSignIn();
             RegisterManage();
+            RegisterTransfer();
         }
 
         public int Port { get; private set; }
@@ -146,10 +147,7 @@ namespace SkyDriveServer
                     bestLength = length;
                 }
             }
-            if (best != null) return best(request);
-            Response notFound = Response.Html("<html><body>404 Not Found</body></html>");
-            notFound.Status = 404;
-            return notFound;
+            return best != null ? best(request) : NotFound();
         }
 
         private void AcceptLoop()
