@@ -296,9 +296,9 @@ Public Class MusicList
                                                                             "0",
                                                                             Now.ToString).Tables(0).Rows(0)("M_ID").ToString()
 
-                            ' The label is numbered by the download grid's row count before this
-                            ' add, e.g. 3 existing rows give "3.Title - Singer".
-                            G_Music.MusicPlay1.MusciDownload1.DVList.Rows.Add({"" + G_Music.MusicPlay1.MusciDownload1.DVList.RowCount.ToString.Trim + "." +
+                            ' The label is numbered after the download grid's rows, e.g. 3
+                            ' existing rows give "4.Title - Singer", as the list numbers its load.
+                            G_Music.MusicPlay1.MusciDownload1.DVList.Rows.Add({"" + (G_Music.MusicPlay1.MusciDownload1.DVList.RowCount + 1).ToString.Trim + "." +
                                 DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnName").Value.ToString.Trim + " - " +
                                 DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnSinger").Value.ToString.Trim,
                                                                                   DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnSize").Value.ToString,

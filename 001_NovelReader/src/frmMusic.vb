@@ -1,6 +1,5 @@
 ''' <summary>
 ''' 我的音乐, docked at the right of the main window: the player and the music download list.
-''' Placeholder of the music issue, holding only what its callers use now (MusicPlay1, G_Music).
 ''' </summary>
 Public Class frmMusic
     Inherits WeifenLuo.WinFormsUI.DockContent
