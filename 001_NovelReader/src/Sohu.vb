@@ -21,6 +21,11 @@ Public Class Sohu
     ''' </summary>
     Private mIPage As Integer = 1
     ''' <summary>
+    ''' Runs from 1 to 7 and is incremented after every completion. Once it passes 7 no further
+    ''' fetch is started, until the Refresh menu item resets it.
+    ''' </summary>
+    Public mType As Integer = 1
+    ''' <summary>
     ''' DoWork reads this on the worker thread, so it must be rebuilt before each startRunBGSearch
     ''' call. Its ctp value is mType, the same number that picks the group title.
     ''' </summary>
@@ -28,11 +33,6 @@ Public Class Sohu
     Private mSearchLink As String = ""
     Private mIRows As Integer = 0
     Private mRow As Integer = 0
-    ''' <summary>
-    ''' Runs from 1 to 7 and is incremented after every completion. Once it passes 7 no further
-    ''' fetch is started, until the Refresh menu item resets it.
-    ''' </summary>
-    Public mType As Integer = 1
     Private mTime As Integer = 0
     ''' <summary>
     ''' Must be assigned by the owner before a book title is clicked. Otherwise the search lines
