@@ -211,9 +211,7 @@ Public Class QiDianNew
                                             DVListTree.Rows(DVListTree.RowCount - 1).DefaultCellStyle.BackColor = Color.FromArgb(236, 246, 255)
                                         ' A number beyond 20 adds no header and leaves before
                                         ' mIPage is increased and the worker restarted, and this
-                                        ' ends the chain. After list 20 the counter becomes 21 and
-                                        ' the URL stays the same, so one more download runs and
-                                        ' its result stops here.
+                                        ' ends the chain.
                                         Case Else
                                             Exit Sub
                                     End Select
@@ -275,6 +273,8 @@ Public Class QiDianNew
                             ' only in OrderId, while 10 to 20 use per-channel URLs with their own
                             ' query parameters.
                             mIPage += 1
+                            ' After list 20 the chain ends, whether or not its page came.
+                            If mIPage > 20 Then Exit Sub
                             Select Case mIPage
                                 Case 1
                                     mSearchUrl = "http://www.qidian.com/Book/BookStore.aspx?ChannelId=-1&SubCategoryId=-1&PageIndex=1&OrderId=" & mIPage.ToString & "&P=All"
