@@ -364,6 +364,7 @@ Public Class Sina
         ' Restarts from category 1 with an empty grid. If a fetch is still running,
         ' startRunBGSearch does not start a new one.
         Me.DVList.Rows.Clear()
+        Me.mRow = 0
         Me.mIPage = 1
         Me.mType = 1
         Me.mSearchUrl = "http://vip.book.sina.com.cn/book_lib.php?pub=1&s=list&order=rc&dpc=1"
