@@ -469,7 +469,7 @@ Public Class QiDianNew
         End Try
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         PictureBox2.Visible = False
     End Sub
 

@@ -356,7 +356,7 @@ Public Class Sina
     End Sub
 
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         Me.PictureBox2.Visible = False
     End Sub
 

@@ -405,7 +405,7 @@ Public Class Sohu
         End Try
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         PictureBox2.Visible = False
     End Sub
 
