@@ -52,12 +52,12 @@ Public Class NewsAndAdsTests
         OnMainWindow({"news.baidu.com"}, Sub(frm As frmMain)
             Dim list As DataGridView = OpenNews(frm).BaiduNews1.DVList
             Assert.True(WaitFor(Function() list.RowCount = 3))
-            Assert.Equal({"&#8226;标题一", "&#8226;标题二", "&#8226;标题三"}, list.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString.Trim))
+            Assert.Equal({"•标题一", "•标题二", "•标题三"}, list.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString.Trim))
             Assert.Equal("百度时事新闻 ( 3 )", list.Columns(0).HeaderText)
             GetType(BaiduNews).GetMethod("DVList_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list.Parent, {list, New DataGridViewCellEventArgs(0, 1)})
             Dim web As frmWeb = frm.MdiChildren.OfType(Of frmWeb).Single
             Assert.Equal("http://news.example.cn/标题二.html ", web.Tag)
-            Assert.Equal("&#8226;标题二", web.TabText.Trim)
+            Assert.Equal("•标题二", web.TabText.Trim)
             frm.ImageButton.PerformClick()
             Assert.Single(frm.MdiChildren.OfType(Of frmCurrentNews))
             ' 刷新 starts the chain again from its first page once the thirty pages are fetched
@@ -65,7 +65,7 @@ Public Class NewsAndAdsTests
             Lay(NewsUrl, Headlines("标题五"))
             DirectCast(list.Parent, BaiduNews).UpdateToolStripMenuItem.PerformClick()
             Assert.True(WaitFor(Function() list.RowCount = 2))
-            Assert.Equal("&#8226;标题五", list.Rows(0).Cells(0).Value.ToString.Trim)
+            Assert.Equal("•标题五", list.Rows(0).Cells(0).Value.ToString.Trim)
         End Sub)
     End Sub
 

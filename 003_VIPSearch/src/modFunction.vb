@@ -5,14 +5,14 @@
 Public Module modFunction
     ''' <summary>
     ''' Returns the page text without its markup: every complete "&lt;…&gt;" tag is removed, and
-    ''' "&amp;nbsp;" becomes a space. br and p tags become a line break first, so a chapter whose
+    ''' "&amp;nbsp;" becomes a space and other character references are decoded. br and p tags become a line break first, so a chapter whose
     ''' lines the parser turned into "&lt;br&gt;" keeps them for getNoSpaceRow. Fragments such
     ''' as "&gt;text&lt;/" hold no complete tag and come back as they are. Nothing is trimmed.
     ''' </summary>
     Public Function getNoHtmlText(ByVal html As String) As String
         Dim strText As String = System.Text.RegularExpressions.Regex.Replace(html, "<(br|p)\b[^>]*>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         strText = System.Text.RegularExpressions.Regex.Replace(strText, "<[^>]*>", "")
-        Return strText.Replace("&nbsp;", " ")
+        Return System.Net.WebUtility.HtmlDecode(strText.Replace("&nbsp;", " "))
     End Function
     ''' <summary>
     ''' Returns the text between the first startMark and the first endMark after it, both left
