@@ -325,6 +325,7 @@ namespace SkyDriveManager
                         virtualFileInstanceList[i].Url = newFileUrl;
                         // The display row is rebuilt from the updated instance because the old
                         // ListViewItem still shows the previous values.
+                        virtualFileInstanceList[i].Check = virtualFileInstanceItemList[i].Checked;
                         virtualFileInstanceItemList[i] = virtualFileInstanceList[i].GetFileItem();
                         myListView7.Refresh();
                         break;
@@ -397,6 +398,7 @@ namespace SkyDriveManager
                     if (virtualFileInstanceList[i].Url == url)
                     {
                         virtualFileInstanceList[i].RealUrl = realUrl;
+                        virtualFileInstanceList[i].Check = virtualFileInstanceItemList[i].Checked;
                         virtualFileInstanceItemList[i] = virtualFileInstanceList[i].GetFileItem();
                         myListView7.Refresh();
                         break;
@@ -584,7 +586,7 @@ namespace SkyDriveManager
         /// </summary>
         private void moveOldFolder()
         {
-            if (myTreeView1.SelectedNode.ImageIndex == 3)
+            if (myTreeView1.SelectedNode == null || myTreeView1.SelectedNode.ImageIndex == 3)
             {
                 if (myTreeView1.SelectedNode != null)
                 {
@@ -708,9 +710,11 @@ namespace SkyDriveManager
             {
                 // After a confirmed move, the recorded indices are removed from the file data and
                 // the virtual size shrinks by the number of checked files.
-                foreach (int _location in fileIndexList)
+                // Last index first, so the ones before it stay where they were; the rows go too.
+                for (int i = fileIndexList.Count - 1; i >= 0; i--)
                 {
-                    virtualFileInstanceList.RemoveAt(_location);
+                    virtualFileInstanceList.RemoveAt(fileIndexList[i]);
+                    virtualFileInstanceItemList.RemoveAt(fileIndexList[i]);
                 }
                 myListView7.VirtualListSize = myListView7.VirtualListSize - checkedItemsCounter;
                 myListView7.Refresh();

@@ -9,7 +9,7 @@
  *                         all: the download worker has no session);
  *   storage.livefilestore.com/<cid>/<path>  the file itself, with Content-Length and
  *                         Content-Disposition;
- *   delete.aspx/<path>    GET the delete form, POST it to delete the file, then back to home.aspx.
+ *   (delete.aspx/<path>, the delete form, is in DriveServer.Manage.cs.)
  * <folder> and <path> are relative to the account's drive folder; a missing one is a 404.
  */
 using System;
@@ -29,7 +29,6 @@ namespace SkyDriveServer
             Route("cid", "/feed.aspx/", Feed);
             Route("cid", "/self.aspx/", FilePage);
             Route(FileStore, "/", FileDownload);
-            Route("cid", "/delete.aspx/", DeleteFile);
         }
 
         /// <summary>
@@ -141,25 +140,6 @@ namespace SkyDriveServer
             Response response = new Response { ContentType = "application/octet-stream", Body = File.ReadAllBytes(file) };
             response.Headers.Add("Content-Disposition: attachment; filename=\"" + Uri.EscapeDataString(System.IO.Path.GetFileName(file)) + "\"");
             return response;
-        }
-
-        /// <summary>GET: the delete form of a file. POST: deletes it and goes back to the home page.</summary>
-        private Response DeleteFile(Request r)
-        {
-            string account = Session(r);
-            if (account == null) return SignInAgain();
-            string file = LocalPath(r, account);
-            if (!File.Exists(file)) return NotFound();
-            if (r.Method == "GET")
-            {
-                return Response.Html(FormPage(r, r.Url.PathAndQuery, "<input type=\"submit\" name=\"DeleteItem\" value=\"删除\" />"));
-            }
-            if (r.Form["canary"] != Canary(r))
-            {
-                return Response.Html(Page("无法删除文件"));
-            }
-            File.Delete(file);
-            return Response.Redirect("/home.aspx?lc=2052");
         }
     }
 }
