@@ -1,11 +1,6 @@
 ''' <summary>
-''' The diary tab (工作日志, Tag "diary") around Diary. Placeholder of the diary and money issue.
+''' The diary tab (工作日志, Tag "diary"): a document of the main window's DockPanel holding the
+''' work-log view Diary, which does all the work.
 ''' </summary>
 Public Class frmDiary
-    Inherits WeifenLuo.WinFormsUI.DockContent
-
-    Public Sub New()
-        Me.Text = "工作日志"
-        Me.Tag = "diary"
-    End Sub
 End Class
