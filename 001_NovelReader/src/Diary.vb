@@ -288,9 +288,6 @@ Public Class Diary
             appoitment.EndDate = appoitment.StartDate
             appoitment.Title = ""
             m_Appointments.Add(appoitment)
-            AddHandler Me.DayView1.NewAppointment, AddressOf dayView1_NewAppointment
-            AddHandler Me.DayView1.SelectionChanged, AddressOf dayView1_SelectionChanged
-            AddHandler Me.DayView1.ResolveAppointments, AddressOf dayView1_ResolveAppointments
         Catch ex As Exception
             ShowStandardError(ex, "Sub New")
         End Try
