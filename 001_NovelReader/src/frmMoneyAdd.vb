@@ -670,14 +670,7 @@ Public Class frmMoneyAdd
         Dim ofrm As New frmMoneyTye
         ofrm.ShowDialog()
         If ofrm.booOK Then
-            PowerComboBox3.Items.Clear()
             Dim strItem As String
-            For Each strItem In My.Settings.Bak5.Split("|"c)
-                If strItem.Trim <> "" Then
-                    PowerComboBox3.Items.Add(strItem)
-                End If
-            Next
-
             ComboBoxType.Items.Clear()
             For Each strItem In My.Settings.Bak6.Split("|"c)
                 If strItem.Trim <> "" Then
