@@ -54,6 +54,7 @@ Public Class Diary
         Me.DayView1.DaysToShow = My.Settings.CelDay
         Me.DayView1.HalfHourHeight = My.Settings.HalfHour
         Me.TrackBar2.Value = My.Settings.HalfHour
+        ToolStripTextBox1.Control.MinimumSize = New Size(200, 0) ' Mono lays a ToolStripTextBox out 0 wide
         ' Runs before the timer is enabled so that m_Appointments exists when the first tick's
         ' getWorkLogContent iterates it.
         iniDayview()

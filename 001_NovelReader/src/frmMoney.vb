@@ -183,6 +183,7 @@ Public Class frmMoney
 
     Private Sub frmMoney_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         clsIme.SetIme(Me) '在切换窗体化自动切换输入法状态
+        ToolStripTextBox1.Control.MinimumSize = New Size(160, 0) ' Mono lays a ToolStripTextBox out 0 wide
         ' The first load uses the designer's drop-down Tag "tomonth" and the grouped view, with no
         ' search text.
         Call getMoneyList(sysParams, 0, "")

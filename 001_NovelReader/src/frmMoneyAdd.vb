@@ -144,6 +144,7 @@ Public Class frmMoneyAdd
                     DVMoney.Controls.Add(Me.PowerComboBox3)
                     PowerComboBox3.Tag = Nothing
                     PowerComboBox3.DroppedDown = True
+                    PowerComboBox3.Focus()
                 Case 3
                     ' The category list depends on the row's direction in column 2: income rows
                     ' use the Bak5 list and expense rows use the Bak6 list; empty entries from
@@ -170,6 +171,7 @@ Public Class frmMoneyAdd
                     DVMoney.Controls.Add(Me.ComboBoxType)
                     ComboBoxType.Tag = Nothing
                     ComboBoxType.DroppedDown = True
+                    ComboBoxType.Focus()
                 Case 4
                     TextBoxRemark.Tag = ""
                     TextBoxRemark.Bounds = DVMoney.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, True)
@@ -194,6 +196,7 @@ Public Class frmMoneyAdd
                     DVMoney.Controls.Add(Me.ComboBoxPay)
                     ComboBoxPay.Tag = Nothing
                     ComboBoxPay.DroppedDown = True
+                    ComboBoxPay.Focus()
             End Select
         End If
     End Sub
@@ -659,7 +662,8 @@ Public Class frmMoneyAdd
     ''' A click in the grid outside a cell removes any overlay editor.
     ''' </summary>
     Private Sub DVMoney_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DVMoney.Click
-        DVMoney.Controls.Clear()
+        ' Mono raises Click after CellClick, so a click on a cell must keep the editor CellClick has just placed
+        If DVMoney.HitTest(DVMoney.PointToClient(MousePosition).X, DVMoney.PointToClient(MousePosition).Y).Type <> DataGridViewHitTestType.Cell Then DVMoney.Controls.Clear()
     End Sub
 
     ''' <summary>
