@@ -286,6 +286,10 @@ Public Class frmMoney
                         DVList.CurrentCell.Value = "未报销"
                     End If
                 End If
+                ' the rows kept on DVList.Tag, which 修改 hands to frmMoneyAdd, follow the database
+                For Each oRow As DataRow In CType(DVList.Tag, DataSet).Tables(0).Select("IC_ID='" & IC_ID & "' or ID_MAIN_ID='" & IC_ID & "'")
+                    oRow("IC_NAME") = DVList.CurrentCell.Value
+                Next
             ElseIf e.ColumnIndex = 6 Then
                 ToolStripTextBox1.Text = DVList.Rows(e.RowIndex).Cells(6).Value.ToString
                 TBQuery_Click(Nothing, Nothing)
