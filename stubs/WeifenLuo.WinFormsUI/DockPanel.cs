@@ -74,7 +74,7 @@ namespace WeifenLuo.WinFormsUI
     public class DockPanel : Panel
     {
         private readonly List<IDockContent> contents = new List<IDockContent>();
-        private readonly TabControl documentTabs = new TabControl { Dock = DockStyle.Top, Height = 24 };
+        private readonly TabControl documentTabs = new TabControl { Dock = DockStyle.Top, Height = 28 };
         private readonly TabControl rightTabs = new TabControl { Dock = DockStyle.Fill };
         private readonly Panel rightArea = new Panel { Dock = DockStyle.Right, Width = 300, Visible = false };
         private readonly Splitter rightSplitter = new Splitter { Dock = DockStyle.Right, Visible = false };
