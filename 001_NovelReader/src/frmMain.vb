@@ -72,6 +72,8 @@ Public Class frmMain
         ' Global reference to this form. The handlers below call G_Main.boo_ShowFormTure and
         ' G_Main.DockPanel interchangeably with Me.
         G_Main = Me
+        ' Mono maximizes through the window manager only; without one the window takes the screen itself
+        If WindowState = FormWindowState.Maximized Then Bounds = Screen.PrimaryScreen.WorkingArea
         ToolStripManager.Renderer = New Office2007Renderer.Office2007Renderer
         DockPanel.ActiveAutoHideContent = Nothing
         DockPanel.Parent = Me
