@@ -740,7 +740,8 @@ namespace SkyDriveManager
         {
             e.DrawDefault = true;
 
-            if (!e.Item.Checked)
+            // Under Mono each change of Checked repaints the row, which draws it again without end
+            if (!e.Item.Checked && Type.GetType("Mono.Runtime") == null)
             {
                 //--because of a bug in .net
                 e.Item.Checked = true;
@@ -804,8 +805,10 @@ namespace SkyDriveManager
                 // The colour is written onto the cached item on every fetch: odd rows are
                 // WhiteSmoke and even rows are Transparent, so rows 1 and 3 are shaded and rows 0
                 // and 2 are not.
-                if (e.ItemIndex % 2 != 0) lvi.BackColor = Color.WhiteSmoke;
-                else lvi.BackColor = Color.Transparent;
+                // Mono repaints the list each time a listed item's colour is set, even to the same
+                // colour, and painting fetches the item again: the colour is set only when it changes.
+                Color back = e.ItemIndex % 2 != 0 ? Color.WhiteSmoke : Color.Transparent;
+                if (lvi.BackColor != back) lvi.BackColor = back;
 
                 e.Item = lvi;
             }
