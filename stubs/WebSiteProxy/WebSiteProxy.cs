@@ -4,7 +4,8 @@
  * through the http_proxy environment variable, and it answers every proxied GET from a folder of pages instead
  * of the site. The request line carries the absolute URL, and the page is the file
  *     <folder>/<host>/<path>
- * where a path ending in "/" gets "index.html" added, and a query becomes part of the file name: "%3F" for the
+ * where a path ending in "/" gets "index.html" added (so does a path naming a folder, as a site's server answers
+ * "/book/1" with its folder "/book/1/"), and a query becomes part of the file name: "%3F" for the
  * "?", then the query as sent, with each of / \ : * ? " < > | written as %XX (two hex digits), so that any file
  * system can hold the name. Example: http://www.pashu.org/Book/Search.aspx?SearchKey=%CD%F5&SearchClass=1 is
  *     <folder>/www.pashu.org/Book/Search.aspx%3FSearchKey=%CD%F5&SearchClass=1
@@ -106,6 +107,7 @@ public class WebSiteProxy
                 }
                 string file = FileFor(request[1], host, out string path);
                 Console.WriteLine("GET {0} -> {1}", request[1], file);
+                if (Directory.Exists(file)) file = Path.Combine(file, "index.html");
                 if (File.Exists(file))
                     Send(stream, "200 OK", ContentType(path), File.ReadAllBytes(file));
                 else
