@@ -490,10 +490,10 @@ Public Class ChapUpdate
             If _BOOK_ID = "" Then
                 ' Apostrophes are doubled so a book id containing one stays inside the SQL string
                 ' literal.
-                Form.mSql = "SELECT TOP 1 BC_TITLE,BC_TYPE,BC_WEB FROM TBOOK_CONTENT WHERE (BC_BOOK = '" + _DVList.Rows(mRows).Cells(3).Value.ToString.Replace("'", "''") + "') ORDER BY BC_SORT DESC"
+                Form.mSql = "SELECT BC_TITLE,BC_TYPE,BC_WEB FROM TBOOK_CONTENT WHERE (BC_BOOK = '" + _DVList.Rows(mRows).Cells(3).Value.ToString.Replace("'", "''") + "') ORDER BY BC_SORT DESC LIMIT 1"
 
             Else
-                Form.mSql = "SELECT TOP 1 BC_TITLE,BC_TYPE,BC_WEB FROM TBOOK_CONTENT WHERE (BC_BOOK = '" + _BOOK_ID.Replace("'", "''") + "') ORDER BY BC_SORT DESC"
+                Form.mSql = "SELECT BC_TITLE,BC_TYPE,BC_WEB FROM TBOOK_CONTENT WHERE (BC_BOOK = '" + _BOOK_ID.Replace("'", "''") + "') ORDER BY BC_SORT DESC LIMIT 1"
             End If
             Form.startRunBGSearch()
 
