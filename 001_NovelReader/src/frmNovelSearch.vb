@@ -147,7 +147,7 @@ Public Class frmNovelSearch
 
 #Region "爬书网"
     ''' <summary>
-    ''' Same role as mUrlXiaoshuo520 for the pashu.org search; startSearch fills it when setting S06
+    ''' Same role as mUrlXiaoshuo520 for the pashu.org search; startSearch fills it when setting S01
     ''' is "1".
     ''' </summary>
     Dim mUrlPashu8 As String = ""
@@ -436,7 +436,7 @@ Public Class frmNovelSearch
             SinaSearch1.getNovelList()
         End If
 
-        If My.Settings.S06 = "1" Then
+        If My.Settings.S01 = "1" Then
             ' SearchClass comes from ToolStripLabel2.Tag: "1" by default or after picking the
             ' title item, "0" after picking the author item.
             mUrlPashu8 = "http://www.pashu.org/Book/Search.aspx?SearchKey=" & getURLEncode(_KeyWord) & "&SearchClass=" & ToolStripLabel2.Tag.ToString
