@@ -102,11 +102,10 @@ Public Class frmPdfMake
         Try
             Dim finalPdf As PdfWriter = PdfWriter.GetInstance(pdfDocument, New FileStream(strFile, FileMode.Create))
             pdfDocument.Open()
-            ' The font path is built from the system drive letter, e.g. C:\Windows\System32 gives
-            ' C:\Windows\Fonts\... The ",1" picks face 1 of the font collection, and IDENTITY_H
-            ' lets it encode Chinese text; the viewer must supply the font because it is not
-            ' embedded.
-            Dim pdfBaseFont As BaseFont = BaseFont.CreateFont(Strings.Left(System.Environment.SystemDirectory, 1) + ":\Windows\Fonts\SIMSUN.TTC,1", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+            ' The font file is the setting PdfFont, a CJK font collection with the face after the
+            ' comma (",0" is the first face), and IDENTITY_H lets it encode Chinese text; the
+            ' viewer must supply the font because it is not embedded.
+            Dim pdfBaseFont As BaseFont = BaseFont.CreateFont(My.Settings.PdfFont, BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
             Dim pdfFont As Font = New Font(pdfBaseFont, 12)
             '写入章节信息
             For i As Integer = 0 To _frmNC.DVList.RowCount - 1 Step 1

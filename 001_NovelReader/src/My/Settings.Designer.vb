@@ -1003,6 +1003,15 @@ Namespace My
                 Me("HRTextCount") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("/usr/share/fonts/truetype/wqy/wqy-zenhei.ttc,0")>  _
+        Public ReadOnly Property PdfFont() As String
+            Get
+                Return CType(Me("PdfFont"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
