@@ -308,7 +308,7 @@ Partial Class frmNovelConetnt
         Me.ToolStripButton7.Name = "ToolStripButton7"
         Me.ToolStripButton7.Size = New System.Drawing.Size(57, 22)
         Me.ToolStripButton7.Text = "自动阅读"
-        Me.ToolStripButton7.Visible = False
+        Me.ToolStripButton7.Visible = True
         '
         'ToolStripSeparator2
         '
