@@ -874,14 +874,14 @@ Public Class DataMain
 
 
     ''' <summary>
-    ''' Reading keys: Space pages down through SendKeys, and the arrow keys move to the next or
+    ''' Reading keys: Space pages down (AllRead.MovePage), and the arrow keys move to the next or
     ''' previous chapter. Enter shows or hides the chapter list.
     ''' </summary>
     Private Sub texteditorDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
                     texteditorDetail.KeyDown
         Try
             If e.KeyCode = Keys.Space Then
-                System.Windows.Forms.SendKeys.Send("{PGDN}")
+                AllRead.MovePage(texteditorDetail, 1)
             ElseIf e.KeyCode = Keys.Right Then
                 Me.ToolStripButton4_Click(Nothing, Nothing)
             ElseIf e.KeyCode = Keys.Left Then

@@ -62,8 +62,8 @@ Public Class frmAllRead
 
         End If
 
-        ' SendKeys goes to the focused control, so RichTextBox0 must have focus before each Page
-        ' Down.
+        ' Each Page Down (AllRead.MovePage) moves RichTextBox0's caret by one page; the box takes
+        ' the focus first.
         Me.AllRead1.RichTextBox0.Focus()
         Dim iShow As Integer
         Dim iBegin As Integer = Me.AllRead1.RichTextBox0.SelectionStart
@@ -71,10 +71,10 @@ Public Class frmAllRead
         If iBegin = 0 Then
             iBegin = 1
         End If
-        ' DoEvents after SendKeys lets the keystroke be processed, so SelectionStart reflects the
+        ' After each Page Down, SelectionStart holds the
         ' scrolled position. Example: caret 0 gives iBegin 1; after Page Down the caret is 500, so
         ' Mid(text, 1, 499) fills page one.
-        SendKeys.Send("{PGDN}")
+        AllRead.MovePage(Me.AllRead1.RichTextBox0, 1)
         Application.DoEvents()
         iShow = Me.AllRead1.RichTextBox0.SelectionStart
         If iShow = 0 Then iShow = 1
@@ -84,7 +84,7 @@ Public Class frmAllRead
         ' Mid(text, 500, 500) fills page two. At the end of the text the caret does not move, the
         ' length is 0, and the page is empty.
         iBegin = iShow
-        SendKeys.Send("{PGDN}")
+        AllRead.MovePage(Me.AllRead1.RichTextBox0, 1)
         Application.DoEvents()
         iShow = Me.AllRead1.RichTextBox0.SelectionStart
         If iShow = 0 Then iShow = 1
@@ -104,14 +104,14 @@ Public Class frmAllRead
             If iBegin = 0 Then
                 iBegin = 1
             End If
-            SendKeys.Send("{PGDN}")
+            AllRead.MovePage(Me.AllRead1.RichTextBox0, 1)
             Application.DoEvents()
             iShow = Me.AllRead1.RichTextBox0.SelectionStart
             If iShow = 0 Then iShow = 1
             Me.AllRead1.RichTextBox1.Text = Mid(Me.AllRead1.RichTextBox0.Text, iBegin, iShow - iBegin)
 
             iBegin = iShow
-            SendKeys.Send("{PGDN}")
+            AllRead.MovePage(Me.AllRead1.RichTextBox0, 1)
             Application.DoEvents()
             iShow = Me.AllRead1.RichTextBox0.SelectionStart
             If iShow = 0 Then iShow = 1
@@ -323,7 +323,7 @@ Public Class frmAllRead
             mBooPage = True
             For i As Integer = 0 To mSavePage
                 AllRead1.RichTextBox0.Focus()
-                SendKeys.Send("{PGDN}")
+                AllRead.MovePage(Me.AllRead1.RichTextBox0, 1)
                 Application.DoEvents()
             Next
         End If
@@ -369,7 +369,7 @@ Public Class frmAllRead
     Public Sub ToolStripStatusLabel12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel12.Click
         For i As Integer = 0 To 3
             AllRead1.RichTextBox0.Focus()
-            SendKeys.Send("{PGUP}")
+            AllRead.MovePage(Me.AllRead1.RichTextBox0, -1)
             Application.DoEvents()
         Next
         NextPage()

@@ -484,14 +484,14 @@ Partial Public Class frmNovelConetnt
         End If
     End Sub
     ''' <summary>
-    ''' Space pages down through SendKeys, Right and Left move to the next or previous chapter, and
+    ''' Space pages down (AllRead.MovePage), Right and Left move to the next or previous chapter, and
     ''' Enter toggles the panel. e.Handled is never set, so the text box still processes each key
     ''' itself.
     ''' </summary>
     Private Sub texteditorDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles texteditorDetail.KeyDown
         Try
             If e.KeyCode = Keys.Space Then
-                SendKeys.Send("{PGDN}")
+                AllRead.MovePage(texteditorDetail, 1)
             ElseIf e.KeyCode = Keys.Right Then
                 ToolStripButton4_Click(Nothing, Nothing)
             ElseIf e.KeyCode = Keys.Left Then

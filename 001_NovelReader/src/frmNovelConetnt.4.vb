@@ -289,7 +289,7 @@ Partial Public Class frmNovelConetnt
     End Sub
 
     ''' <summary>
-    ''' Focus must be on the text box because SendKeys types into the focused control. DoEvents lets
+    ''' Focus stays on the text box while AllRead.MovePage pages it down. DoEvents lets
     ''' the Page Down be processed before the caret is compared. An unmoved caret means the end is
     ''' reached, and ToolStripButton4_Click is run.
     ''' </summary>
@@ -297,7 +297,7 @@ Partial Public Class frmNovelConetnt
         Try
             Me.texteditorDetail.Focus()
             Dim HL = Me.texteditorDetail.SelectionStart
-            System.Windows.Forms.SendKeys.Send("{PGDN}")
+            AllRead.MovePage(Me.texteditorDetail, 1)
             System.Windows.Forms.Application.DoEvents()
             If HL = Me.texteditorDetail.SelectionStart Then
                 ToolStripButton4_Click(Nothing, Nothing)
