@@ -1,5 +1,6 @@
 ''' <summary>
-''' Information strip of the search tab. Placeholder of the search-and-reading issue.
+''' Information strip at the top of the search tab (info colour, hidden by the designer); nothing
+''' shows it or sets its text, so it stays a plain strip.
 ''' </summary>
 Public Class Infobar
     Inherits UserControl
