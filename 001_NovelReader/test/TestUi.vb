@@ -28,6 +28,7 @@ Friend Module TestUi
     Sub NewDatabase(ByVal ParamArray sql() As String)
         SqliteConnection.ClearAllPools()
         File.Delete(DbFile)
+        File.Delete(DbFile & "-journal")
         Using con As New SqliteConnection("Data Source=" & DbFile)
             con.Open()
             For Each s As String In {File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NovelBook.sql"))}.Concat(sql)
