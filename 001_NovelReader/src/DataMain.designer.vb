@@ -79,7 +79,7 @@ Partial Class DataMain
         Me.ImageControl1 = New CSI_ImageControl.ImageControl
         Me.Splitter1 = New System.Windows.Forms.Splitter
         Me.ListView = New System.Windows.Forms.ListView
-        Me.texteditorDetail = New System.Windows.Forms.RichTextBox
+        Me.texteditorDetail = New NovelReader.ReaderBox
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.fd = New System.Windows.Forms.FontDialog
         Me.DataGridViewImageColumn1 = New System.Windows.Forms.DataGridViewImageColumn

@@ -109,7 +109,7 @@ Partial Class frmNovelConetnt
         Me.ToolStripButton10 = New System.Windows.Forms.ToolStripButton
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.pictureBox1 = New System.Windows.Forms.PictureBox
-        Me.texteditorDetail = New System.Windows.Forms.RichTextBox
+        Me.texteditorDetail = New NovelReader.ReaderBox
         Me.WebBrowser1 = New System.Windows.Forms.WebBrowser
         Me.DataGridViewImageColumn1 = New System.Windows.Forms.DataGridViewImageColumn
         Me.ToolStrip1.SuspendLayout()
