@@ -132,17 +132,20 @@ Public Class SearchReadingTests
         Run(Sub()
                 Dim frm As frmMain = StartMain()
                 Dim s As frmNovelSearch = HomeSearch(frm, Key)
-                Assert.True(WaitFor(Function() s.DVListSearch.RowCount = 3))
+                Assert.True(WaitFor(Function() s.DVListSearch.RowCount = 3), "no search rows")
                 Dim row As Integer = s.DVListSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(5).Value.ToString = "http://www.pashu.org/book/1").Index
+                Dim offered As Integer
                 Answer("frmChap", Sub(f)
                                       Dim c As frmChap = DirectCast(f, frmChap)
-                                      WaitFor(Function() c.DVList.SelectedRows.Count = 3, 5)
+                                      WaitFor(Function() False, 1) ' the picker selects every chapter once shown (全选)
+                                      offered = c.DVList.SelectedRows.Count
                                       c.DVList.Rows(1).Selected = False
                                       c.Button1.PerformClick()
                                   End Sub)
                 Raise(s, "DVList_CellContentClick", s.DVListSearch, New DataGridViewCellEventArgs(1, row))
                 Dim book As frmNovelConetnt = frm.MdiChildren.OfType(Of frmNovelConetnt).Single
-                Assert.True(WaitFor(Function() Query("SELECT * FROM TBOOK_CONTENT WHERE BC_CONTENT <> ''").Rows.Count = 2))
+                Assert.True(WaitFor(Function() Query("SELECT * FROM TBOOK_CONTENT WHERE BC_CONTENT <> ''").Rows.Count = 2), "chapters not stored")
+                Assert.Equal(3, offered)
                 Assert.Equal({"第一章 陨落", "第三章 客人"}, Query("SELECT BC_TITLE FROM TBOOK_CONTENT ORDER BY BC_SORT").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
 
                 book.DVList.CurrentCell = book.DVList.Rows(0).Cells(1)
@@ -150,12 +153,12 @@ Public Class SearchReadingTests
                 Assert.StartsWith("萧炎，斗之力，三段！", book.texteditorDetail.Text)
                 ' the next chapter is a picture one: the same chapter comes as text from the other site and is stored
                 book.ToolStripButton4.PerformClick()
-                Assert.True(WaitFor(Function() Query("SELECT BC_CONTENT FROM TBOOK_CONTENT WHERE BC_TITLE = '第三章 客人'").Rows(0)(0).ToString.StartsWith("萧府大门口")))
+                Assert.True(WaitFor(Function() Query("SELECT BC_CONTENT FROM TBOOK_CONTENT WHERE BC_TITLE = '第三章 客人'").Rows(0)(0).ToString.StartsWith("萧府大门口")), "picture chapter not replaced")
                 book.ToolStripButton5.PerformClick()
                 Assert.Equal(0, book.DVList.CurrentCell.RowIndex)
                 book.texteditorDetail.SelectionStart = 5
                 book.Close()
-                Assert.True(WaitFor(Function() Query("SELECT B_DOWITH FROM TBOOK").Rows(0)(0).ToString = "0|5"))
+                Assert.True(WaitFor(Function() Query("SELECT B_DOWITH FROM TBOOK").Rows(0)(0).ToString = "0|5"), "position not stored")
                 Assert.Equal("0|5", frm.MyCollect2.DVList.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(3).Value.ToString = book.BOOKID).Cells(6).Value)
                 frm.Close()
 
@@ -178,6 +181,7 @@ Public Class SearchReadingTests
 
     <Fact>
     Public Sub Export_WritesTheTxtAndPdfBooksWithEveryChapter()
+
         NewDatabase(Chapters())
         Dim txt As String = Path.Combine(Path.GetTempPath, "nr-book-" & Guid.NewGuid.ToString("N") & ".txt")
         Dim pdf As String = Path.ChangeExtension(txt, ".pdf")
