@@ -183,6 +183,7 @@ Public Class frmMoney
 
     Private Sub frmMoney_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         clsIme.SetIme(Me) '在切换窗体化自动切换输入法状态
+        ToolStripTextBox1.Control.MinimumSize = New Size(160, 0) ' Mono lays a ToolStripTextBox out 0 wide
         ' The first load uses the designer's drop-down Tag "tomonth" and the grouped view, with no
         ' search text.
         Call getMoneyList(sysParams, 0, "")
@@ -285,6 +286,10 @@ Public Class frmMoney
                         DVList.CurrentCell.Value = "未报销"
                     End If
                 End If
+                ' the rows kept on DVList.Tag, which 修改 hands to frmMoneyAdd, follow the database
+                For Each oRow As DataRow In CType(DVList.Tag, DataSet).Tables(0).Select("IC_ID='" & IC_ID & "' or ID_MAIN_ID='" & IC_ID & "'")
+                    oRow("IC_NAME") = DVList.CurrentCell.Value
+                Next
             ElseIf e.ColumnIndex = 6 Then
                 ToolStripTextBox1.Text = DVList.Rows(e.RowIndex).Cells(6).Value.ToString
                 TBQuery_Click(Nothing, Nothing)
