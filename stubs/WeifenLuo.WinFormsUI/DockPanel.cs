@@ -15,9 +15,9 @@ using System.Windows.Forms;
 namespace WeifenLuo.WinFormsUI
 {
     [Flags]
-    public enum DockAreas { Float = 1, DockLeft = 2, DockRight = 4, DockTop = 8, DockBottom = 16, Document = 32 }
+    public enum DockAreas { Float = 1, DockRight = 4, Document = 32 }
 
-    public enum DockState { Unknown, Float, Document, DockRight, Hidden }
+    public enum DockState { Unknown, Float, Document, DockRight }
 
     public interface IDockContent { }
 
