@@ -1,8 +1,8 @@
 /*
  * The delete queue's worker: deletes one queued file of a signed-in account on a background thread,
  * with the account's session cookies. The file's page address (self.aspx) gives its delete form
- * (delete.aspx); delete scrapes the form's __VIEWSTATE and canary, posts them back, reads the home
- * page again for the used space and ends with OnDeleteCompleted.
+ * (delete.aspx); delete posts it back through postForm, reads the home page again for the used
+ * space and ends with OnDeleteCompleted.
  */
 using System;
 using System.Web;
@@ -47,24 +47,7 @@ namespace SkyDriveManager
             try
             {
                 OnReportMessage(0, "开始删除");
-                string deleteUrl = mDeleteInstance.Url.Replace("/self.aspx/", "/delete.aspx/");
-                if (!GetHtml(deleteUrl, "GET"))
-                {
-                    OnDeleteCompleted(false);
-                    return;
-                }
-
-                string viewState = getString("name=\"__VIEWSTATE\".+?value=\"([^\"]+)\"");
-                string canary = getString("name=\"canary\".+?value=\"([^\"]+)\"");
-                if (string.IsNullOrEmpty(viewState) || string.IsNullOrEmpty(canary))
-                {
-                    OnReportMessage(1, "找不到 VIEWSTATE/canary 字段");
-                    OnDeleteCompleted(false);
-                    return;
-                }
-
-                postData = "__VIEWSTATE=" + HttpUtility.UrlEncode(viewState) + "&canary=" + HttpUtility.UrlEncode(canary) + "&DeleteItem=" + HttpUtility.UrlEncode("删除");
-                if (!GetHtml(deleteUrl, "POST"))
+                if (!postForm(mDeleteInstance.Url.Replace("/self.aspx/", "/delete.aspx/"), "DeleteItem=" + HttpUtility.UrlEncode("删除")))
                 {
                     OnDeleteCompleted(false);
                     return;

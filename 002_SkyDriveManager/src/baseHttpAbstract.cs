@@ -1904,15 +1904,21 @@ namespace SkyDriveManager
 		/// <summary>
 		/// 提交表单: GETs the form page, scrapes its __VIEWSTATE and canary and POSTs them back to
 		/// the same address with fields (already URL-encoded form text), following the redirect.
-		/// currentUrl then names the page the site went on to; false when a request fails.
+		/// currentUrl then names the page the site went on to; false when a request fails or the
+		/// form lacks either field.
 		/// </summary>
 		public bool postForm(string formUrl, string fields)
 		{
 			if (!GetHtml(formUrl, "GET"))
 				return false;
-			string VIEWSTATE = HttpUtility.UrlEncode(getString("name=\"__VIEWSTATE\" id=\"__VIEWSTATE\" value=\"([^\"]+)\""));
-			string canary = HttpUtility.UrlEncode(getString("name=\"canary\" value=\"([^\"]+)\""));
-			postData = "__VIEWSTATE=" + VIEWSTATE + "&canary=" + canary + "&" + fields;
+			string VIEWSTATE = getString("name=\"__VIEWSTATE\" id=\"__VIEWSTATE\" value=\"([^\"]+)\"");
+			string canary = getString("name=\"canary\" value=\"([^\"]+)\"");
+			if (VIEWSTATE == "" || canary == "")
+			{
+				OnReportMessage(1, "找不到 VIEWSTATE/canary 字段");
+				return false;
+			}
+			postData = "__VIEWSTATE=" + HttpUtility.UrlEncode(VIEWSTATE) + "&canary=" + HttpUtility.UrlEncode(canary) + "&" + fields;
 			return GetHtml(formUrl, "POST");
 		}
 		#endregion
