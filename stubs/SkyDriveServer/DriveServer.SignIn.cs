@@ -138,9 +138,8 @@ namespace SkyDriveServer
         /// </summary>
         protected string Session(Request r)
         {
-            string session, account, cidAccount;
-            if (r.Cookies.TryGetValue("SDAuth", out session) && sessions.TryGetValue(session, out account) &&
-                accountOfCid.TryGetValue(r.Host.Substring(4, r.Host.IndexOf('.') - 4), out cidAccount) && cidAccount == account)
+            string session, account;
+            if (r.Cookies.TryGetValue("SDAuth", out session) && sessions.TryGetValue(session, out account) && HostAccount(r) == account)
             {
                 return account;
             }
@@ -202,7 +201,7 @@ namespace SkyDriveServer
             string account = Session(r);
             if (account == null) return SignInAgain();
             if (r.Method == "POST") return Upload(r, account);
-            if (!Directory.Exists(LocalPath(r, account))) return NotFound();
+            if (!Directory.Exists(Local(account, PagePath(r.Path)))) return NotFound();
             return Response.Html(FormPage(r, r.Url.PathAndQuery, "<input type=\"hidden\" name=\"hiddenInput\" value=\"\" />" +
                 "<input type=\"file\" name=\"fileUpload1\" />"));
         }

@@ -31,21 +31,10 @@ namespace SkyDriveServer
             Route(FileStore, "/", FileDownload);
         }
 
-        /// <summary>
-        /// The local path that a page's path names below its first segment, e.g. /self.aspx/public/a.txt
-        /// or /&lt;cid&gt;/public/a.txt.
-        /// </summary>
-        private string LocalPath(Request r, string account)
-        {
-            string rest = r.Path.Substring(r.Path.IndexOf('/', 1) + 1);
-            return System.IO.Path.Combine(DriveFolder(account), rest.Replace('/', System.IO.Path.DirectorySeparatorChar));
-        }
-
         /// <summary>The escaped drive path of a local file, e.g. public/a%20b.txt.</summary>
         private string DrivePath(string account, string file)
         {
-            string relative = file.Substring(DriveFolder(account).Length + 1);
-            return string.Join("/", Array.ConvertAll(relative.Split(System.IO.Path.DirectorySeparatorChar), Uri.EscapeDataString));
+            return Escape(file.Substring(DriveFolder(account).Length + 1).Replace(System.IO.Path.DirectorySeparatorChar, '/'));
         }
 
         private static Response NotFound()
@@ -59,7 +48,7 @@ namespace SkyDriveServer
         {
             string account = Session(r);
             if (account == null) return SignInAgain();
-            string folder = LocalPath(r, account);
+            string folder = Local(account, PagePath(r.Path));
             if (!Directory.Exists(folder)) return NotFound();
             StringBuilder feed = new StringBuilder("<?xml version=\"1.0\" encoding=\"utf-8\"?>\r\n<rss version=\"2.0\"><channel>\r\n");
             foreach (string file in Directory.GetFiles(folder))
@@ -78,7 +67,7 @@ namespace SkyDriveServer
         /// </summary>
         private Response Upload(Request r, string account)
         {
-            string folder = LocalPath(r, account);
+            string folder = Local(account, PagePath(r.Path));
             Dictionary<string, string> fields = new Dictionary<string, string>();
             string fileName = null;
             byte[] content = null;
@@ -124,7 +113,7 @@ namespace SkyDriveServer
         private Response FilePage(Request r)
         {
             string account = HostAccount(r);
-            string file = account == null ? null : LocalPath(r, account);
+            string file = account == null ? null : Local(account, PagePath(r.Path));
             if (file == null || !File.Exists(file)) return NotFound();
             string name = System.IO.Path.GetFileName(file);
             return Response.Html(Page("<h1>" + WebUtility.HtmlEncode(name) + "</h1>\r\n<div>" + new FileInfo(file).Length + " bytes</div>\r\n" +
@@ -135,7 +124,7 @@ namespace SkyDriveServer
         {
             string account;
             if (!accountOfCid.TryGetValue(r.Path.Split('/')[1], out account)) return NotFound();
-            string file = LocalPath(r, account);
+            string file = Local(account, PagePath(r.Path));
             if (!File.Exists(file)) return NotFound();
             Response response = new Response { ContentType = "application/octet-stream", Body = File.ReadAllBytes(file) };
             response.Headers.Add("Content-Disposition: attachment; filename=\"" + Uri.EscapeDataString(System.IO.Path.GetFileName(file)) + "\"");
