@@ -209,9 +209,6 @@ namespace SkyDriveManager.Tests
             Get<ListView>(gui, "myListView1").Items[0].Selected = true;
             Get<ToolStripButton>(gui, "useSessionToolStripButton").PerformClick();
             WaitManage(gui);
-            // Under Mono the file list repaints itself without end once rows show (its DrawItem sets
-            // Checked, which invalidates the row), so DoEvents would never return: go on hidden.
-            gui.Hide();
             TreeView tree = Get<TreeView>(gui, "myTreeView1");
             foreach (TreeNode node in tree.Nodes)
                 if (node.Text == "docs") tree.SelectedNode = node;
