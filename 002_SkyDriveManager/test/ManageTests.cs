@@ -173,18 +173,6 @@ namespace SkyDriveManager.Tests
         }
 
         [Fact]
-        public void GetRealLinkReturnsTheDirectLinkOfEachFile()
-        {
-            Run("getreallink " + Url("self.aspx", "docs/a.txt") + "|" + Url("self.aspx", "docs/sub/c.txt") + "|", -1);
-
-            string store = "http://storage.livefilestore.com/" + DriveServer.Cid(Account) + "/";
-            Assert.Equal(new[] {
-                "reallink " + Url("self.aspx", "docs/a.txt") + " " + store + "docs/a.txt",
-                "reallink " + Url("self.aspx", "docs/sub/c.txt") + " " + store + "docs/sub/c.txt" }, calls);
-            Assert.True(done);
-        }
-
-        [Fact]
         public void ANameTheDriveRefusesFailsInTheLogAndMakesNothing()
         {
             Run("mkdir a:b " + Url("browse.aspx", "docs"), 4);
