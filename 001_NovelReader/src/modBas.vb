@@ -82,27 +82,16 @@ Public Module modBas
     End Sub
 
     ''' <summary>
-    ''' Compacts the program's database NovelBook.vbk in place. The two paths are those of a
-    ''' copy-compaction (source, destination); empty ones mean the program's own database.
+    ''' Compacts the program's database NovelBook.vbk in place through DBBase and tells its size before
+    ''' and after. The two paths would name the source and destination of a copy-compaction; the one
+    ''' caller passes none, meaning the program's own database.
     ''' </summary>
     Public Sub CompactAccessDB(ByVal srcFile As String, ByVal dstFile As String)
         Try
-            If srcFile = "" Then srcFile = AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk"
-            Dim mSize As Long = New IO.FileInfo(srcFile).Length
-            Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & srcFile)
-                conn.Open()
-                Using cmd As Mono.Data.Sqlite.SqliteCommand = conn.CreateCommand()
-                    If dstFile = "" Then
-                        cmd.CommandText = "VACUUM"
-                    Else
-                        cmd.CommandText = "VACUUM INTO @dst"
-                        cmd.Parameters.AddWithValue("@dst", dstFile)
-                    End If
-                    cmd.ExecuteNonQuery()
-                End Using
-            End Using
-            If dstFile = "" Then dstFile = srcFile
-            MsgBox("数据库压缩完成：" & Format(mSize / 1024, "0") & " KB → " & Format(New IO.FileInfo(dstFile).Length / 1024, "0") & " KB", MsgBoxStyle.Information, "系统提示")
+            Dim mFile As String = AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk"
+            Dim mSize As Long = New IO.FileInfo(mFile).Length
+            DBBase.AppDB.ExecuteSql(sysParams, "VACUUM")
+            MsgBox("数据库压缩完成：" & Format(mSize / 1024, "0") & " KB → " & Format(New IO.FileInfo(mFile).Length / 1024, "0") & " KB", MsgBoxStyle.Information, "系统提示")
         Catch ex As Exception
             ShowStandardError(ex, "CompactAccessDB")
             MsgBox("数据库压缩失败：" & ex.Message, MsgBoxStyle.Exclamation, "系统提示")
