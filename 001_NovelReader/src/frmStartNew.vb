@@ -21,14 +21,4 @@ Public Class frmStartNew
         Sohu1.startRunBGSearch()
         BaiduNews1.startRunBGSearch()
     End Sub
-
-    ''' <summary>
-    ''' A name picked from the ranking is searched like a name typed into the search box.
-    ''' </summary>
-    Private Sub DVList_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVList.CellContentClick
-        If e.RowIndex < 0 Then Exit Sub
-        DVList.Visible = False
-        BookSearch1.TextBoxKey.Text = DVList.Rows(e.RowIndex).Cells(1).Value.ToString
-        BookSearch1.Button1_Click(Nothing, Nothing)
-    End Sub
 End Class
