@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The bookmark list (MyCollect1, B_STATUS 1) and the recent list (MyCollect2, B_STATUS 0) of the main window:
 ''' their clicks and menu items change TBOOK, and the lists follow.
@@ -9,7 +7,7 @@ Public Class BookmarkListTests
     ''' <summary>A click on a cell, as the grid raises it to the list's CellClick handler.</summary>
     Private Shared Sub ClickCell(ByVal list As myCollect, ByVal row As Integer, ByVal col As Integer)
         list.DVList.CurrentCell = list.DVList.Rows(row).Cells(col)
-        GetType(myCollect).GetMethod("DVList_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {list.DVList, New DataGridViewCellEventArgs(col, row)})
+        Raise(list, "DVList_CellClick", list.DVList, New DataGridViewCellEventArgs(col, row))
     End Sub
 
     Private Shared Function Field(ByVal id As String, ByVal col As String) As String
@@ -40,7 +38,7 @@ Public Class BookmarkListTests
                 Dim frm As frmMain = StartMain()
                 Dim list As myCollect = frm.MyCollect1
                 For i As Integer = 1 To 2
-                    GetType(myCollect).GetMethod("DVList_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {list.DVList, New DataGridViewCellEventArgs(1, 0)})
+                    Raise(list, "DVList_CellContentClick", list.DVList, New DataGridViewCellEventArgs(1, 0))
                 Next
                 Dim book As frmNovelConetnt = frm.MdiChildren.OfType(Of frmNovelConetnt).Single
                 Assert.Equal("http://www.pashu.org/book/7/", book.Tag.ToString)

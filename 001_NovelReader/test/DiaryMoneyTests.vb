@@ -1,15 +1,8 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The diary tab (frmDiary: Diary, frmWLContent, TWORK_LOG) and the money book (frmMoney, frmMoneyAdd,
 ''' frmMoneyTye, TIC_CRM), opened from the main window's tool bar.
 ''' </summary>
 Public Class DiaryMoneyTests
-
-    ''' <summary>Calls a handler the designer wires to a control event, as the event would.</summary>
-    Private Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal ParamArray args() As Object)
-        target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
-    End Sub
 
     ''' <summary>Enters a value into a detail cell of frmMoneyAdd through the editor its click lays over the cell.</summary>
     Private Shared Sub EditCell(ByVal add As frmMoneyAdd, ByVal row As Integer, ByVal col As Integer, ByVal value As String)

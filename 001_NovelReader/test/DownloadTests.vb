@@ -1,16 +1,8 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' 小说下载 (frmMain.PropertiesWindow): the file search of a search tab's 搜索电子书 (BookGetDown1), the rows it queues
 ''' into TDOWNLOAD, their downloads through the web-site stand-in into Download\, and the list's own actions.
 ''' </summary>
 Public Class DownloadTests
-
-    Private Shared Sub Page(ByVal relPath As String, ByVal html As String)
-        Dim file As String = Path.Combine(Pages, relPath)
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        IO.File.WriteAllText(file, html, Text.Encoding.Default)
-    End Sub
 
     ''' <summary>A file in the program's Download folder, gone before the test.</summary>
     Private Shared Function Saved(ByVal name As String) As String
@@ -36,7 +28,7 @@ Public Class DownloadTests
     ''' <summary>A double-click on a row of a list's grid, as the grid raises it to the list's handler.</summary>
     Private Shared Sub DoubleClick(ByVal list As Control, ByVal grid As DataGridView, ByVal row As Integer)
         grid.CurrentCell = grid.Rows(row).Cells(1)
-        list.GetType.GetMethod("DVList_DoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {grid, EventArgs.Empty})
+        Raise(list, "DVList_DoubleClick", grid, EventArgs.Empty)
     End Sub
 
     Private Shared Function OpenManager(ByVal frm As frmMain, ByVal rows As Integer) As Download
@@ -51,12 +43,11 @@ Public Class DownloadTests
         NewDatabase()
         UseSiteStandIn()
         Dim row As String = "<tr><td><a href=""http://d.sogou.example/file?id={0}"" target=""_blank"">{1}</a></td><td>1K</td><td>txt</td><td>2009-01-01</td><td><a href=""#"">3条</a></td></tr>"
-        Page("www.sogou.com/file%3Fquery=fanren", "<table>" & String.Format(row, 1, "下载一") & String.Format(row, 2, "下载二") & "</table>")
-        Page("d.sogou.example/file%3Fid=1", "var furlArr=[""http://files.example/1.txt""];")
-        Page("d.sogou.example/file%3Fid=2", "var furlArr=[""http://files.example/none.txt""];")
+        Lay("http://www.sogou.com/file?query=fanren", "<table>" & String.Format(row, 1, "下载一") & String.Format(row, 2, "下载二") & "</table>")
+        Lay("http://d.sogou.example/file?id=1", "var furlArr=[""http://files.example/1.txt""];")
+        Lay("http://d.sogou.example/file?id=2", "var furlArr=[""http://files.example/none.txt""];")
         Dim content As Byte() = Enumerable.Range(0, 70000).Select(Function(i) CByte(i * 7 Mod 256)).ToArray
-        Page("files.example/1.txt", "")
-        IO.File.WriteAllBytes(Path.Combine(Pages, "files.example", "1.txt"), content)
+        IO.File.WriteAllBytes(Lay("http://files.example/1.txt", ""), content)
         Dim file1 As String = Saved("下载一.txt")
         Run(Sub()
                 Dim frm As frmMain = StartMain()
@@ -124,7 +115,7 @@ Public Class DownloadTests
     <Fact>
     Public Sub FailedRowAboveFinishedOnes_QueuedAgain_Downloads()
         UseSiteStandIn()
-        Page("files.example/again.txt", "又一次")
+        Lay("http://files.example/again.txt", "又一次")
         Dim file1 As String = Saved("坏的.txt")
         Dim file2 As String = Saved("好的.txt")
         IO.File.WriteAllText(file2, "好")

@@ -5,21 +5,10 @@
 ''' </summary>
 Public Class HomeListsTests
 
-    ''' <summary>
-    ''' Lays out the stand-in's page for url, in the encoding the program reads pages in; the name is that of
-    ''' the address as Mono sends it (%2D, %3A... unescaped), with the query's : written %3A.
-    ''' </summary>
-    Private Shared Sub Page(ByVal url As String, ByVal body As String)
-        Dim u As New Uri(url)
-        Dim file As String = Path.Combine(Pages, u.Host, u.AbsolutePath.Substring(1) & u.Query.Replace("?", "%3F").Replace(":", "%3A"))
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        IO.File.WriteAllText(file, body, Text.Encoding.Default)
-    End Sub
-
     ''' <summary>Clicks the content of a grid cell as the user does: the cell becomes current, then CellContentClick.</summary>
     Private Shared Sub Click(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As Integer)
         If grid.Rows(row).Visible Then grid.CurrentCell = grid.Rows(row).Cells(col)
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(col, row)})
+        Raise(grid, "OnCellContentClick", New DataGridViewCellEventArgs(col, row))
     End Sub
 
     Private Shared Function Texts(ByVal grid As DataGridView, ByVal col As Integer) As String()
@@ -53,8 +42,8 @@ Public Class HomeListsTests
 
     <Fact>
     Public Sub Tieba_FillsFourTitlesARowFromItsPagesAndSearchesAClickedTitle()
-        Page(Tieba & "0", TiebaPage("贴吧甲"))
-        Page(Tieba & "10", TiebaPage("贴吧乙"))
+        Lay(Tieba & "0", TiebaPage("贴吧甲"))
+        Lay(Tieba & "10", TiebaPage("贴吧乙"))
         OnHome(Sub(frm, home)
                    Dim grid As DataGridView = home.BaiduBook1.DVList
                    Assert.True(WaitFor(Function() grid.RowCount = 4), "tieba rows")
@@ -75,8 +64,8 @@ Public Class HomeListsTests
     <Fact>
     Public Sub QiDian_GroupsEachListUnderAFoldingHeaderAndSearchesAClickedTitle()
         Dim first As String = "http://www.qidian.com/Book/BookStore.aspx?ChannelId=-1&SubCategoryId=-1&PageIndex=1&OrderId=1&P=All"
-        Page(first, QiDianPage("起点甲", 3))
-        Page("http://all.qidian.com/book/bookStore.aspx?ChannelId=21&SubCategoryId=-1&Tag=all&Size=-1&Action=-1&OrderId=6&P=all&PageIndex=1&update=-1", QiDianPage("玄幻书", 2))
+        Lay(first, QiDianPage("起点甲", 3))
+        Lay("http://all.qidian.com/book/bookStore.aspx?ChannelId=21&SubCategoryId=-1&Tag=all&Size=-1&Action=-1&OrderId=6&P=all&PageIndex=1&update=-1", QiDianPage("玄幻书", 2))
         OnHome(Sub(frm, home)
                    Dim grid As DataGridView = home.QiDianNew1.DVListTree
                    Assert.True(WaitFor(Function() grid.RowCount = 7), "qidian rows")
@@ -94,7 +83,7 @@ Public Class HomeListsTests
                    Click(grid, 0, 1)
                    Click(grid, 2, 1)
                    AssertSearched(frm, home, "起点甲2")
-                   Page(first, QiDianPage("起点新", 1))
+                   Lay(first, QiDianPage("起点新", 1))
                    home.QiDianNew1.UpdateToolStripMenuItem.PerformClick()
                    Assert.True(WaitFor(Function() grid.RowCount = 5 AndAlso grid.Rows(1).Cells(1).Value.ToString = "1  起点新1"), "qidian after refresh")
                End Sub)
@@ -107,8 +96,8 @@ Public Class HomeListsTests
     <Fact>
     Public Sub Sina_PutsEachListUnderItsHeaderFourARowAndSearchesAClickedTitle()
         Dim first As String = "http://vip.book.sina.com.cn/book_lib.php?pub=1&s=list&order=rc&dpc=1"
-        Page(first, SinaPage("新浪一", "新浪二", "系列：新浪三（上）", "新浪四", "新浪五"))
-        Page("http://vip.book.sina.com.cn/book_lib.php?pub=1&lib=005002&s=list&order=rc&dpc=1", SinaPage("励志一", "励志二"))
+        Lay(first, SinaPage("新浪一", "新浪二", "系列：新浪三（上）", "新浪四", "新浪五"))
+        Lay("http://vip.book.sina.com.cn/book_lib.php?pub=1&lib=005002&s=list&order=rc&dpc=1", SinaPage("励志一", "励志二"))
         OnHome(Sub(frm, home)
                    Dim grid As DataGridView = home.Sina1.DVList
                    Assert.True(WaitFor(Function() grid.RowCount = 5), "sina rows")
@@ -118,7 +107,7 @@ Public Class HomeListsTests
                    Assert.Equal(1, frm.MdiChildren.Length)
                    Click(grid, 1, 2)
                    AssertSearched(frm, home, "新浪三")
-                   Page(first, SinaPage("新浪新"))
+                   Lay(first, SinaPage("新浪新"))
                    home.Sina1.UpdateToolStripMenuItem.PerformClick()
                    Assert.True(WaitFor(Function() grid.RowCount = 4 AndAlso grid.Rows(1).Cells(0).Value.ToString = "1  新浪新"), "sina after refresh")
                End Sub)
@@ -132,8 +121,8 @@ Public Class HomeListsTests
     <Fact>
     Public Sub Sohu_GroupsEachListFromItsFirstUnderAFoldingHeaderAndSearchesAClickedTitle()
         Dim first As String = "http://lz.book.sohu.com/lz_top.php?ptp=0&stp=0&page=1&pagesize=80&px=0&ctp="
-        Page(first & "1", SohuPage("搜狐一", "搜狐二：外传"))
-        Page(first & "7", SohuPage("更新一"))
+        Lay(first & "1", SohuPage("搜狐一", "搜狐二：外传"))
+        Lay(first & "7", SohuPage("更新一"))
         OnHome(Sub(frm, home)
                    Dim grid As DataGridView = home.Sohu1.DVList
                    Assert.True(WaitFor(Function() grid.RowCount = 5), "sohu rows")
@@ -146,7 +135,7 @@ Public Class HomeListsTests
                    AssertSearched(frm, home, "搜狐二")
                    Click(grid, 0, 1)
                    Assert.False(grid.Rows(1).Visible OrElse grid.Rows(2).Visible)
-                   Page(first & "1", SohuPage("搜狐新"))
+                   Lay(first & "1", SohuPage("搜狐新"))
                    home.Sohu1.UpdateToolStripMenuItem.PerformClick()
                    Assert.True(WaitFor(Function() grid.RowCount = 4 AndAlso grid.Rows(1).Cells(1).Value.ToString = "1  搜狐新"), "sohu after refresh")
                End Sub)
@@ -160,8 +149,8 @@ Public Class HomeListsTests
     Public Sub TianYa_FollowsTheNextPageLinkAndOpensAClickedThreadInItsTab()
         Dim first As String = "http://www.tianya.cn/new/publicforum/articleslist.asp?pageNO=1&strItem=culture&Part=0&NextArticle=2009%2D7%2D7+19%3A35%3A47&strSubItem=&strSubItem2="
         Dim second As String = "http://www.tianya.cn/new/publicforum/articleslist.asp?pageNO=2&strItem=culture"
-        Page(first, TianYaRow(101, "帖子一") & TianYaRow(102, "帖子二") & "<a href=" & first & ">上一页</a> <a href=" & second & ">下一页</a>" & vbLf)
-        Page(second, TianYaRow(103, "帖子三"))
+        Lay(first, TianYaRow(101, "帖子一") & TianYaRow(102, "帖子二") & "<a href=" & first & ">上一页</a> <a href=" & second & ">下一页</a>" & vbLf)
+        Lay(second, TianYaRow(103, "帖子三"))
         OnHome(Sub(frm, home)
                    Dim list As New TianYaChap With {.Dock = DockStyle.Fill, .mSearchUrl = first}
                    Using host As New Form

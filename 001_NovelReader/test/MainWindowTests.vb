@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' frmMain started as the program starts it, on a database made from the schema, under Xvfb: the home
 ''' tab, the bookmark and recent lists, the quip, the tool bar, the menus and the bookmark-list actions.
@@ -9,11 +7,6 @@ Public Class MainWindowTests
     Private Shared Function Tabs(ByVal frm As frmMain, ByVal tag As String) As Form()
         Return frm.MdiChildren.Where(Function(f) f.Tag IsNot Nothing AndAlso f.Tag.ToString = tag).ToArray
     End Function
-
-    ''' <summary>Calls a handler the designer wires to a control event, as the event would.</summary>
-    Private Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal ParamArray args() As Object)
-        target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
-    End Sub
 
     <Fact>
     Public Sub Start_ShowsHomeTabCaptionAndBothListsFromTBOOK()

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Music: the search tab (frmMusicList with MusicList and its 音乐推荐 panel BaiduMusic), frmMusicGet, and 我的音乐
 ''' (frmMusic: MusicPlay over MusciDownload) on TMUSIC, with the sites' pages served by the web-site stand-in.
@@ -9,18 +7,9 @@ Public Class MusicTests
     Private Const SearchUrl As String = "http://mp3.sogou.com/coo/sogoumbox/2008/0124.so?sl=0&filterId=sogouMboxFilter&sorterId=sogouMboxMetaSorter&page=1&query="
     Private Shared ReadOnly MusicFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Download", "Music")
 
-    ''' <summary>Lays out the stand-in's page for a URL.</summary>
-    Private Shared Sub Page(ByVal url As String, ByVal body As String)
-        Dim f As String = Path.Combine(Pages, url.Substring("http://".Length).Replace("?", "%3F"))
-        Directory.CreateDirectory(Path.GetDirectoryName(f))
-        File.WriteAllText(f, body)
-    End Sub
-
-    ''' <summary>The search XML for a keyword (Mono sends its GB2312 escapes in either case, so both are laid out).</summary>
+    ''' <summary>The search XML for a keyword.</summary>
     Private Shared Sub SearchPage(ByVal keyword As String, ByVal ParamArray items() As String)
-        For Each q As String In {getURLEncode(keyword).ToLower, getURLEncode(keyword).ToUpper}
-            Page(SearchUrl & q, "<?xml version=""1.0"" encoding=""GBK""?><result>" & String.Concat(items) & "</result>")
-        Next
+        Lay(SearchUrl & getURLEncode(keyword), "<?xml version=""1.0"" encoding=""GBK""?><result>" & String.Concat(items) & "</result>")
     End Sub
 
     Private Shared Function Item(ByVal title As String, ByVal artist As String, ByVal album As String, ByVal n As Integer) As String
@@ -30,15 +19,15 @@ Public Class MusicTests
 
     ''' <summary>The download-link and lyric pages of result n, and its file.</summary>
     Private Shared Sub TrackPages(ByVal n As Integer, ByVal lyric As String, ByVal size As Integer)
-        Page("http://mp3.sogou.com/down/" & n & ".xml", "<result><downloadList><urls>http://music.example/" & n & ".mp3</urls><urlsource>http://music.example/</urlsource></downloadList></result>")
-        Page("http://mp3.sogou.com/lrc/" & n & ".xml", "<result><item><geci>" & lyric & "</geci></item></result>")
-        Page("http://music.example/" & n & ".mp3", New String("x"c, size))
+        Lay("http://mp3.sogou.com/down/" & n & ".xml", "<result><downloadList><urls>http://music.example/" & n & ".mp3</urls><urlsource>http://music.example/</urlsource></downloadList></result>")
+        Lay("http://mp3.sogou.com/lrc/" & n & ".xml", "<result><item><geci>" & lyric & "</geci></item></result>")
+        Lay("http://music.example/" & n & ".mp3", New String("x"c, size))
     End Sub
 
     ''' <summary>A click on a cell, as the grid raises it to the handler the designer wires.</summary>
     Private Shared Sub ClickCell(ByVal target As Control, ByVal handler As String, ByVal grid As DataGridView, ByVal row As Integer, ByVal col As Integer, Optional ByVal e As EventArgs = Nothing)
         grid.CurrentCell = grid.Rows(row).Cells(col)
-        target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {grid, If(e, New DataGridViewCellEventArgs(col, row))})
+        Raise(target, handler, grid, If(e, New DataGridViewCellEventArgs(col, row)))
     End Sub
 
     ''' <summary>音乐搜索 on the tool bar: the search tab.</summary>
@@ -63,7 +52,7 @@ Public Class MusicTests
         SearchPage("王菲", Item("传奇", "王菲", "传奇", 1), Item("红豆", "王菲", "唱游", 2))
         SearchPage("唱游", Item("红豆", "王菲", "唱游", 2))
         SearchPage("后来", Item("后来", "刘若英", "我等你", 3))
-        Page("http://list.mp3.baidu.com/top/top500.html", "<tr><td><a href=""/m?1"" target=""_blank"">后来</a></td><td><a href=""/m?2"" target=_blank>刘若英</a></td></tr>")
+        Lay("http://list.mp3.baidu.com/top/top500.html", "<tr><td><a href=""/m?1"" target=""_blank"">后来</a></td><td><a href=""/m?2"" target=_blank>刘若英</a></td></tr>")
         Run(Sub()
                 Dim frm As frmMain = StartMain()
                 Dim tab As frmMusicList = OpenSearch(frm)

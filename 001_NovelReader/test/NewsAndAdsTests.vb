@@ -1,22 +1,8 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The news tab (headlines and the picture slideshow) and the ads, with the main window started as the program
 ''' starts it and the web-site stand-in answering from pages the tests lay out.
 ''' </summary>
 Public Class NewsAndAdsTests
-
-    Private Shared Function Page(ByVal url As String) As String
-        Dim u As New Uri(url)
-        Dim name As String = u.Host & u.AbsolutePath
-        If u.Query <> "" Then name &= "%3F" & u.Query.Substring(1).Replace("*", "%2A")
-        Return Path.Combine(Pages, name)
-    End Function
-
-    Private Shared Sub Lay(ByVal url As String, ByVal content As String)
-        Directory.CreateDirectory(Path.GetDirectoryName(Page(url)))
-        File.WriteAllText(Page(url), content)
-    End Sub
 
     Private Const NewsUrl As String = "http://news.baidu.com/n?cmd=4&class=civilnews&pn=1"
 
@@ -54,7 +40,7 @@ Public Class NewsAndAdsTests
             Assert.True(WaitFor(Function() list.RowCount = 3))
             Assert.Equal({"•标题一", "•标题二", "•标题三"}, list.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString.Trim))
             Assert.Equal("百度时事新闻 ( 3 )", list.Columns(0).HeaderText)
-            GetType(BaiduNews).GetMethod("DVList_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list.Parent, {list, New DataGridViewCellEventArgs(0, 1)})
+            Raise(list.Parent, "DVList_CellContentClick", list, New DataGridViewCellEventArgs(0, 1))
             Dim web As frmWeb = frm.MdiChildren.OfType(Of frmWeb).Single
             Assert.Equal("http://news.example.cn/标题二.html ", web.Tag)
             Assert.Equal("•标题二", web.TabText.Trim)
@@ -122,9 +108,8 @@ Public Class NewsAndAdsTests
         Lay(String.Format(ads, "TEXT", 1), "<presult><ads><ad><content>文字一</content><linkurl>http://a/1</linkurl><title>t1</title></ad><ad><content>文字二</content><linkurl>http://a/2</linkurl><title>t2</title></ad></ads></presult>")
         Lay(String.Format(ads, "PICTURE", 2), "<presult><ads><ad><content>http://a/p.png</content><linkurl>http://a/p</linkurl><title>图</title></ad></ads></presult>")
         Lay(String.Format(ads, "FLASH", 3), "<presult><ads><ad><content>http://a/f.flv</content><linkurl>http://a/f</linkurl><title>弹出</title></ad></ads></presult>")
-        Lay("http://a/p.png", "")
         Using png As New Drawing.Bitmap(4, 3)
-            png.Save(Page("http://a/p.png"), Drawing.Imaging.ImageFormat.Png)
+            png.Save(Lay("http://a/p.png", ""), Drawing.Imaging.ImageFormat.Png)
         End Using
         OnMainWindow({"sdkexa.pcstars.com.cn", "a"}, Sub(frm As frmMain)
             Dim search As BookSearch = frm.MdiChildren.OfType(Of frmStartNew).Single.BookSearch1

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Novel search, the book tab and its reading modes, 打开文件, and the TianYa thread tab, driven through the
 ''' started program with the sites' pages served by the web-site stand-in.
@@ -10,16 +8,6 @@ Public Class SearchReadingTests
     Private Shared ReadOnly Chap1 As String = String.Concat(Enumerable.Repeat("萧炎，斗之力，三段！<br>望着测验魔石碑上面闪亮的五个大字，少年面无表情。<br>", 3))
     Private Shared ReadOnly Chap3 As String = "萧府大门口，一行人正缓缓而来。<br>为首的是一位老者。"
 
-    ''' <summary>The stand-in's page for url; the escapes in its query are laid out in both cases (Mono sends either).</summary>
-    Private Shared Sub Site(ByVal url As String, ByVal body As String)
-        For Each up As Boolean In {False, True}
-            Dim name As String = Text.RegularExpressions.Regex.Replace(url.Substring("http://".Length), "%[0-9a-fA-F]{2}", Function(m) If(up, m.Value.ToUpper, m.Value.ToLower)).Replace("?", "%3F")
-            Dim f As String = Path.Combine(Pages, name)
-            Directory.CreateDirectory(Path.GetDirectoryName(f))
-            File.WriteAllText(f, body)
-        Next
-    End Sub
-
     ''' <summary>
     ''' pashu lists two books for the keyword, the first with three chapters (the third a picture), bookge the
     ''' same first book with the third chapter as text; soso and douban two results each.
@@ -27,22 +15,18 @@ Public Class SearchReadingTests
     Private Shared Sub SearchPages()
         Dim k As String = getURLEncode(Key)
         Dim cell As String = "<td class=""tei""><a href=""/Book/Info/{0}.html"" >{1}</a>  [ <a href=""/A/{0}.html"" >作者{0}</a> |<a href=""/S/1.html"" > 网络原创 玄幻 </a>|<a href=""/Book/{0}/Index.html"" >第三章</a>| 2009-1-1] 简介</td>"
-        Site("http://www.pashu.org/Book/Search.aspx?SearchKey=" & k & "&SearchClass=1", "<table><tr>" & String.Format(cell, 1, "斗破苍穹") & String.Format(cell, 2, "斗破乾坤") & "</tr></table>")
-        Site("http://www.pashu.org/book/1/index.html", "<ul><li><a href=""1.html"" title=""时间:2009-01-01"">第一章 陨落</a></li><li><a href=""2.html"" title=""时间:2009-01-02"">第二章 斗气</a></li><li><a href=""3.html"" title=""时间:2009-01-03"">第三章 客人</a></li></ul>")
-        Site("http://www.pashu.org/book/1/1.html", "<div id=""BookText"">" & Chap1 & "</div>")
-        Site("http://www.pashu.org/book/1/2.html", "<div id=""BookText"">月如银盘，漫天繁星。</div>")
-        Site("http://www.pashu.org/book/1/3.html", "<div id=""BookText""></div><div align=""center""><img src=""/pic/3.gif"" border=""0""></div>")
-        Site("http://www.bookge.com/Book/ShowBookList.aspx?searchtext=" & k & "&searchclass=1", "书籍列表<table><tr>" & vbLf & "    <td height=""22""><a href=""/S/1.htm"">[玄幻]</a></td><td><a href=""/Book/7/Info.htm"">斗破苍穹</a></td><td><a href=""/Book/7/3.htm"">第三章 客人</a></td><td><a href=""/A/1.htm"">作者1</a></td><td>2009-1-1</td><td>简介</td></tr></table>")
-        Site("http://www.bookge.com/book/7/List.htm", "<div align=""left""><a href=""3.htm"" title=""更新时间:2009-1-1 更新字数:30"">第三章 客人</a></div>")
-        Site("http://www.bookge.com/book/7/3.htm", "<div id=""BookText"">" & Chap3 & "</div>")
+        Lay("http://www.pashu.org/Book/Search.aspx?SearchKey=" & k & "&SearchClass=1", "<table><tr>" & String.Format(cell, 1, "斗破苍穹") & String.Format(cell, 2, "斗破乾坤") & "</tr></table>")
+        Lay("http://www.pashu.org/book/1/index.html", "<ul><li><a href=""1.html"" title=""时间:2009-01-01"">第一章 陨落</a></li><li><a href=""2.html"" title=""时间:2009-01-02"">第二章 斗气</a></li><li><a href=""3.html"" title=""时间:2009-01-03"">第三章 客人</a></li></ul>")
+        Lay("http://www.pashu.org/book/1/1.html", "<div id=""BookText"">" & Chap1 & "</div>")
+        Lay("http://www.pashu.org/book/1/2.html", "<div id=""BookText"">月如银盘，漫天繁星。</div>")
+        Lay("http://www.pashu.org/book/1/3.html", "<div id=""BookText""></div><div align=""center""><img src=""/pic/3.gif"" border=""0""></div>")
+        Lay("http://www.bookge.com/Book/ShowBookList.aspx?searchtext=" & k & "&searchclass=1", "书籍列表<table><tr>" & vbLf & "    <td height=""22""><a href=""/S/1.htm"">[玄幻]</a></td><td><a href=""/Book/7/Info.htm"">斗破苍穹</a></td><td><a href=""/Book/7/3.htm"">第三章 客人</a></td><td><a href=""/A/1.htm"">作者1</a></td><td>2009-1-1</td><td>简介</td></tr></table>")
+        Lay("http://www.bookge.com/book/7/List.htm", "<div align=""left""><a href=""3.htm"" title=""更新时间:2009-1-1 更新字数:30"">第三章 客人</a></div>")
+        Lay("http://www.bookge.com/book/7/3.htm", "<div id=""BookText"">" & Chap3 & "</div>")
         Dim tr As String = "<tr class=""r""><td><div>{0}</div><div>3.2M</div><div>2009-05-01</div><div>x</div><a href=""qqdl://{0}"" onclick=""javascript:x"">下载</a></td>" & vbTab & vbTab & "</tr>"
-        Site("http://minix.soso.com/cgi-bin/rssearch?q=" & k & "+txt&sort=&PX=&ContentClass=0&PG=", String.Format(tr, "头") & String.Format(tr, "斗破苍穹.txt") & String.Format(tr, "斗破全集.txt"))
+        Lay("http://minix.soso.com/cgi-bin/rssearch?q=" & k & "+txt&sort=&PX=&ContentClass=0&PG=", String.Format(tr, "头") & String.Format(tr, "斗破苍穹.txt") & String.Format(tr, "斗破全集.txt"))
         Dim td As String = "<td valign=""top""><a href=""http://www.douban.com/subject/{0}/"" onclick=""x"">{1}</a><span>(副题)</span><p>p2</p><p>作者</p><p>p4</p><p>8.1</p><p>评价</p></td>"
-        Site("http://www.douban.com/subject_search?search_text=" & Uri.EscapeDataString(Key), "<table><tr>" & String.Format(td, 1, "斗破苍穹") & String.Format(td, 2, "斗破外传") & "</tr></table>")
-    End Sub
-
-    Private Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal ParamArray args() As Object)
-        target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
+        Lay("http://www.douban.com/subject_search?search_text=" & Uri.EscapeDataString(Key), "<table><tr>" & String.Format(td, 1, "斗破苍穹") & String.Format(td, 2, "斗破外传") & "</tr></table>")
     End Sub
 
     ''' <summary>Searches the keyword from the home tab's search box and gives the search tab it opened.</summary>
@@ -113,7 +97,7 @@ Public Class SearchReadingTests
                                    "http://www.86zw.com/Book/Search.aspx?SearchKey=" & k & "&SearchClass=1", "http://minix.soso.com/cgi-bin/rssearch?q=" & k & "+txt&sort=&PX=&ContentClass=0&PG=",
                                    "http://www.douban.com/subject_search?search_text=" & Uri.EscapeDataString("无果")}
 
-            Site(url, "<html><body>没有找到相关的书</body></html>")
+            Lay(url, "<html><body>没有找到相关的书</body></html>")
         Next
         Run(Sub()
                 Dim frm As frmMain = StartMain()
@@ -312,8 +296,8 @@ Public Class SearchReadingTests
         Dim pageOf = Function(n As Integer, more As String) "<html><head><title>测试帖</title><script>var chrAuthorName = ""楼主甲"";</script></head><body>" &
                                                                String.Format(post, "楼主甲", n, "楼主第" & n & "页") & String.Format(post, "网友乙", n, "回复第" & n & "页") &
                                                                "<table><tr><td>分页链接：" & more & " 站内搜索</td></tr></TABLE></body></html>"
-        Site("http://www.tianya.cn/publicforum/content/culture/1/100.shtml", pageOf(1, "<a href=""http://www.tianya.cn/publicforum/content/culture/1/101.shtml"">下一页</a>"))
-        Site("http://www.tianya.cn/publicforum/content/culture/1/101.shtml", pageOf(2, ""))
+        Lay("http://www.tianya.cn/publicforum/content/culture/1/100.shtml", pageOf(1, "<a href=""http://www.tianya.cn/publicforum/content/culture/1/101.shtml"">下一页</a>"))
+        Lay("http://www.tianya.cn/publicforum/content/culture/1/101.shtml", pageOf(2, ""))
         Run(Sub()
                 Dim frm As frmMain = StartMain()
                 Dim tab As New frmTianYaContent With {.URL = "http://www.tianya.cn/publicforum/content/culture/1/100.shtml", .TabText = "测试帖"}

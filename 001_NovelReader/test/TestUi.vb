@@ -116,6 +116,29 @@ Friend Module TestUi
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy("127.0.0.1", mSites.Port)
     End Sub
 
+    ''' <summary>
+    ''' Lays out the stand-in's page for url and gives its file: &lt;host&gt;/&lt;path&gt;, then a query as Mono sends it
+    ''' (%2D, %3A... unescaped) after %3F, with / \ : * ? " &lt; &gt; | written %XX. The query's own escapes are laid
+    ''' out in both cases (Mono sends either).
+    ''' </summary>
+    Function Lay(ByVal url As String, ByVal body As String) As String
+        Dim u As New Uri(url)
+        Dim file As String = Nothing
+        For Each up As Boolean In {False, True}
+            Dim name As String = u.AbsolutePath.Substring(1)
+            If u.Query <> "" Then name &= "%3F" & Text.RegularExpressions.Regex.Replace(Text.RegularExpressions.Regex.Replace(u.Query.Substring(1), "%[0-9a-fA-F]{2}", Function(m) If(up, m.Value.ToUpper, m.Value.ToLower)), "[/\\:*?""<>|]", Function(m) "%" & AscW(m.Value).ToString("X2"))
+            file = Path.Combine(Pages, u.Host, name)
+            Directory.CreateDirectory(Path.GetDirectoryName(file))
+            IO.File.WriteAllText(file, body)
+        Next
+        Return file
+    End Function
+
+    ''' <summary>Calls a handler the designer wires to a control event, as the event would.</summary>
+    Sub Raise(ByVal target As Object, ByVal handler As String, ByVal ParamArray args() As Object)
+        target.GetType.GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, args)
+    End Sub
+
     ''' <summary>The main window, started as the program starts it, with its lists loaded.</summary>
     Function StartMain() As frmMain
         UseSiteStandIn()
