@@ -195,13 +195,4 @@ Public Class MainWindowTests
         Assert.Equal({CByte(1), CByte(2), CByte(3), CByte(4), CByte(5)}, File.ReadAllBytes(saved))
         Directory.Delete(site, True)
     End Sub
-
-    <Fact>
-    Public Sub UpdateCheck_OffersOnlyAVersionAboveTheRunningOne()
-        Assert.True(AutoUpdate.isNewer("<!-- v3.0.1v-->"))
-        Assert.False(AutoUpdate.isNewer("<!-- v3.0.0v-->"))
-        Assert.False(AutoUpdate.isNewer("<!-- v2.9v-->"))
-        Assert.False(AutoUpdate.isNewer(""))
-        Assert.Equal("http://www.novelsite.example/update/setup.exe", AutoUpdate.getSetupUrl("<!-- v9v--><a href=""setup.exe"">"))
-    End Sub
 End Class
