@@ -52,8 +52,8 @@ Module ADGetFlash
         If adCount > 0 Then
             Dim rNum As Integer
             Dim rdNums As New Random()
-            ' With a single ad, Next(0, 0) returns 0, so that ad is used.
-            rNum = rdNums.Next(0, adCount - 1)
+            ' Next excludes its upper bound, so every ad can be picked.
+            rNum = rdNums.Next(0, adCount)
             Dim rNum1 As Integer = 0
 
             Dim vcontent As String = ""

@@ -134,7 +134,7 @@ Public Class ADPicture
         If adCount > 0 Then
             Dim rNum As Integer
             Dim rdNums As New Random()
-            rNum = rdNums.Next(0, adCount - 1)
+            rNum = rdNums.Next(0, adCount)
             Dim rNum1 As Integer = 0
             For Each newNode In xn.ChildNodes
                 If rNum1 = rNum Then

@@ -137,10 +137,10 @@ Public Class ADText
                 Dim rd As New Random()
                 ' rNum picks the ad for this label and rNum1 the ad for the status strip; both may
                 ' land on the same ad.
-                rNum = rd.Next(0, adCount - 1)
+                rNum = rd.Next(0, adCount)
                 Dim rNum1 As Integer
                 Dim rd1 As New Random()
-                rNum1 = rd1.Next(0, adCount - 1)
+                rNum1 = rd1.Next(0, adCount)
                 Dim rNum2 As Integer = 0
                 Dim rNum3 As Integer = 0
 

@@ -302,8 +302,8 @@ Public Class MusciDownload
     End Sub
     ''' <summary>
     ''' Handles the row at mRow - 1. If the file exists, the row gets the normal text color and its
-    ''' path is saved to M_Local. Otherwise the row turns gray, that path followed by "▓" is removed
-    ''' from cell 4, cell 5 is cleared and cell 6 is set to the literal "strFile". It then chains to
+    ''' path is saved to M_Local. Otherwise the row turns gray, the failed link (cell 6) followed by "▓" is
+    ''' removed from cell 4, cell 5 is cleared and cell 6 is set to the next link. It then chains to
     ''' the next download.
     ''' </summary>
     Private Sub downloader_DownloadCompleted(ByVal sender As Object, ByVal e As Downloader.Core.DownloadCompleteEventArgs) Handles downloader.DownloadCompleted
@@ -316,12 +316,12 @@ Public Class MusciDownload
             Else
                 DVList.Rows(mRow - 1).DefaultCellStyle.ForeColor = System.Drawing.Color.Gray
                 Dim str As String = DVList.Rows(mRow - 1).Cells(4).Value.ToString
-                str = str.Replace(DVList.Rows(mRow - 1).Cells(5).Value.ToString + "▓", "")
+                str = str.Replace(DVList.Rows(mRow - 1).Cells(6).Value.ToString + "▓", "")
                 DVList.Rows(mRow - 1).Cells(4).Value = str
                 Try
                     str = str.Split("▓"c)(0)
                     DVList.Rows(mRow - 1).Cells(5).Value = ""
-                    DVList.Rows(mRow - 1).Cells(6).Value = "strFile"
+                    DVList.Rows(mRow - 1).Cells(6).Value = str
                 Catch ex As Exception
 
                 End Try

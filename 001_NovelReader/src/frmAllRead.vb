@@ -48,8 +48,8 @@ Public Class frmAllRead
         Me.AllRead1.Label3.Text = mSavePage.ToString
         ' A caret at or past the end means the chapter is used up. The source form's
         ' ToolStripButton4 handler is invoked, then its title and editor text are taken as the new
-        ' chapter.
-        If Me.AllRead1.RichTextBox0.SelectionStart >= Me.AllRead1.RichTextBox0.TextLength Then
+        ' chapter. With no book tab behind the reader, the end of the text is the end.
+        If Me.AllRead1.RichTextBox0.SelectionStart >= Me.AllRead1.RichTextBox0.TextLength AndAlso Me.mfrmNovelConetnt IsNot Nothing Then
             Me.mfrmNovelConetnt.ToolStripButton4_Click(Nothing, Nothing)
             mNovelTitle = Me.mfrmNovelConetnt.ToolStripLabel1.Text.Trim
             mNovelContent = Me.mfrmNovelConetnt.texteditorDetail.Text

@@ -440,10 +440,9 @@ Public Class frmMain
             If mQuipDs Is Nothing Then
                 Exit Sub
             End If
-            ' Random.Next excludes its upper bound, so with 5 rows the index is 0 to 3. With a
-            ' single row Next(0, 0) gives 0. An empty table makes Next throw, and the exception is
-            ' reported by the handler below.
-            Dim rd As Integer = New Random().Next(0, mQuipDs.Tables(0).Rows.Count - 1)
+            ' Random.Next excludes its upper bound, so with 5 rows the index is 0 to 4. An empty
+            ' table gives 0 and Rows(0) throws; the exception is reported by the handler below.
+            Dim rd As Integer = New Random().Next(0, mQuipDs.Tables(0).Rows.Count)
             ' The title is the form's Tag (its base caption from the designer) followed by the
             ' quip.
             Me.Text = Me.Tag.ToString & " " & mQuipDs.Tables(0).Rows(rd).Item("Q_CONTENT").ToString
@@ -451,7 +450,7 @@ Public Class frmMain
                 ' Skipped while the user is typing in the search box, so their input is not
                 ' overwritten.
                 If Not frmStart.BookSearch1.TextBoxKey.Focused Then
-                    rd = New Random().Next(0, mZuiAiBang.Tables(0).Rows.Count - 1)
+                    rd = New Random().Next(0, mZuiAiBang.Tables(0).Rows.Count)
                     frmStart.BookSearch1.TextBoxKey.Text = mZuiAiBang.Tables(0).Rows(rd).Item("USER_REMARK").ToString & "   ( " & mZuiAiBang.Tables(0).Rows(rd).Item("USER_NAME").ToString & " )"
                 End If
             End If
@@ -743,17 +742,15 @@ Public Class frmMain
             If MsgBox("是否需要对文件内容进行章节拆分？如果不拆分将按 体验阅读 方式打开！", vbInformation + vbYesNo, "系统提示") = vbYes Then
                 Dim mfrm As New frmBookSplit
                 mfrm.mFile = savePath
-                ' Takes the file name without its extension. For "D:\books\abc.txt" the last "\"
-                ' is at 8 and the last "." at 12, so Mid(path, 10, 3) gives "abc". A name with no
-                ' "." gives a negative length, and Mid throws.
-                mfrm.mTitle = Mid(savePath, savePath.LastIndexOf("\") + 2, savePath.LastIndexOf(".") - savePath.LastIndexOf("\") - 1)
+                ' Takes the file name without its extension: "D:\books\abc.txt" gives "abc".
+                mfrm.mTitle = IO.Path.GetFileNameWithoutExtension(savePath)
                 mfrm.ShowDialog()
                 mfrm.Dispose()
             Else
                 Dim _content As String = My.Computer.FileSystem.ReadAllText(savePath, System.Text.Encoding.Default)
                 Dim mfrm As New frmAllRead
                 mfrm.mNovelContent = _content
-                mfrm.mNovelTitle = Mid(savePath, savePath.LastIndexOf("\") + 2, savePath.LastIndexOf(".") - savePath.LastIndexOf("\") - 1)
+                mfrm.mNovelTitle = IO.Path.GetFileNameWithoutExtension(savePath)
                 mfrm.ShowDialog()
                 ' The book is written after the modal reader closes, so mfrm.mSavePage already
                 ' holds the position reached. B_ID is read from the first row of the DataSet that
@@ -846,8 +843,7 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Copies the database file to the chosen path. CopyFile is called without overwrite, so
-    ''' choosing an existing file raises an exception that is not caught here.
+    ''' Copies the database file to the chosen path, over a file that is there (the dialog has asked).
     ''' </summary>
     Private Sub SaveDbItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim SaveFileDialog As New SaveFileDialog()
@@ -855,7 +851,7 @@ Public Class frmMain
         SaveFileDialog.Filter = "VIPBook数据文件(*.vbk)|*.vbk"
         If (SaveFileDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK) Then
             Dim strFilePath As String = SaveFileDialog.FileName
-            My.Computer.FileSystem.CopyFile(System.AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk", strFilePath)
+            My.Computer.FileSystem.CopyFile(System.AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk", strFilePath, True)
         End If
 
     End Sub
@@ -933,7 +929,7 @@ Public Class frmMain
         SaveFileDialog.Filter = "VIPBook数据文件(*.vbk)|*.vbk"
         If (SaveFileDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK) Then
             Dim strFilePath As String = SaveFileDialog.FileName
-            My.Computer.FileSystem.CopyFile(System.AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk", strFilePath)
+            My.Computer.FileSystem.CopyFile(System.AppDomain.CurrentDomain.BaseDirectory & "NovelBook.vbk", strFilePath, True)
         End If
 
     End Sub

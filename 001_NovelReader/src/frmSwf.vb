@@ -188,7 +188,7 @@ Public Class frmSwf : Inherits WeifenLuo.WinFormsUI.DockContent
                 End If
                 dFolder = dFolder & "images\"
                 Dim strFile As String = Strings.Right(str, str.Length - str.LastIndexOf("/") - 1)
-                If strFile.Trim <> "" And strSwfXml.IndexOf("strFile") = -1 Then
+                If strFile.Trim <> "" And strSwfXml.IndexOf(strFile) = -1 Then
                     ' The title is the 1-based position, so the first picture, with iImage 0, gets
                     ' title "1".
                     strSwfXml = strSwfXml & "<img src=""" & strFile & """ title=""" + (iImage + 1).ToString + """ description=""""/>" & vbCrLf

@@ -138,9 +138,10 @@ Public Class myCollect
                 DVList.Rows.Clear()
                 Dim blnAdd As Integer = 0
                 For Each MyDataRow As DataRow In ds.Tables(0).Select(strQuery)
-                    ' The link is lowercased and two host names in it are rewritten before it is
-                    ' stored in the hidden link cell.
-                    Dim mLink As String = MyDataRow("B_LINK").ToString.ToLower.Replace("pashu8.com", "pashu.org")
+                    ' A web link is lowercased and two host names in it are rewritten before it is
+                    ' stored in the hidden link cell; a local file's path keeps its case.
+                    Dim mLink As String = MyDataRow("B_LINK").ToString
+                    If mLink.ToLower.IndexOf("http://") > -1 Then mLink = mLink.ToLower.Replace("pashu8.com", "pashu.org")
                     mLink = mLink.Replace("zuilu.com", "bingdi.com")
                     ' B_STATUS "0" rows get image 1 in column 0 with a move-to-bookmarks tooltip,
                     ' and other statuses get image 0 with a move-to-top tooltip. The column-0
@@ -272,10 +273,8 @@ Public Class myCollect
                     If IsNumeric(Me.DVList.Rows(e.RowIndex).Cells(6).Value.ToString) Then
                         mRS.mSavePage = CLng(Me.DVList.Rows(e.RowIndex).Cells(6).Value.ToString)
                     End If
-                    ' The title is the file name without folder or extension. For
-                    ' "C:\books\abc.txt" the last "\" is at 8 and "." at 12, so Mid starts at
-                    ' 1-based position 10 and takes 12-8-1 = 3 characters, giving "abc".
-                    mRS.mNovelTitle = Mid(fl_name, fl_name.LastIndexOf("\") + 2, fl_name.LastIndexOf(".") - fl_name.LastIndexOf("\") - 1)
+                    ' The title is the file name without folder or extension: "C:\books\abc.txt" gives "abc".
+                    mRS.mNovelTitle = IO.Path.GetFileNameWithoutExtension(fl_name)
                     ' ShowDialog blocks until the reader closes, so the mSavePage read below is
                     ' the page the user ended on.
                     mRS.ShowDialog()

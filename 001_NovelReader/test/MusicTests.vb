@@ -124,7 +124,9 @@ Public Class MusicTests
     Public Sub MyMusic_LoadsTMUSIC_DownloadsWhatIsMissing_SearchesAgain_DeletesOneAndAll()
         If Directory.Exists(MusicFolder) Then Directory.Delete(MusicFolder, True)
         Dim track As String = "INSERT INTO TMUSIC (M_ID, M_Name, M_Singer, M_Format, M_Lrc, M_Url, M_Size, M_Local, M_Remote) VALUES ('{0}', '{1}', '王菲', 'mp3', '', '', '4.52M', '{2}', 'http://music.example/{3}.mp3')"
-        NewDatabase(String.Format(track, "M1", "传奇", "/tmp/传奇.mp3", 1), String.Format(track, "M2", "红豆", "", 2))
+        ' 红豆's first link answers 404, so its second one is downloaded
+        NewDatabase(String.Format(track, "M1", "传奇", "/tmp/传奇.mp3", 1), String.Format(track, "M2", "红豆", "", "gone"),
+                    "UPDATE TMUSIC SET M_Url = 'http://music.example/gone.mp3▓http://music.example/2.mp3▓' WHERE M_ID = 'M2'")
         TrackPages(2, "", 1000)
         SearchPage("红豆", Item("红豆", "王菲", "唱游", 2))
         Run(Sub()
@@ -134,7 +136,7 @@ Public Class MusicTests
                 Assert.True(WaitFor(Function() mine.DVList.RowCount = 2))
                 Assert.Equal("2.红豆 - 王菲", mine.DVList.Rows(1).Cells(0).Value)
                 Assert.True(WaitFor(Function() Query("SELECT M_Local FROM TMUSIC WHERE M_ID='M2'").Rows(0)(0).ToString <> ""))
-                Assert.True(File.Exists(Path.Combine(MusicFolder, "红豆.mp3")))
+                Assert.Equal(1000, New FileInfo(Path.Combine(MusicFolder, "红豆.mp3")).Length)
 
                 mine.DVList.CurrentCell = mine.DVList.Rows(1).Cells(0)
                 mine.ResearchToolStripMenuItem.PerformClick()

@@ -117,10 +117,14 @@ Public Class NewsAndAdsTests
             search.AdText1.Timer1.Interval = 100
             search.AdPicture1.Timer1.Interval = 100
             Assert.True(WaitFor(Function() search.AdText1.Visible AndAlso search.AdPicture1.Tag IsNot Nothing))
-            Assert.Equal("文字一", search.AdText1.Text)
-            Assert.Equal("http://a/1", search.AdText1.Tag)
-            Assert.Equal("文字一", frm.ToolStripStatusLabel.Text)
-            Assert.Equal("http://a/1", frm.ToolStripStatusLabel5.Tag)
+            ' each place shows one of the two ads, with its own link; both of them come up
+            Dim shown As New HashSet(Of String)
+            Assert.True(WaitFor(Function()
+                                    Assert.Equal(search.AdText1.Text = "文字一", search.AdText1.Tag.ToString = "http://a/1")
+                                    Assert.Equal(frm.ToolStripStatusLabel.Text = "文字一", frm.ToolStripStatusLabel5.Tag.ToString = "http://a/1")
+                                    shown.Add(search.AdText1.Text)
+                                    Return shown.SetEquals({"文字一", "文字二"})
+                                End Function))
             Assert.Equal(New Drawing.Size(4, 3), search.AdPicture1.Image.Size)
             Assert.Equal("http://a/p", search.AdPicture1.Tag)
             Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of ADFlash).Any))

@@ -283,7 +283,7 @@ Public Class SearchReadingTests
                 Assert.Equal(4, pages.Where(Function(p) p.Trim <> "").Distinct.Count)
                 Assert.Contains(String.Concat(pages.Skip(1)).Replace(vbCr, ""), whole)
                 Assert.True(WaitFor(Function() frm.MyCollect1.DVList.RowCount = 1))
-                Assert.Equal("2", Query("SELECT B_DOWITH FROM TBOOK").Rows(0)(0))
+                Assert.Equal("2|" & Path.GetFileNameWithoutExtension(txt), Query("SELECT B_DOWITH || '|' || B_NAME FROM TBOOK").Rows(0)(0))
                 frm.Close()
                 File.Delete(txt)
             End Sub)

@@ -1201,6 +1201,8 @@ namespace SkyDriveManager
 
         private void mainGUI_FormClosing(object sender, FormClosingEventArgs e)
         {
+            // The timer stops first, so no pass starts or repaints anything while the form closes.
+            updateUITimer.Enabled = false;
             // Workers are asked to stop before anything is written, so the saved queues are
             // written after the stop requests.
             stopLogin();

@@ -19,23 +19,24 @@ namespace SkyDriveManager {
 
         /// <summary>
         /// Selects every row of the focused event-log view. Each of these views is sized from the
-        /// selected job's or account's EventLog, so that log's Count bounds the loop. A selection
+        /// selected job's or account's EventLog on the timer tick, and a worker may have written more
+        /// since, so the rows the view holds bound the loop. A selection
         /// index of -1 means nothing is selected, so there is no log and the handler returns.
         /// </summary>
         private void selectallToolStripMenuItem_Click(object sender, EventArgs e) {
             if (myListView2.Focused) {
                 if (list1Index == -1) return;
-                for (int i = 0; i < accountInstanceList[list1Index].EventLog.Count; i++) {
+                for (int i = 0; i < myListView2.Items.Count; i++) {
                     myListView2.Items[i].Selected = true;
                 }
             } else if (myListView4.Focused) {
                 if (list3Index == -1) return;
-                for (int i = 0; i < virtualUploadItemList[list3Index].EventLog.Count; i++) {
+                for (int i = 0; i < myListView4.Items.Count; i++) {
                     myListView4.Items[i].Selected = true;
                 }
             } else if (myListView6.Focused) {
                 if (list5Index == -1) return;
-                for (int i = 0; i < virtualDownloadItemList[list5Index].EventLog.Count; i++) {
+                for (int i = 0; i < myListView6.Items.Count; i++) {
                     myListView6.Items[i].Selected = true;
                 }
             } else if (myListView8.Focused) {
@@ -43,7 +44,7 @@ namespace SkyDriveManager {
                 selectAllManageLog();
             } else if (myListView12.Focused) {
                 if (list11Index == -1) return;
-                for (int i = 0; i < virtualDeleteItemList[list11Index].EventLog.Count; i++) {
+                for (int i = 0; i < myListView12.Items.Count; i++) {
                     myListView12.Items[i].Selected = true;
                 }
             }

@@ -134,6 +134,29 @@ namespace SkyDriveManager.Tests
         }
 
         [Fact]
+        public void SelectAllOnTheAccountsLogWhileItsSignInWritesLeavesTheProgramRunning()
+        {
+            mainGUI gui = Open();
+            AddAccount(gui, Account, Password, "");
+            Get<ListView>(gui, "myListView1").Items[0].Selected = true;
+            ListView log = Get<ListView>(gui, "myListView2");
+            log.Focus();
+            Get<ToolStripButton>(gui, "loginToolStripButton").PerformClick();
+            accountInstance account = Get<List<accountInstance>>(gui, "accountInstanceList")[0];
+            WaitFor(() => account.Status != 4);
+            // Without the next tick the view stays behind the log that the sign-in goes on writing.
+            Get<System.Windows.Forms.Timer>(gui, "updateUITimer").Enabled = false;
+            WaitFor(() => account.Status != 1);
+            Assert.True(account.EventLog.Count > log.VirtualListSize);
+            Get<ToolStripMenuItem>(gui, "selectallToolStripMenuItem").PerformClick();
+            int selected = log.SelectedIndices.Count, shown = log.VirtualListSize;
+            gui.Close();
+
+            Assert.Equal(shown, selected);
+            Assert.Equal(2, account.Status);
+        }
+
+        [Fact]
         public void AccountsAreSavedOnCloseAndShownAgainAfterARestart()
         {
             mainGUI gui = Open();
@@ -270,7 +293,7 @@ namespace SkyDriveManager.Tests
                     ListView list = dialog == null ? null : Get<ListView>(dialog, "listView1");
                     if (list != null && list.Enabled && list.Items.Count > 0)
                     {
-                        timer.Stop();
+                        timer.Dispose();
                         foreach (ListViewItem item in list.Items) item.Selected = item.Text == "other";
                         Get<Button>(dialog, "okBtn").PerformClick();
                         return;

@@ -39,7 +39,7 @@ namespace SkyDriveManager.Tests
             {
                 T dialog = Application.OpenForms.OfType<T>().FirstOrDefault(f => f.Visible);
                 if (dialog == null) return;
-                timer.Stop();
+                timer.Dispose();
                 fill(dialog);
                 Get<Button>(dialog, "okBtn").PerformClick();
             };

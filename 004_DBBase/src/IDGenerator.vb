@@ -3,6 +3,8 @@ Public Class IDGenerator
 
 #Region "公用数据访问函数"
 
+	Private Shared ReadOnly IDLock As New Object
+
    Private Shared Function GetColIDData(ByVal SysParams As String(), ByVal ColID As String) As DataSet
 		Dim sqlQuery As String
       sqlQuery = "SELECT IDF_PREFIX, IDF_SUFFIX, IDF_LENGTH, IDF_VALUE, IDF_STEP "
@@ -57,6 +59,7 @@ Public Class IDGenerator
       Dim StartID As Integer = 1
 
       '取当前ID定义的最后值
+      SyncLock IDLock
       ds = GetColIDData(SysParams, ColID)
       If ds.Tables(0).Rows.Count > 0 Then
          dataRow = ds.Tables(0).Rows(0)
@@ -67,6 +70,7 @@ Public Class IDGenerator
          StartID = Convert.ToInt32(dataRow("IDF_VALUE").ToString.Trim())
          UpdateData(SysParams, ColID, StartID + Step1)
       End If
+      End SyncLock
 
       
 		If Prefix.Trim() <> "" Then

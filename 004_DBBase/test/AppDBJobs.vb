@@ -37,6 +37,15 @@ Public MustInherit Class AppDBJobs
     End Sub
 
     <Fact>
+    Public Sub AddNew_FromSeveralThreadsAtOnce_StoresEveryRowUnderItsOwnKey()
+        'ChapDownload stores each chapter on a background worker of its own, without waiting for the one before
+        Dim sp = NewParams()
+        Dim adds = Enumerable.Range(1, 8).Select(Function(n) Threading.Tasks.Task.Run(Sub() AppDB.AddNew(sp, "TBOOK_CONTENT", "BC_ID", New String() {"BC_TITLE〓" & n}, True))).ToArray()
+        Threading.Tasks.Task.WaitAll(adds)
+        Assert.Equal(8, Rows(sp, "select distinct BC_ID from TBOOK_CONTENT").Count)
+    End Sub
+
+    <Fact>
     Public Sub UpdateData_ByQuery_ChangesTheMatchingRowOnly()
         Dim sp = NewParams()
         Dim id = AddBook(sp, "old")
