@@ -99,6 +99,7 @@ Public Class DalBase
      Public Function GetpkBusinessFileds(ByVal sysParams() As String) As FieldCollection
          Dim fc As New FieldCollection
          Dim sqlWhere As String = " DM_TABLE = '" & m_tableName & "' And DM_BUSINESS_KEY = 1"
+         FillFileds(sysParams, fc, sqlWhere)
          Return fc
      End Function
 
@@ -106,8 +107,21 @@ Public Class DalBase
      Public Function GetpkFileds(ByVal sysParams() As String) As FieldCollection
          Dim fc As New FieldCollection
          Dim sqlWhere As String = " DM_TABLE = '" & m_tableName & "' And DM_KEY = 1"
+         FillFileds(sysParams, fc, sqlWhere)
          Return fc
      End Function
+
+     '按数据字典条件填充字段集合
+     Private Sub FillFileds(ByVal sysParams() As String, ByVal fc As FieldCollection, ByVal sqlWhere As String)
+         Dim ds As DataSet = AppDB.getDataSet(sysParams, "Select DM_COL, DM_COL_TYPE From TDM Where " & sqlWhere)
+         Dim rowTmp As DataRow
+         For Each rowTmp In ds.Tables(0).Rows
+             Dim fld As New Field
+             fld.FldName = rowTmp("DM_COL").ToString.Trim
+             fld.FldDataType = GetColType(rowTmp("DM_COL_TYPE").ToString)
+             fc.Add(fld)
+         Next
+     End Sub
 
      '业务键重复检查
      Public Overridable Function IsPkBusinessExist(ByVal sysParams() As String, ByVal fldCol As FieldCollection) As Boolean
@@ -444,7 +458,7 @@ Public Class DalBase
                  sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
-         Return AppDB.getDataSet(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo, "")
+         Return DbUtil.GetDataSetPageNo(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo)
      End Function
 
      '获取列表
@@ -463,7 +477,7 @@ Public Class DalBase
                  sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
-         Return AppDB.getDataSet(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo, "")
+         Return DbUtil.GetDataSetPageNo(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo)
      End Function
 
      '用于构建DataSet
@@ -481,7 +495,7 @@ Public Class DalBase
      '条件查询
      Public Overridable Function Query(ByVal sysParams() As String, ByVal sqlWhere As String, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
          Dim sqlstr As String = m_sqlSelect.Trim & " WHERE " & sqlWhere
-         Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, pageSize, pageNo, "")
+         Return DbUtil.GetDataSetPageNo(sysParams, sqlstr, m_tableName, pageSize, pageNo)
      End Function
 
 
@@ -542,36 +556,36 @@ Public Class DalBase
 
      '-----------------------通过对象查询--------------------
      Public Overridable Function Search(ByVal sysParams() As String, ByVal conCol As ConditionCollection) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Return Query(sysParams, sqlWhere)
      End Function
 
      Public Overridable Function Search(ByVal sysParams() As String, ByVal conCol As ConditionCollection, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Return Query(sysParams, sqlWhere, pageSize, pageNo)
      End Function
 
      Public Overridable Function Search(ByVal sysParams() As String, ByVal colNames As String, ByVal conCol As ConditionCollection) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Dim sqlstr As String = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & sqlWhere
          Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, "", "", "")
      End Function
      Public Overridable Function Search(ByVal sysParams() As String, ByVal colNames As String, ByVal ordercolNames As String, ByVal conCol As ConditionCollection) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Dim sqlstr As String = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & sqlWhere & " ORDER BY " & ordercolNames
          Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, "", "", "")
      End Function
 
 
      Public Overridable Function Search(ByVal sysParams() As String, ByVal colNames As String, ByVal conCol As ConditionCollection, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Dim sqlstr As String = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & sqlWhere
-         Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, pageSize, pageNo, "")
+         Return DbUtil.GetDataSetPageNo(sysParams, sqlstr, m_tableName, pageSize, pageNo)
      End Function
      Public Overridable Function Search(ByVal sysParams() As String, ByVal colNames As String, ByVal ordercolNames As String, ByVal conCol As ConditionCollection, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          Dim sqlstr As String = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & sqlWhere & " ORDER BY " & ordercolNames
-         Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, pageSize, pageNo, "")
+         Return DbUtil.GetDataSetPageNo(sysParams, sqlstr, m_tableName, pageSize, pageNo)
      End Function
 
 
@@ -587,7 +601,7 @@ Public Class DalBase
      Public Overridable Function GetRecordCount(ByVal sysParams() As String, ByVal conCol As ConditionCollection) As Integer
          Dim rowCount As Integer
          Dim sqlstr As String = "SELECT COUNT(*) FROM " & m_tableName
-         Dim sqlWhere As String = ""
+         Dim sqlWhere As String = BuildSql.BuildSqlByConditionCollection(sysParams, conCol)
          If sqlWhere.Trim <> "" Then
              sqlstr = sqlstr & " WHERE " & sqlWhere
          End If
@@ -625,7 +639,7 @@ Public Class DalBase
              LogContent = ds.GetXml
          End If
          Dim sqlstr As String = "select * from TSYS_LOG WHERE 1=2"
-         Dim dsLog As DataSet = AppDB.getDataSet(sysParams, sqlstr, "TSYS_LOG", "", "", "")
+         Dim dsLog As DataSet = AppDB.GetStruct(sysParams, "TSYS_LOG", sqlstr)
          Dim dr As DataRow
          dr = dsLog.Tables(0).NewRow
          dr("SYS_LOG_SITE") = sysParams(0)
@@ -639,7 +653,7 @@ Public Class DalBase
      '写日志----登录、退出
      Public Sub WriteSysLog_LogOnOff(ByVal sysParams() As String, ByVal Action As String)
          Dim sqlstr As String = "select * from TSYS_LOG_ONOFF WHERE 1=2"
-         Dim dsLog As DataSet = AppDB.getDataSet(sysParams, sqlstr, "TSYS_LOG_ONOFF", "", "", "")
+         Dim dsLog As DataSet = AppDB.GetStruct(sysParams, "TSYS_LOG_ONOFF", sqlstr)
          Dim dr As DataRow
          dr = dsLog.Tables(0).NewRow
          dr("SYSL_ONOFF_SITE") = sysParams(0)
