@@ -58,7 +58,8 @@ Public Class DirectModeTests
     <Fact>
     Public Sub ACException_ReadsMessageOfCode_FromTipMessageFile()
         Dim sp = NewParams()
-        Assert.Equal("编号更新失败", New ACException(sp, "01.001.00008").Message)
+        Dim ex = Assert.Throws(Of ACException)(Function() New DalBase("TBOOK", sp).Delete(sp, New FieldCollection))
+        Assert.Equal("条件中缺少主键字段，无法定位记录！", ex.Message)
         Assert.Equal("The TipMessage code is not fount!", New ACException(sp, "09.999.99999").Message)
     End Sub
 

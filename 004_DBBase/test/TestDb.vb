@@ -9,10 +9,9 @@ Imports Mono.Data.Sqlite
 Friend Module TestDb
     Friend ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "dbbase-tests-" & Process.GetCurrentProcess().Id)
 
-    ''' <summary>sysParams (direct mode) on a new database; (3) holds _Cfg\TipMessage.xml, (4) its language node.</summary>
+    ''' <summary>sysParams (direct mode) on a new database, as modBas sets them: (3) the folder of the shipped _Cfg\TipMessage.xml.</summary>
     Function NewParams() As String()
-        Directory.CreateDirectory(Path.Combine(Folder, "_Cfg"))
-        File.WriteAllText(Path.Combine(Folder, "_Cfg", "TipMessage.xml"), "<TipMessage><GB><Msg_01.001.00008>编号更新失败</Msg_01.001.00008></GB></TipMessage>")
+        Directory.CreateDirectory(Folder)
         Dim dbFile As String = Path.Combine(Folder, Guid.NewGuid().ToString("N") & ".vbk")
         Using con As New SqliteConnection("Data Source=" & dbFile)
             con.Open()
@@ -20,7 +19,7 @@ Friend Module TestDb
                 cmd.ExecuteNonQuery()
             End Using
         End Using
-        Return New String() {"", "tester", "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & dbFile & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD", Folder, "GB", "", "0", ""}
+        Return New String() {"01", "tester", "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & dbFile & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD", AppDomain.CurrentDomain.BaseDirectory, "GB", "", "0", ""}
     End Function
 
     ''' <summary>The same database read directly, whatever mode sp is in.</summary>
