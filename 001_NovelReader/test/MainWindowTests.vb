@@ -21,6 +21,8 @@ Public Class MainWindowTests
                 Dim caption As String = frm.Controls("Panel2").Text
                 Assert.StartsWith("星期", caption)
                 Assert.Contains("农历[", caption)
+                ' DBBase's coded errors read their text from the _Cfg\TipMessage.xml shipped beside the program
+                Assert.Equal("编号更新失败，无法生成新编号！", New DBBase.ACException(sysParams, "01.001.00008").Message)
                 frm.Close()
             End Sub)
     End Sub
