@@ -12,6 +12,9 @@ using System.Windows.Forms;
 using SkyDriveServer;
 using Xunit;
 
+// Mono's Windows Forms and its drawing library are not safe on two UI threads at once: the window tests run one after another
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace SkyDriveManager.Tests
 {
     public partial class MainGUITests : IDisposable
