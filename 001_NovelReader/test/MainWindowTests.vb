@@ -93,6 +93,20 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SettingsSave_KeepsTheSettingsLeftAtTheirDefaultsForTheNextStart()
+        Dim settings = Global.NovelReader.My.MySettings.Default
+        Dim height As Integer = settings.THeight
+        settings.THeight = height + 1
+        settings.Save()
+        Dim nextStart As New Global.NovelReader.My.MySettings
+        Assert.Equal(height + 1, nextStart.THeight)
+        Assert.Equal("华文新魏", nextStart.HRFont)
+        Assert.NotNull(nextStart.DefaultFont)
+        settings.THeight = height
+        settings.Save()
+    End Sub
+
+    <Fact>
     Public Sub UpdateModeMenu_StoresBak1AndMovesTheCheckMark()
         NewDatabase()
         Run(Sub()

@@ -382,7 +382,7 @@ Public Class DalBase
          Dim sqlWhere As String = DbUtil.BuildAndSqlWhere(sysParams, fldCol)
          Dim sqlStr As String = m_sqlSelect.Trim & " WHERE " & sqlWhere
 
-         Return AppDB.getDataSet(sysParams, sqlStr, m_tableName, "", "", "")
+         Return AppDB.GetStruct(sysParams, m_tableName, sqlStr)
      End Function
      '得到HSsystem
      Private Function GetHSsystem(ByVal sysParams() As String) As String
@@ -483,7 +483,7 @@ Public Class DalBase
      '用于构建DataSet
      Public Overridable Function GetStruct(ByVal sysParams() As String) As DataSet
          Dim sqlstr As String = m_sqlSelect.Trim & " WHERE 1=2"
-         Return AppDB.getDataSet(sysParams, sqlstr, m_tableName, "", "", "")
+         Return AppDB.GetStruct(sysParams, m_tableName, sqlstr)
      End Function
 
      '条件查询

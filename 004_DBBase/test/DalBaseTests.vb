@@ -10,13 +10,18 @@ Public Class DalBaseTests
     End Class
 
     Private Shared Sub Queue(ByVal dal As DalBase, ByVal sp As String(), ByVal name As String)
-        Dim ds = AppDB.GetStruct(sp, "TDOWNLOAD")
+        Dim ds = dal.GetStruct(sp)
         ds.Tables(0).Rows.Add(ds.Tables(0).NewRow)
         ds.Tables(0).Rows(0)("D_NAME") = name
         ds.Tables(0).Rows(0)("D_LINK") = "http://files.example/" & name
         ds.Tables(0).Rows(0)("D_STATUS") = "0"
         dal.Add(sp, ds)
     End Sub
+
+    Private Shared Function Key(ByVal id As String) As FieldCollection
+        Key = New FieldCollection
+        Key.Add(New Field With {.FldName = "D_ID", .FldDataType = FieldDataType.FldString, .FldValue = id})
+    End Function
 
     <Fact>
     Public Sub AddUpdateDelete_CountSearchAndPage()
@@ -28,9 +33,10 @@ Public Class DalBaseTests
         Assert.Equal(New Object() {"D00000001", "D00000002", "D00000003", "D00000004"}, Rows(sp, "select D_ID from TDOWNLOAD order by D_ID").Cast(Of DataRow).Select(Function(r) r(0)).ToArray)
         Assert.Equal(4, Rows(sp, "select * from TSYS_LOG where SYS_LOG_TABLE='TDOWNLOAD' and SYS_LOG_ACTION='ADD'").Count)
 
-        Dim ds = AppDB.GetStruct(sp, "TDOWNLOAD", "select * from TDOWNLOAD where D_ID='D00000002'")
+        Dim ds = dal.GetItemByKey(sp, Key("D00000002"))
         ds.Tables(0).Rows(0)("D_STATUS") = "2"
         Assert.True(dal.Update(sp, ds))
+        Assert.Equal(1, Rows(sp, "select * from TSYS_LOG where SYS_LOG_TABLE='TDOWNLOAD' and SYS_LOG_ACTION='UPDATE'").Count)
         Dim done As New ConditionCollection
         done.Add(New ConditionItem With {.LogicOp = LogicOp.And, .FldName = "D_STATUS", .CompareOp = CompareOp.Equal, .FldDataType = FieldDataType.FldString, .FldValue = "2"})
         Assert.Equal("b.txt", dal.Search(sp, done).Tables(0).Rows.Cast(Of DataRow).Single()("D_NAME"))
@@ -38,9 +44,7 @@ Public Class DalBaseTests
         Dim page = dal.Search(sp, "D_NAME", "D_ID", New ConditionCollection, 2, 2)
         Assert.Equal(New Object() {"c.txt", "d.txt"}, page.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray)
 
-        Dim key As New FieldCollection
-        key.Add(New Field With {.FldName = "D_ID", .FldDataType = FieldDataType.FldString, .FldValue = "D00000001"})
-        Assert.True(dal.Delete(sp, key))
+        Assert.True(dal.Delete(sp, Key("D00000001")))
         Assert.Equal(3, dal.GetRecordCount(sp))
     End Sub
 
