@@ -94,7 +94,8 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SettingsSave_KeepsTheSettingsLeftAtTheirDefaultsForTheNextStart()
-        Dim settings = Global.NovelReader.My.MySettings.Default
+        ' a settings object of its own, so the other tests' changes to My.Settings stay unsaved
+        Dim settings As New Global.NovelReader.My.MySettings
         Dim height As Integer = settings.THeight
         settings.THeight = height + 1
         settings.Save()
