@@ -118,8 +118,10 @@ Public Class NewsAndAdsTests
             search.AdPicture1.Timer1.Interval = 100
             Assert.True(WaitFor(Function() search.AdText1.Visible AndAlso search.AdPicture1.Tag IsNot Nothing))
             ' each place shows one of the two ads, with its own link; both of them come up
+            ' (each pick sets the timer to 16 s, so the test sets it back to 100 ms)
             Dim shown As New HashSet(Of String)
             Assert.True(WaitFor(Function()
+                                    If search.AdText1.Timer1.Interval <> 100 Then search.AdText1.Timer1.Interval = 100
                                     Assert.Equal(search.AdText1.Text = "文字一", search.AdText1.Tag.ToString = "http://a/1")
                                     Assert.Equal(frm.ToolStripStatusLabel.Text = "文字一", frm.ToolStripStatusLabel5.Tag.ToString = "http://a/1")
                                     shown.Add(search.AdText1.Text)
