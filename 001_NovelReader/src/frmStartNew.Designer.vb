@@ -24,6 +24,7 @@ Partial Class frmStartNew
         Me.Sina1 = New NovelReader.Sina()
         Me.Sohu1 = New NovelReader.Sohu()
         Me.BaiduNews1 = New NovelReader.BaiduNews()
+        Me.TianYaChap1 = New NovelReader.TianYaChap()
         CType(Me.DVList, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -76,11 +77,13 @@ Partial Class frmStartNew
         Me.TableLayoutPanel1.Controls.Add(Me.Sina1, 2, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Sohu1, 3, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.BaiduNews1, 4, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.TianYaChap1, 0, 1)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 136)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.RowCount = 1
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.RowCount = 2
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 60.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 40.0!))
         Me.TableLayoutPanel1.Size = New System.Drawing.Size(957, 364)
         Me.TableLayoutPanel1.TabIndex = 1
         '
@@ -114,6 +117,13 @@ Partial Class frmStartNew
         Me.BaiduNews1.Name = "BaiduNews1"
         Me.BaiduNews1.TabIndex = 4
         '
+        'TianYaChap1
+        '
+        Me.TableLayoutPanel1.SetColumnSpan(Me.TianYaChap1, 5)
+        Me.TianYaChap1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TianYaChap1.Name = "TianYaChap1"
+        Me.TianYaChap1.TabIndex = 5
+        '
         'frmStartNew
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -143,4 +153,5 @@ Partial Class frmStartNew
     Friend WithEvents Sina1 As NovelReader.Sina
     Friend WithEvents Sohu1 As NovelReader.Sohu
     Friend WithEvents BaiduNews1 As NovelReader.BaiduNews
+    Friend WithEvents TianYaChap1 As NovelReader.TianYaChap
 End Class

@@ -1,7 +1,8 @@
 ''' <summary>
 ''' The home tab (Tag "home"): the search bar BookSearch1, the 下载榜 grid DVList that the search
-''' bar fills and toggles, and the tieba, QiDian, Sina, Sohu and news lists. The lists only wire
-''' their workers when they load, so their first fetches are started once the tab is shown.
+''' bar fills and toggles, the tieba, QiDian, Sina, Sohu and news lists, and under them the TianYa
+''' board's list. The lists only wire their workers when they load, so their first fetches are
+''' started once the tab is shown.
 ''' </summary>
 Public Class frmStartNew
 
@@ -12,6 +13,7 @@ Public Class frmStartNew
         Sina1.mFrmStart = Me
         Sohu1.mFrmStart = Me
         BaiduNews1.mFrmStart = Me
+        TianYaChap1.mSearchUrl = "http://www.tianya.cn/new/publicforum/articleslist.asp?pageNO=1&strItem=culture&Part=0&NextArticle=2009%2D7%2D7+19%3A35%3A47&strSubItem=&strSubItem2="
     End Sub
 
     Private Sub frmStartNew_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -152,18 +152,14 @@ Public Class HomeListsTests
         Lay(first, TianYaRow(101, "帖子一") & TianYaRow(102, "帖子二") & "<a href=" & first & ">上一页</a> <a href=" & second & ">下一页</a>" & vbLf)
         Lay(second, TianYaRow(103, "帖子三"))
         OnHome(Sub(frm, home)
-                   Dim list As New TianYaChap With {.Dock = DockStyle.Fill, .mSearchUrl = first}
-                   Using host As New Form
-                       host.Controls.Add(list)
-                       host.Show()
-                       Assert.True(WaitFor(Function() list.DVList.RowCount = 3), "tianya rows")
-                       Assert.Equal({"帖子一", "帖子二", "帖子三"}, Texts(list.DVList, 1))
-                       Assert.Equal("3", list.DVList.Columns(0).HeaderText)
-                       Click(list.DVList, 2, 1)
-                       Dim thread As frmTianYaContent = frm.MdiChildren.OfType(Of frmTianYaContent).Single
-                       Assert.Equal("http://www.tianya.cn/publicforum/content/culture/1/103.shtml", thread.URL)
-                       Assert.Equal("帖子三", thread.TabText)
-                   End Using
+                   Dim list As TianYaChap = home.TianYaChap1
+                   Assert.True(WaitFor(Function() list.DVList.RowCount = 3), "tianya rows")
+                   Assert.Equal({"帖子一", "帖子二", "帖子三"}, Texts(list.DVList, 1))
+                   Assert.Equal("3", list.DVList.Columns(0).HeaderText)
+                   Click(list.DVList, 2, 1)
+                   Dim thread As frmTianYaContent = frm.MdiChildren.OfType(Of frmTianYaContent).Single
+                   Assert.Equal("http://www.tianya.cn/publicforum/content/culture/1/103.shtml", thread.URL)
+                   Assert.Equal("帖子三", thread.TabText)
                End Sub)
     End Sub
 End Class

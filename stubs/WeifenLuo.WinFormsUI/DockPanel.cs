@@ -136,6 +136,8 @@ namespace WeifenLuo.WinFormsUI
             content.Show();
             content.BringToFront();
             SelectTab(content);
+            // Under Mono the form of a clicked control comes back to the front after the click: bring the new one up after it
+            if (IsHandleCreated) BeginInvoke(new Action(content.BringToFront));
         }
 
         internal void Remove(DockContent content)
