@@ -128,6 +128,9 @@ namespace WeifenLuo.WinFormsUI
                 content.MdiParent = host;
                 content.Dock = DockStyle.Fill;
                 content.Activated += (s, e) => SelectTab(content);
+                // Under Mono, Activate on a child that is already the host's active control raises only the host's MdiChildActivate
+                host.MdiChildActivate -= Host_MdiChildActivate;
+                host.MdiChildActivate += Host_MdiChildActivate;
             }
             if (PageOf(documentTabs, content) == null)
                 documentTabs.TabPages.Add(new TabPage(content.TabText) { Tag = content });
@@ -136,8 +139,6 @@ namespace WeifenLuo.WinFormsUI
             content.Show();
             content.BringToFront();
             SelectTab(content);
-            // Under Mono the form of a clicked control comes back to the front after the click: bring the new one up after it
-            if (IsHandleCreated) BeginInvoke(new Action(content.BringToFront));
         }
 
         internal void Remove(DockContent content)
@@ -164,6 +165,12 @@ namespace WeifenLuo.WinFormsUI
         private static TabPage PageOf(TabControl tabs, DockContent content)
         {
             return tabs.TabPages.Cast<TabPage>().FirstOrDefault(p => p.Tag == content);
+        }
+
+        private void Host_MdiChildActivate(object sender, EventArgs e)
+        {
+            DockContent content = ((Form)sender).ActiveMdiChild as DockContent;
+            if (content != null) SelectTab(content);
         }
 
         private void SelectTab(DockContent content)
