@@ -61,15 +61,17 @@ Public Class BaiduBook
             Dim work As System.ComponentModel.BackgroundWorker = TryCast(sender, System.ComponentModel.BackgroundWorker)
 
             e.Result = modWeb.GetSourceHtml(mSearchUrl)
+            If work.CancellationPending Then e.Cancel = True
 
         Catch ex As System.Exception
+            e.Result = ""
             ShowStandardError(ex, "bwAsyncSearch_DoWork BaiduBook")
         End Try
     End Sub
     ''' <summary>
     ''' Starts a fetch of the current mSearchUrl. If a fetch is already running it only requests
-    ''' cancellation and returns; the cancelled run then lands in the empty Cancelled branch, so no
-    ''' further page is requested.
+    ''' cancellation and returns; the cancelled run then lands in the Cancelled branch, which starts
+    ''' a fetch of the current mSearchUrl again.
     ''' </summary>
     Public Sub startRunBGSearch()
         Try
@@ -102,6 +104,7 @@ Public Class BaiduBook
             If (Not (e.Error) Is Nothing) Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
+                startRunBGSearch()
             Else
                 Dim imageCount As Integer
 
@@ -125,7 +128,8 @@ Public Class BaiduBook
                         Dim aitem As String = ""
                         ' Titles are gathered four at a time and a row is added on every fourth
                         ' one. With 10 titles, two rows are added (ranks 1 to 8) and the last two
-                        ' are not shown. An empty piece after a trailing ▓ also counts as an item.
+                        ' go into a shorter row after the loop. An empty piece after a trailing ▓
+                        ' also counts as an item.
                         For Each mItem As String In imgArray.Split("▓"c)
                             If imageCount < 4 Then
                                 aitem = aitem & mItem & "▓"
@@ -146,6 +150,13 @@ Public Class BaiduBook
                             End If
 
                         Next
+                        ' Titles left after the last full row go into one shorter row.
+                        Dim mLeft() As String = aitem.Split(New Char() {"▓"c}, System.StringSplitOptions.RemoveEmptyEntries)
+                        If mLeft.Length > 0 Then
+                            DVList.Rows.Add(mRow + 1 & "  " & mLeft(0), If(mLeft.Length > 1, mRow + 2 & "  " & mLeft(1), ""), If(mLeft.Length > 2, mRow + 3 & "  " & mLeft(2), ""), "")
+                            mIRows = mIRows + 2
+                            mRow = mRow + mLeft.Length
+                        End If
                     End If
                 End If
 

@@ -66,13 +66,14 @@ Public Class QiDianNew
             ' Reads the shared mSearchUrl at the moment the run starts. The completion handler
             ' sets it before calling startRunBGSearch, which is the order the chain depends on.
             e.Result = GetSourceHtml(mSearchUrl)
+            If bw.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub
     ''' <summary>
     ''' Starts a download of mSearchUrl. If one is still running, it only calls CancelAsync and
-    ''' starts nothing, so a new run begins only once the current one has ended. Inside
+    ''' starts nothing; the cancelled run then starts a download of the current mSearchUrl. Inside
     ''' RunWorkerCompleted the worker no longer reports IsBusy, which is why the handler can chain
     ''' the next download through this method.
     ''' </summary>
@@ -117,6 +118,7 @@ Public Class QiDianNew
                 ' that result parses.
                 PictureBox2.Visible = False
                 If e.Cancelled = True Then
+                    startRunBGSearch()
                     Exit Sub
                 Else
                     Dim mHTML As String = ""
@@ -475,12 +477,12 @@ Public Class QiDianNew
 
     ''' <summary>
     ''' Refresh clears every row and restarts the chain from list 1. If a download is still running,
-    ''' startRunBGSearch only calls CancelAsync and starts nothing. That download still finishes,
-    ''' and its handler continues the chain from the reset counter.
+    ''' startRunBGSearch only calls CancelAsync, and the cancelled run then starts list 1.
     ''' </summary>
     Private Sub UpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateToolStripMenuItem.Click
         DVListTree.Rows.Clear()
         mIPage = 1
+        mType = ""
         mSearchUrl = "http://www.qidian.com/Book/BookStore.aspx?ChannelId=-1&SubCategoryId=-1&PageIndex=1&OrderId=" & mIPage.ToString & "&P=All"
         startRunBGSearch()
     End Sub

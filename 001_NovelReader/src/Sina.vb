@@ -53,8 +53,9 @@ Public Class Sina
         Try
             Dim worker As BackgroundWorker = TryCast(sender, BackgroundWorker)
             ' The page source becomes e.Result and is read back in
-            ' bwAsyncSearch_RunWorkerCompleted. The local worker is not used.
+            ' bwAsyncSearch_RunWorkerCompleted. A cancelled run is marked so.
             e.Result = modWeb.GetSourceHtml(mSearchUrl)
+            If worker.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
@@ -63,7 +64,7 @@ Public Class Sina
         '网页源码
         Try
             ' A call made while a fetch is running does not start another one; it only requests
-            ' cancellation.
+            ' cancellation, and the cancelled run then fetches the current mSearchUrl.
             If Me.m_AsyncWorkerSearch.IsBusy Then
                 Me.m_AsyncWorkerSearch.CancelAsync()
             Else
@@ -248,6 +249,8 @@ Public Class Sina
                     End Select
                     ' The worker has finished by the time this handler runs, so IsBusy is false
                     ' and this call starts the next fetch.
+                    startRunBGSearch()
+                Else
                     startRunBGSearch()
                 End If
             End If

@@ -43,13 +43,14 @@ Public Class TianYaChap
             Dim worker As System.ComponentModel.BackgroundWorker
             worker = TryCast(sender, System.ComponentModel.BackgroundWorker)
             e.Result = GetSourceHtml(Me.mSearchUrl)
+            If worker.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub
     ''' <summary>
-    ''' If a fetch is already running, this only requests cancellation and does not start a new
-    ''' fetch.
+    ''' If a fetch is already running, this only requests cancellation; the cancelled run then
+    ''' starts a fetch of the current mSearchUrl.
     ''' </summary>
     Public Sub startRunBGSearch()
         Try
@@ -81,8 +82,8 @@ Public Class TianYaChap
         End With
     End Sub
     ''' <summary>
-    ''' Runs on the UI thread. Leaving on error or cancellation skips the page counter and the next
-    ''' fetch, which ends the chain.
+    ''' Runs on the UI thread. Leaving on error skips the page counter and the next fetch, which
+    ''' ends the chain; a cancelled run fetches the current mSearchUrl again.
     ''' </summary>
     Private Sub bwAsyncSearch_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim strContent As String, strNextPage As String
@@ -92,6 +93,7 @@ Public Class TianYaChap
                 Exit Sub
             End If
             If e.Cancelled Then
+                Me.startRunBGSearch()
                 Exit Sub
             End If
 

@@ -36,8 +36,8 @@ Public Class HomeListsTests
 
     Private Const Tieba As String = "http://tieba.baidu.com/f?ct=536870912&sn=%CE%C4%D1%A7%D2%D5%CA%F5&bs=%CD%F8%C2%E7%D0%A1%CB%B5&rn=200&cm=1101&tn=simpleCategory&pn="
 
-    Private Shared Function TiebaPage(ByVal name As String) As String
-        Return String.Concat(Enumerable.Range(0, 9).Select(Function(i) "<tr><td><a href=/f?kw=" & i & " target=_blank>" & name & i & "</a></td></tr>" & vbLf))
+    Private Shared Function TiebaPage(ByVal name As String, Optional ByVal count As Integer = 9) As String
+        Return String.Concat(Enumerable.Range(0, count).Select(Function(i) "<tr><td><a href=/f?kw=" & i & " target=_blank>" & name & i & "</a></td></tr>" & vbLf))
     End Function
 
     <Fact>
@@ -54,6 +54,16 @@ Public Class HomeListsTests
                    ' 刷新 starts again from pn=1, which the site lacks: pn=10 alone is left
                    home.BaiduBook1.UpdateToolStripMenuItem.PerformClick()
                    Assert.True(WaitFor(Function() grid.RowCount = 2 AndAlso grid.Rows(0).Cells(0).Value.ToString = "1  贴吧乙1"), "tieba after refresh")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Tieba_PutsTheTitlesLeftAfterTheLastFullRowIntoAShorterRow()
+        Lay(Tieba & "0", TiebaPage("贴吧丙", 11))
+        OnHome(Sub(frm, home)
+                   Dim grid As DataGridView = home.BaiduBook1.DVList
+                   Assert.True(WaitFor(Function() grid.RowCount = 3), "tieba rows")
+                   Assert.Equal({"9  贴吧丙9", "10  贴吧丙10", "", ""}, grid.Rows(2).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value.ToString))
                End Sub)
     End Sub
 
