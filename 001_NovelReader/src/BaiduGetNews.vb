@@ -83,9 +83,10 @@ Public Class BaiduGetNews
             Else
 
                 imageString = ""
-                ' An empty download neither advances the page nor calls iniSwf, so the loading
-                ' sequence simply stops there.
-                If (e.Result.ToString() <> "") Then
+                ' An empty or failed download calls iniSwf like a page without pictures.
+                If (e.Result Is Nothing OrElse e.Result.ToString() = "") Then
+                    Me.mfrmSwf.iniSwf()
+                ElseIf (e.Result.ToString() <> "") Then
                     Dim imgSearch As New VIPSearch.BookGet
                     imageString = imgSearch.GetBaiduNewsValue(e.Result.ToString())
 
