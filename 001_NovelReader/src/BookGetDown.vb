@@ -151,6 +151,7 @@ Public Class BookGetDown
             ' Runs on a thread-pool thread and hands the page text to the completion handler as
             ' Result, reading the _URL that was set before the run started.
             e.Result = GetSourceHtml(_URL)
+            If worker.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ' Errors are handled here instead of being rethrown, so the completion handler sees a
             ' null e.Error even when the fetch failed.
@@ -159,8 +160,8 @@ Public Class BookGetDown
     End Sub
 
     ''' <summary>
-    ''' When the worker is busy, this only requests cancellation and returns, so the caller's
-    ''' request does not start a new fetch.
+    ''' When the worker is busy, this only requests cancellation and returns; the cancelled run
+    ''' then starts a fetch of the _URL that the caller has set.
     ''' </summary>
     Public Sub startRunBGSearch()
         Try
@@ -184,9 +185,11 @@ Public Class BookGetDown
             If Not (e.Error Is Nothing) Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
+                startRunBGSearch()
             Else
                 Dim STRTemp As String = ""
-                ' An empty page updates nothing and ends the chain.
+                ' An empty page of the list updates nothing; an empty row page marks its row
+                ' with image 10 and goes on with the next row.
                 If Not e.Result.ToString = "" Then
 
                     Select Case mType
@@ -250,10 +253,24 @@ Public Class BookGetDown
                                 startRunBGSearch()
                             End If
                     End Select
+                ElseIf mType <> "" AndAlso mRow > 0 Then
+                    Me.DVList.Rows(mRow - 1).Cells("状态").Value = ImageListFlag.Images(10)
+                    resolveNextRow()
                 End If
             End If
         Catch ex As Exception
+            ShowStandardError(ex, "bwAsyncSearch_RunWorkerCompleted")
         End Try
+    End Sub
+
+    Private Sub resolveNextRow()
+        If mRow <= Me.DVList.RowCount - 1 Then
+            mType = "download"
+            _URL = Me.DVList.Rows(mRow).Cells("link").Value.ToString
+            mRow = mRow + 1
+            Me.DVList.Rows(mRow - 1).Cells("状态").Value = ImageListFlag.Images(8)
+            startRunBGSearch()
+        End If
     End Sub
     ''' <summary>
     ''' Only the name and download columns react, and a row index of -1 skips header clicks. Passing

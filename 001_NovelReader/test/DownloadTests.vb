@@ -70,6 +70,27 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub FileSearch_ARowWhosePageIsMissingIsMarked_AndTheNextRowsStillResolve()
+        NewDatabase()
+        UseSiteStandIn()
+        Dim row As String = "<tr><td><a href=""http://d.sogou.example/file?id={0}"" target=""_blank"">{1}</a></td><td>1K</td><td>txt</td><td>2009-01-01</td><td><a href=""#"">3条</a></td></tr>"
+        Lay("http://www.sogou.com/file?query=fanren3", "<table>" & String.Format(row, 31, "甲") & String.Format(row, 32, "乙") & String.Format(row, 33, "丙") & "</table>")
+        Lay("http://d.sogou.example/file?id=31", "var furlArr=[""http://files.example/31.txt""];")
+        Lay("http://d.sogou.example/file?id=33", "var furlArr=[""http://files.example/33.txt""];")
+        Run(Sub()
+                Dim frm As frmMain = StartMain()
+                Dim search As New frmNovelSearch With {.KeyWord = "fanren3"}
+                search.Show(frm.DockPanel)
+                search.ToolStripButton2.PerformClick()
+                Dim found As BookGetDown = frm.PropertiesWindow.BookGetDown1
+                Assert.True(WaitFor(Function() found.DVList.RowCount = 3 AndAlso found.DVList.Rows(2).Cells("link").Tag IsNot Nothing), "rows after the missing page not resolved")
+                Assert.Equal("http://files.example/31.txt", found.DVList.Rows(0).Cells("link").Tag)
+                Assert.Null(found.DVList.Rows(1).Cells("link").Tag)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Manager_ReadsAFinishedTxt_CopiesDeletesRefreshesAndClears()
         UseSiteStandIn()
         Dim file1 As String = Saved("读完.txt")
