@@ -50,8 +50,7 @@ Public Class BookSearch
     ''' <summary>
     ''' Runs on a thread-pool thread and only downloads: e.Result becomes the raw HTML. If
     ''' GetSourceHtml throws, the exception is reported here, e.Error stays Nothing and e.Result
-    ''' stays Nothing, so the completion handler's e.Result.ToString throws into its own empty Catch
-    ''' and mUrlXiaoshuo520 is left non-empty.
+    ''' becomes "", so the completion handler skips parsing and still clears mUrlXiaoshuo520.
     ''' </summary>
     Private Sub AWSearchXiaoshuo520_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
@@ -60,6 +59,7 @@ Public Class BookSearch
             e.Result = GetSourceHtml(mUrlXiaoshuo520)
 
         Catch ex As Exception
+            e.Result = ""
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub
@@ -541,7 +541,7 @@ Public Class BookSearch
             ListBox1.Items.Clear()
             My.Settings.SearchHistory = ""
             ListBox1.Visible = False
-        Else
+        ElseIf ListBox1.SelectedIndex > -1 Then
             TextBoxKey.Text = ListBox1.Text
             Button1_Click(Nothing, Nothing)
         End If
