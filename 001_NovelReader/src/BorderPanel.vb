@@ -18,11 +18,13 @@ Class BorderPanel
     ' Overrides the OnPaint Event and draws the Border
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        Dim rect As Rectangle = e.ClipRectangle
-        ' The rectangle follows e.ClipRectangle, so it outlines only the area being repainted. A
+        Dim rect As Rectangle = Me.ClientRectangle
+        ' The rectangle follows the client area, so it outlines the whole panel. A
         ' zero-width pen draws one pixel, and the minus 1 keeps the right and bottom edges
         ' visible.
-        e.Graphics.DrawRectangle(New Pen(clr, 0), rect.X, rect.Y, rect.Width - 1, rect.Height - 1)
+        Using borderPen As New Pen(clr, 0)
+            e.Graphics.DrawRectangle(borderPen, rect.X, rect.Y, rect.Width - 1, rect.Height - 1)
+        End Using
     End Sub
 
 End Class
