@@ -123,7 +123,7 @@ Public Class ChapDownload
             mSearchUrl = _DVList.Rows(mRows).Cells("link").Value.ToString
             ' Sets the first cell to image index 6 while the row is fetched; the completed handler
             ' later sets it to index 0.
-            _DVList.Rows(mRows).Cells(0).Value = frmNC.ImageListFlag.Images(6)
+            _DVList.Invoke(New MethodInvoker(AddressOf setDownloadingFlag))
 
             ' The fetcher is picked by a substring test on the URL, checked in order: "douban"
             ' uses GetSourceUtf8, "shulou" uses GetHtml, and any other URL uses GetSourceHtml.
@@ -143,6 +143,10 @@ Public Class ChapDownload
 
         End Try
 
+    End Sub
+
+    Private Sub setDownloadingFlag()
+        _DVList.Rows(mRows).Cells(0).Value = frmNC.ImageListFlag.Images(6)
     End Sub
 
     ''' <summary>
@@ -180,6 +184,11 @@ Public Class ChapDownload
                 Return
             ElseIf e.Cancelled Then
 
+                Return
+            End If
+            If e.Result Is Nothing Then
+                If _PBar.Visible AndAlso mRows > _DVList.RowCount - 1 Then frmNC.TabText = frmNC.Title + " 完成"
+                _PBar.Visible = False
                 Return
             End If
             Dim Content As String = ""
@@ -233,9 +242,9 @@ Public Class ChapDownload
                 ' the same second in insert order. ChapUpdate reads the latest chapter by BC_SORT
                 ' DESC.
                 cmd(12, i) = "BC_SORT〓" + Format(Now, "yyyyMMddHHmmss") + Format((G_SORT_COUNT), "000000")
-                ' "hh" is the 12-hour clock, so these stored times carry no AM/PM marker.
-                cmd(13, i) = "BC_CREATE_DATE〓" + Format(Now, "yyyy-MM-dd hh:mm:ss")
-                cmd(14, i) = "BC_UPDATE_DATE〓" + Format(Now, "yyyy-MM-dd hh:mm:ss")
+                ' "HH" is the 24-hour clock, so these stored times need no AM/PM marker.
+                cmd(13, i) = "BC_CREATE_DATE〓" + Format(Now, "yyyy-MM-dd HH:mm:ss")
+                cmd(14, i) = "BC_UPDATE_DATE〓" + Format(Now, "yyyy-MM-dd HH:mm:ss")
                 cmd(15, i) = "BC_USER〓" + sysParams(1)
                 G_SORT_COUNT += 1
                 Dim mrg As New DatabaseBackDo
@@ -275,7 +284,7 @@ Public Class ChapDownload
             End If
             startRunBGSearch()
         Catch ex As Exception
-
+            ShowStandardError(ex, "bwAsyncSearch_RunWorkerCompleted ChapDownload")
         End Try
 
     End Sub
@@ -431,7 +440,7 @@ Public Class ChapUpdate
                 End While
                 mSearchUrl = _DVList.Rows(mRows).Cells(4).Value.ToString
 
-                _DVList.Rows(mRows).Cells(2).Value = "检查更新..."
+                _DVList.Invoke(New MethodInvoker(AddressOf setCheckingStatus))
             End If
             ' In single-book mode no row is touched and the preset mSearchUrl is fetched.
             e.Result = GetSourceHtml(mSearchUrl)
@@ -441,6 +450,10 @@ Public Class ChapUpdate
 
         End Try
 
+    End Sub
+
+    Private Sub setCheckingStatus()
+        _DVList.Rows(mRows).Cells(2).Value = "检查更新..."
     End Sub
 
     ''' <summary>
@@ -630,8 +643,8 @@ Public Class ChapUpdate
                             ' The sort suffix is the record's index in this batch, e.g. the third
                             ' record gets 000002, so a batch keeps its list order.
                             cmd(12, i) = "BC_SORT〓" + Format(Now, "yyyyMMddHHmmss") + Format((i), "000000")
-                            cmd(13, i) = "BC_CREATE_DATE〓" + Format(Now, "yyyy-MM-dd hh:mm:ss")
-                            cmd(14, i) = "BC_UPDATE_DATE〓" + Format(Now, "yyyy-MM-dd hh:mm:ss")
+                            cmd(13, i) = "BC_CREATE_DATE〓" + Format(Now, "yyyy-MM-dd HH:mm:ss")
+                            cmd(14, i) = "BC_UPDATE_DATE〓" + Format(Now, "yyyy-MM-dd HH:mm:ss")
                             cmd(15, i) = "BC_USER〓" + sysParams(1)
                             i += 1
                         End If
