@@ -36,7 +36,7 @@ Public Class RatingCell
         End If
 
         'Draw the cell, using the cell value specific to this cell.
-        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedImage, errorText, cellStyle, advancedBorderStyle, (paintParts And Not DataGridViewPaintParts.ContentForeground))
+        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedImage, errorText, cellStyle, advancedBorderStyle, paintParts)
     End Sub
 
     ''' <summary>
