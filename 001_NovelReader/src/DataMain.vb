@@ -382,6 +382,11 @@ Public Class DataMain
                                             ' Advance; once mRows passes the last index every row
                                             ' has been fetched.
                                             mRows += 1
+                                            If _BOOK_ID <> "" Then
+                                                While mRows <= Me.DVList.RowCount - 1 AndAlso Me.DVList.Rows(mRows).Cells("content").Value.ToString.Trim <> ""
+                                                    mRows += 1
+                                                End While
+                                            End If
 
                                             If mRows > Me.DVList.RowCount - 1 Then
 
@@ -532,7 +537,7 @@ Public Class DataMain
                                     ' The newest stored chapter is whichever of the first and last
                                     ' rows has the larger sort key, so this works in either grid
                                     ' order; its title is looked up only once.
-                                    If CSng(Me.DVList.Rows(0).Cells(8).Value.ToString) > CSng(Me.DVList.Rows(Me.DVList.RowCount - 1).Cells(8).Value.ToString) Then
+                                    If CDec(Me.DVList.Rows(0).Cells(8).Value.ToString) > CDec(Me.DVList.Rows(Me.DVList.RowCount - 1).Cells(8).Value.ToString) Then
                                         strNext = Me.DVList.Rows(0).Cells(1).Value.ToString
                                     Else
                                         strNext = Me.DVList.Rows(Me.DVList.RowCount - 1).Cells(1).Value.ToString
@@ -835,9 +840,9 @@ Public Class DataMain
             ' ToolStripButton3_Click uses as its title.
             Me.Panel1.Text = Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells("标题").Value.ToString & " （ 字数：" & Me.texteditorDetail.Text.Length.ToString & " )"
             Me.Panel1.Tag = Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells("标题").Value.ToString
-            ' A chapter with no content asks for another fetch run; startRunBGSearch does nothing
-            ' while a run is in progress.
-            If Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells("content").Value.ToString.Trim = "" Then
+            ' Once chapter fetching has begun, a chapter with no content asks for another fetch
+            ' run; startRunBGSearch does nothing while a run is in progress.
+            If Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells("content").Value.ToString.Trim = "" AndAlso mType = "content" Then
                 mDo = ""
                 startRunBGSearch()
             End If
@@ -1067,6 +1072,8 @@ Public Class DataMain
                         downloader.DownloadPath = iPath
                         iImage += 1
                         downloader.TryDownload()
+                    Else
+                        iImage += 1
                     End If
                 Else
                     iImage += 1
@@ -1158,6 +1165,7 @@ Public Class DataMain
             Dim Path1 As String = baseDir & tType & "\"
 
             Me.ListView.Items.Clear()
+            Me.ImageList.Images.Clear()
             Dim iImage As Integer = 1
             For Each fImage As String In strFiles.Split("▓")
                 If fImage.IndexOf("http://") > -1 Then
@@ -1166,6 +1174,7 @@ Public Class DataMain
                         Dim fi As Image
                         fi = System.Drawing.Image.FromFile(Path2)
                         Me.ImageList.Images.Add(fi)
+                        fi.Dispose()
                         Me.ListView.Items.Add(iImage.ToString, Me.ImageList.Images.Count - 1)
                         Me.ListView.Items(Me.ListView.Items.Count - 1).Tag = Path2
                         iImage += 1
@@ -1224,6 +1233,7 @@ Public Class DataMain
             My.Settings.TextSize -= 0.1
             texteditorDetail.ZoomFactor = My.Settings.TextSize
         Catch ex As Exception
+            My.Settings.TextSize += 0.1
             texteditorDetail.ZoomFactor = 1
         End Try
     End Sub
@@ -1287,8 +1297,8 @@ Public Class DataMain
                         mValue(10, i) = "BC_FLAG〓" & Me.DVList.Rows(i).Cells("flag").Value.ToString
                         mValue(11, i) = "BC_STATUS〓" & Me.DVList.Rows(i).Cells("download").Value.ToString
                         mValue(12, i) = "BC_SORT〓" & Me.DVList.Rows(i).Cells("sort").Value.ToString
-                        mValue(13, i) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
-                        mValue(14, i) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                        mValue(13, i) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
+                        mValue(14, i) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                         mValue(15, i) = "BC_USER〓" & sysParams(1)
                         Application.DoEvents()
                     Next
@@ -1311,8 +1321,8 @@ Public Class DataMain
                         mValue(10, Me.DVList.RowCount - i - 1) = "BC_FLAG〓" & Me.DVList.Rows(i).Cells("flag").Value.ToString
                         mValue(11, Me.DVList.RowCount - i - 1) = "BC_STATUS〓" & Me.DVList.Rows(i).Cells("download").Value.ToString
                         mValue(12, Me.DVList.RowCount - i - 1) = "BC_SORT〓" & Me.DVList.Rows(i).Cells("sort").Value.ToString
-                        mValue(13, Me.DVList.RowCount - i - 1) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
-                        mValue(14, Me.DVList.RowCount - i - 1) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                        mValue(13, Me.DVList.RowCount - i - 1) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
+                        mValue(14, Me.DVList.RowCount - i - 1) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                         mValue(15, Me.DVList.RowCount - i - 1) = "BC_USER〓" & sysParams(1)
                         Application.DoEvents()
                     Next
@@ -1338,8 +1348,8 @@ Public Class DataMain
                             mValue(10, i) = "BC_FLAG〓" & Me.DVList.Rows(i).Cells("flag").Value.ToString
                             mValue(11, i) = "BC_STATUS〓" & Me.DVList.Rows(i).Cells("download").Value.ToString
                             mValue(12, i) = "BC_SORT〓" & Me.DVList.Rows(i).Cells("sort").Value.ToString
-                            mValue(13, i) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
-                            mValue(14, i) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                            mValue(13, i) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
+                            mValue(14, i) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                             mValue(15, i) = "BC_USER〓" & sysParams(1)
 
                         End If
@@ -1363,8 +1373,8 @@ Public Class DataMain
                             mValue(10, Me.DVList.RowCount - i - 1) = "BC_FLAG〓" & Me.DVList.Rows(i).Cells("flag").Value.ToString
                             mValue(11, Me.DVList.RowCount - i - 1) = "BC_STATUS〓" & Me.DVList.Rows(i).Cells("download").Value.ToString
                             mValue(12, Me.DVList.RowCount - i - 1) = "BC_SORT〓" & Me.DVList.Rows(i).Cells("sort").Value.ToString
-                            mValue(13, Me.DVList.RowCount - i - 1) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
-                            mValue(14, Me.DVList.RowCount - i - 1) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                            mValue(13, Me.DVList.RowCount - i - 1) = "BC_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
+                            mValue(14, Me.DVList.RowCount - i - 1) = "BC_UPDATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                             mValue(15, Me.DVList.RowCount - i - 1) = "BC_USER〓" & sysParams(1)
                         End If
                         Application.DoEvents()
@@ -1557,6 +1567,7 @@ Public Class DataMain
             If mITime > 200 Then
 
                 mITime = 0
+                mUpdate = 0
                 mDo = ""
                 mType = "list"
                 mRows = 0
