@@ -240,7 +240,7 @@ Public Class DatabaseBackDo
         End Select
       End If
     Catch ex As Exception
-
+      ShowStandardError(ex, "bwAsyncSearch_RunWorkerCompleted")
     End Try
   End Sub
 
