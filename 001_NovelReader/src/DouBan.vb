@@ -34,14 +34,15 @@ Public Class DouBan
             ' The downloaded page text becomes e.Result, which bwAsyncSearch_RunWorkerCompleted
             ' parses back on the UI thread.
             e.Result = modWeb.GetSourceUtf8(mSearchUrl)
+            If worker IsNot Nothing AndAlso worker.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork BaiduBook")
         End Try
     End Sub
     Public Sub startRunBGSearch()
         Try
-            ' While a fetch is running, a call only requests cancellation and starts nothing new.
-            ' The caller must call again once the worker is idle to run the search.
+            ' While a fetch is running, a call only requests cancellation; the cancelled run then
+            ' starts a fetch of the current mSearchUrl.
             If m_AsyncWorkerSearch.IsBusy Then
                 m_AsyncWorkerSearch.CancelAsync()
             Else
@@ -66,6 +67,7 @@ Public Class DouBan
                 Return
             ElseIf e.Cancelled Then
                 ' Next, handle the case where the user canceled the operation.
+                startRunBGSearch()
             Else
 
                 Dim MoGuList As String = ""
