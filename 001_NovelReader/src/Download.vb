@@ -194,6 +194,7 @@ Public Class Download
             sql = "delete from TDOWNLOAD where D_ID='" & DVList.Rows(DVList.CurrentCell.RowIndex).Cells(3).Value.ToString.Replace("'", "''") & "'"
             AppDB.ExecuteSql(sysParams, sql)
             DVList.Rows.RemoveAt(mCurrRow)
+            If mCurrRow < mRow - 1 Then mRow = mRow - 1
             If mCurrRow > 0 Then
                 DVList.CurrentCell = DVList.Rows(mCurrRow - 1).Cells(1)
             ElseIf mCurrRow = 0 Then
@@ -242,9 +243,9 @@ Public Class Download
                 Else
                     stype = sPath_dir & ToFileName(DVList.Rows(mRow).Cells(1).Value.ToString & "." & stype)
                 End If
-                DVList.Rows(mRow).Cells(5).Value = stype
-                Database.update_DownloadTable("TDOWNLOAD", "D_ID", DVList.Rows(mRow).Cells(3).Value.ToString(), "D_FILE", stype)
                 If mFileURL.ToLower.IndexOf("http://") > -1 Then
+                    DVList.Rows(mRow).Cells(5).Value = stype
+                    Database.update_DownloadTable("TDOWNLOAD", "D_ID", DVList.Rows(mRow).Cells(3).Value.ToString(), "D_FILE", stype)
                     downloader.FileURL = mFileURL
                     downloader.DownloadPath = stype
                     ' mRow advances before TryDownload, so handlers that fire during the transfer

@@ -203,6 +203,9 @@ Public Class MusciDownload
             strSql = "delete from TMUSIC where M_ID='" & DVList.Rows(DVList.CurrentCell.RowIndex).Cells(2).Value.ToString.Replace("'", "''") & "'"
             DBBase.AppDB.ExecuteSql(sysParams, strSql)
             DVList.Rows.RemoveAt(iRow)
+            If iRow < mRow - 1 Then
+                mRow = mRow - 1
+            End If
             If iRow > 0 Then
                 DVList.CurrentCell = DVList.Rows(iRow - 1).Cells(1)
             ElseIf iRow = 0 Then
@@ -259,9 +262,8 @@ Public Class MusciDownload
             mstrFile = strPath & ToFileNamePart(DVList.Rows(mRow).Cells(8).Value.ToString.Trim) & "." & ToFileNamePart(mstrFile)
         End If
 
-        DVList.Rows(mRow).Cells(5).Value = mstrFile
-
         If url.ToLower.IndexOf("http://") > -1 Then
+            DVList.Rows(mRow).Cells(5).Value = mstrFile
 
             downloader.FileURL = url
             downloader.DownloadPath = mstrFile
@@ -271,6 +273,8 @@ Public Class MusciDownload
             mRow = mRow + 1
 
             downloader.TryDownload()
+        Else
+            mRow = mRow + 1
         End If
 
     End Sub
@@ -329,7 +333,7 @@ Public Class MusciDownload
             End If
             stratDownFile()
         Catch ex As Exception
-
+            ShowStandardError(ex, "downloader_DownloadCompleted")
         End Try
     End Sub
     Private Delegate Sub BooleanMethodInvoker(ByVal value As Boolean)
