@@ -92,7 +92,7 @@ Public Class MusicList
             Dim bw As System.ComponentModel.BackgroundWorker = TryCast(sender, System.ComponentModel.BackgroundWorker)
             ' Whatever GetSourceHtml returns becomes e.Result. If it throws, the exception is
             ' reported here instead of reaching e.Error, so e.Result stays Nothing; the completion
-            ' handler's ToString then fails and its empty Catch leaves the grid untouched.
+            ' handler's ToString then fails and its Catch reports that, leaving the grid untouched.
             e.Result = GetSourceHtml(mSearchUrl)
 
         Catch ex As Exception
@@ -104,8 +104,8 @@ Public Class MusicList
     Dim mIPage As Int32 = 1
     Public Sub startRunBGSearch()
         Try
-            ' PictureBox2 is the busy indicator; only a run that returns a result, without error
-            ' or cancellation, hides it again.
+            ' PictureBox2 is the busy indicator; a run that returns a result, without error
+            ' or cancellation, hides it again, as does a failure while reading that result.
             PictureBox2.Visible = True
             ' A call while a fetch is running only requests cancellation and returns, so the new
             ' mSearchUrl is not fetched and the caller must call again once the worker is idle.
@@ -141,7 +141,7 @@ Public Class MusicList
                 If myCode = "" Then
                 Else
                     ' Rows are cleared before parsing, so if LoadXml rejects the response, for
-                    ' example an HTML page, the empty Catch leaves an empty grid. The counter i
+                    ' example an HTML page, the Catch reports it and leaves an empty grid. The counter i
                     ' relies on this clear to match each new row's index.
                     DVMusic.Rows.Clear()
                     Dim doc As New Xml.XmlDocument  '创建新文档，用来存储xml信息
@@ -194,7 +194,7 @@ Public Class MusicList
 
                         ' speed is compared numerically with each case, so "3" picks d6. Any other
                         ' number falls back to d0, as 0 does.
-                        Select Case speed
+                        Select Case Val(speed)
                             Case 0
                                 myImage = My.Resources.d0
                             Case 1
@@ -227,8 +227,8 @@ Public Class MusicList
                         DVMusic.Rows.Add(False, Title, Singer, album, "添加", "歌词", lision, type, myImage)
 
                         ' Links live in Tags rather than visible cells. The click handler reads
-                        ' ColumnContent for the lyrics link and ColumnSpeed for urls, while
-                        ' ColumnLision keeps download or its urls fallback.
+                        ' ColumnContent for the lyrics link and ColumnLision for download or its
+                        ' urls fallback, while ColumnSpeed keeps urls.
                         DVMusic.Rows(i).Cells("ColumnName").Tag = Title
                         DVMusic.Rows(i).Cells("ColumnLision").Tag = download
                         DVMusic.Rows(i).Cells("ColumnSpeed").Tag = urls
@@ -241,7 +241,8 @@ Public Class MusicList
             End If
 
         Catch ex As Exception
-
+            PictureBox2.Visible = False
+            ShowStandardError(ex, "bwAsyncSearch_RunWorkerCompleted")
         End Try
 
     End Sub
@@ -253,13 +254,13 @@ Public Class MusicList
             Select Case e.ColumnIndex
                 Case 4
 
-                    Dim myFrm As New frmMusicGet
+                    Using myFrm As New frmMusicGet
 
                     ' The row is taken from DVMusic.CurrentCell, which the click has just moved to
                     ' the clicked cell.
                     myFrm.mLrcLink = DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnContent").Tag.ToString
 
-                    myFrm.mDownLink = DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnSpeed").Tag.ToString
+                    myFrm.mDownLink = DVMusic.Rows(DVMusic.CurrentCell.RowIndex).Cells("ColumnLision").Tag.ToString
 
                     ' Modal: the dialog's result fields are read after it closes. The Dispose
                     ' below is needed because a form shown with ShowDialog is not disposed when
@@ -326,6 +327,7 @@ Public Class MusicList
                     End If
 
                     myFrm.Dispose()
+                    End Using
 
 
                 ' Title, artist and album links start a new search. The text goes into the owner's
