@@ -30,7 +30,6 @@ Public Class NoteList
                     dataList.TabIndex = 0
                     dataList.PanelName = "DataList" & G_DataList.ToString()
                     dataList.PanelForm = Me
-                    innerPanel.Controls.Add(dataList)
                     V_Get = item
                     ' A record needs three '◆' fields, and its first field needs four '|' parts; a
                     ' shorter record throws, which ends the loop at the catch while earlier
@@ -50,6 +49,7 @@ Public Class NoteList
                     If FromWebLink.IndexOf("pashu") > -1 Or FromWebLink.IndexOf("bingdi") > -1 Then
                         dataList.Label1.ForeColor = Color.Red
                     End If
+                    innerPanel.Controls.Add(dataList)
                     G_DataList = G_DataList + 1
                     iCount = iCount + 1
 
