@@ -27,6 +27,10 @@ Public Class ReadList
     ''' Set on Escape or exit so the wrapping loop in getList stops at its next check.
     ''' </summary>
     Private mCancel As Boolean = False
+    ''' <summary>
+    ''' True while getList is wrapping lines, so chapter changes wait until it finishes.
+    ''' </summary>
+    Private mWrapping As Boolean = False
     Public Property Content As String = ""
     Public Property BookID As String = ""
     Public Property Title As String = ""
@@ -61,6 +65,7 @@ Public Class ReadList
                 ' example, 101 rows give CInt(50.5)=50, and 50+2 gives 52 pages.
                 Label3.Text = "字数：" & _Content.Length.ToString & " 页数：" & (CInt(_Content.Split(vbLf).Length / 2) + 2)
                 Dim strArray As String() = _Content.Split(vbLf)
+                mWrapping = True
 
 
                 ' Cuts each row into chunks of ReadSize characters, each followed by "|". With
@@ -93,7 +98,7 @@ Public Class ReadList
                     End While
                 Next
                 '将内容保存
-                If _Type = "txt" Then
+                If _Type = "txt" AndAlso mCancel = False Then
                     ' Imported text is overwritten into book\<Title>.vib with the default ANSI
                     ' encoding, in the same "|"-joined form that the "read" branch splits. The
                     ' B_ID of the first returned row becomes BookID.
@@ -113,6 +118,8 @@ Public Class ReadList
         Catch ex As Exception
             ' On error, the message is shown and whatever Result holds so far is returned.
             ShowStandardError(ex, "")
+        Finally
+            mWrapping = False
         End Try
         Return Result
     End Function
@@ -159,9 +166,9 @@ Public Class ReadList
             Catch ex As Exception
 
             End Try
-            ' Fewer than mPage*40+39 entries marks this as the last spread. For example, at mPage
-            ' 0 with 30 lines plus the trailing empty entry, 31 < 39 and mNextChap is set.
-            If strContentResult.Length < (mPage * 40 + 39) Then
+            ' Fewer than mPage*40+42 entries marks this as the last spread. For example, at mPage
+            ' 0 with 40 lines plus the trailing empty entry, 41 < 42 and mNextChap is set.
+            If strContentResult.Length < (mPage * 40 + 42) Then
                 mNextChap = True
             Else
                 mNextChap = False
@@ -208,6 +215,7 @@ Public Class ReadList
             mPage += 1
             getPageContent()
         Else
+            If mWrapping Then Exit Sub
             ' The next chapter comes from MainData: after its handler runs, the editor text
             ' becomes Content and column 1 of the grid's current row becomes Title. The counters
             ' are then reset and the chapter is rebuilt from spread 0.
@@ -225,6 +233,7 @@ Public Class ReadList
             mPage -= 1
             Me.getPageContent()
         Else
+            If mWrapping Then Exit Sub
             ' Mirrors the next-chapter path using MainData's other handler, and also opens at
             ' spread 0.
             Me.MainData.ToolStripButton5_Click(Nothing, Nothing)
@@ -312,10 +321,10 @@ Public Class ReadList
         Try
             Dim mStr As String = InputBox("请输入跳转的页数：", "跳转", "")
             If IsNumeric(mStr) Then
-                ' The entry is 1-based spread numbering, so entering 3 shows spread index 2, pages
-                ' 5 and 6. Non-numeric input is ignored, and a spread past the end shows blank
-                ' labels.
-                mPage = CInt(mStr) - 1
+                ' The entry is a page number as shown in the labels, so entering 5 or 6 shows spread
+                ' index 2, pages 5 and 6. Non-numeric input is ignored, and a spread past the end
+                ' shows blank labels.
+                mPage = (CInt(mStr) - 1) \ 2
                 getPageContent()
             End If
         Catch ex As Exception
