@@ -59,13 +59,15 @@ Public Class Sohu
         Try
             Dim obj2 As BackgroundWorker = TryCast(sender, BackgroundWorker)
             e.Result = modWeb.GetSourceHtml(mSearchUrl)
+            If obj2.CancellationPending Then e.Cancel = True
 
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub
     ''' <summary>
-    ''' While a fetch is running, this only requests cancellation and does not queue another fetch.
+    ''' While a fetch is running, this only requests cancellation; the cancelled run then starts a
+    ''' fetch of the current mSearchUrl.
     ''' </summary>
     Public Sub startRunBGSearch()
         Try
@@ -108,6 +110,7 @@ Public Class Sohu
             End If
             PictureBox2.Visible = False
             If e.Cancelled Then
+                Me.startRunBGSearch()
                 Return
             Else
                 Dim mTotalList As String = ""
@@ -115,7 +118,7 @@ Public Class Sohu
                 Dim mAll As String = ""
                 ' An empty page adds no rows but still falls through to the code that advances to
                 ' the next type.
-                If Not e.Result.ToString = "" Then
+                If e.Result IsNot Nothing AndAlso Not e.Result.ToString = "" Then
 
                     Try
 
