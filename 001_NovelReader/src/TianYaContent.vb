@@ -37,6 +37,7 @@ Public Class TianYaContent
             Dim worker As BackgroundWorker = TryCast(sender, BackgroundWorker)
             e.Result = modWeb.GetSourceHtml(mSearchUrl)
         Catch ex As Exception
+            e.Result = ""
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub
