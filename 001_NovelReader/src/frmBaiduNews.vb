@@ -36,15 +36,17 @@ Public Class BaiduNews
             ' object. This is will be available to the  
             ' RunWorkerCompleted eventhandler.     
             e.Result = GetSourceHtml(mSearchUrl)
+            If worker.CancellationPending Then e.Cancel = True
 
         Catch ex As Exception
+            e.Result = ""
             ShowStandardError(ex, "bwAsyncSearch_DoWork BaiduBook")
         End Try
     End Sub 'bwAsyncSearch_DoWork  
 
     ''' <summary>
     ''' Only starts a fetch when the worker is idle. If a fetch is running, the call only requests
-    ''' cancellation and starts nothing, so a refresh during a fetch has to be repeated.
+    ''' cancellation, and the cancelled run then starts a fetch of the current mSearchUrl.
     ''' </summary>
     Public Sub startRunBGSearch()
         Try
@@ -71,7 +73,7 @@ Public Class BaiduNews
             If Not (e.Error Is Nothing) Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
-
+                startRunBGSearch()
             Else
                 Dim msg As String = ""
 
@@ -240,6 +242,7 @@ Public Class BookGet
             e.Result = GetSourceHtml(mUrl)
 
         Catch ex As Exception
+            e.Result = ""
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
     End Sub 'bwAsyncSearch_DoWork 
