@@ -51,6 +51,7 @@ Public Class frmMusicGet
             ' and takes its failure path.
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
+        e.Cancel = m_AsyncWorkerSearch.CancellationPending
     End Sub
     Public Sub startRunBGSearch()
         Try
@@ -145,6 +146,7 @@ Public Class frmMusicGet
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        If m_AsyncWorkerSearch.IsBusy Then m_AsyncWorkerSearch.CancelAsync()
         Close()
     End Sub
 End Class
