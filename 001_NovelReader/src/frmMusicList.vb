@@ -50,6 +50,7 @@ Public Class frmMusicList
                 ToolStripButton1_Click(Nothing, Nothing)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
