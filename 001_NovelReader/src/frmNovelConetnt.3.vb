@@ -45,6 +45,7 @@ Partial Public Class frmNovelConetnt
                 ' If the dialog returns without booOK set, this window closes and no book record
                 ' is written.
                 If fChap.booOK = False Then
+                    fChap.Dispose()
                     Me.Close()
 
                     Return
@@ -100,6 +101,7 @@ Partial Public Class frmNovelConetnt
                     ' New rows start bold. setSaveData clears the bold and stores BC_BOLD "0" the
                     ' first time a row is opened.
                     DVList.Rows(DVList.RowCount - 1).DefaultCellStyle.Font = fFont
+                    i += 1
 
                 End If
             Next
@@ -171,7 +173,7 @@ Partial Public Class frmNovelConetnt
             For Each dRow In ds.Tables(0).Rows
                 ' When ToolStripButton1.Tag holds a DataSet, a row is added only if its BC_ID is
                 ' not already in that DataSet's first table.
-                If Not ToolStripButton1.Tag Is Nothing Then
+                If TypeOf ToolStripButton1.Tag Is DataSet Then
                     mDs1 = DirectCast(ToolStripButton1.Tag, DataSet)
                     If mDs1.Tables(0).Select("BC_ID='" & dRow("BC_ID").ToString & "'").Length = 0 Then
 
@@ -268,21 +270,21 @@ Partial Public Class frmNovelConetnt
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Sub DVList_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DVList.CellClick
-        ' The paging buttons call this handler with Nothing arguments, so it works from
-        ' CurrentCell rather than from e. In order, it handles a header-row sort, toggles the flag
+        ' The paging buttons call this handler with Nothing arguments, so apart from the header
+        ' check it works from CurrentCell rather than from e. In order, it handles a header-row sort, toggles the flag
         ' on column 0, leaves edit mode, and then opens the current row.
         Try
 
             Try
-                ' The sort branch runs only when the current cell's row index is -1. While
+                ' The sort branch runs only when the clicked cell's row index is -1. While
                 ' ProgressBar1 is visible, sorting is refused.
-                If DVList.CurrentCell.RowIndex = -1 Then
+                If e IsNot Nothing AndAlso e.RowIndex = -1 Then
                     If ProgressBar1.Visible = True Then
                         MsgBox("正在更新或下载内容，不能排序！", vbInformation, "系统提示")
                         Return
                     Else
                         If MsgBox("您确定要改变章节的排序吗？取消请按 No ", vbYesNo + vbInformation, "系统提示") = MsgBoxResult.Yes Then
-                            Select Case DVList.CurrentCell.ColumnIndex
+                            Select Case e.ColumnIndex
                                 Case 1
                                     ' Columns(6).Tag works as the sort toggle. Nothing means the
                                     ' next sort is descending and sets the Tag to "". The Tag set
@@ -518,6 +520,7 @@ Partial Public Class frmNovelConetnt
         mRead.mBackForm = mForm
         mRead.mContent = texteditorDetail.Text
         mRead.ShowDialog()
+        mRead.Dispose()
         mForm.Close()
         mForm.Dispose()
     End Sub
