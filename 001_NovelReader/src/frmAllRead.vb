@@ -288,11 +288,11 @@ Public Class frmAllRead
 
 
             If mPage = 0 Then
-                mIMove = Me.AllRead1.RichTextBox1.Text.IndexOf(mSContent(mIC))
+                mIMove = Me.AllRead1.RichTextBox1.Text.IndexOf(mSContent(mIC), If(mIC = 0, 0, mIMove + mSContent(mIC - 1).Length))
                 Me.AllRead1.RichTextBox1.Select(mIMove, mSContent(mIC).Length + 1)
                 Me.AllRead1.RichTextBox1.SelectionColor = System.Drawing.Color.Black
             Else
-                mIMove = Me.AllRead1.RichTextBox2.Text.IndexOf(mSContent(mIC))
+                mIMove = Me.AllRead1.RichTextBox2.Text.IndexOf(mSContent(mIC), If(mIC = 0, 0, mIMove + mSContent(mIC - 1).Length))
                 Me.AllRead1.RichTextBox2.Select(mIMove, mSContent(mIC).Length + 1)
                 Me.AllRead1.RichTextBox2.SelectionColor = System.Drawing.Color.Black
             End If

@@ -61,7 +61,7 @@ Partial Public Class frmNovelConetnt
     ''' </summary>
     Private Sub DefaultToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultToolStripMenuItem.Click
         Me.texteditorDetail.Font = New Font("微软雅黑", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        My.Settings.DefaultFont = Me.fd.Font
+        My.Settings.DefaultFont = Me.texteditorDetail.Font
         Me.texteditorDetail.ForeColor = Color.Black
         My.Settings.TextColor = Me.texteditorDetail.ForeColor
         Me.texteditorDetail.BackColor = System.Drawing.Color.FromArgb(CType(CType(237, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(253, Byte), Integer))
@@ -96,6 +96,7 @@ Partial Public Class frmNovelConetnt
             Me.texteditorDetail.ZoomFactor = My.Settings.TextSize
         Catch ex As Exception
             Me.texteditorDetail.ZoomFactor = 1.0!
+            My.Settings.TextSize = 1.0!
         End Try
     End Sub
 
@@ -226,7 +227,7 @@ Partial Public Class frmNovelConetnt
     ''' <summary>
     ''' Each tick greys the phrase just read, advances mIC and sets the next interval from the new
     ''' phrase's length. It then finds and blackens the new phrase and returns focus to TextBox1.
-    ''' Running past the last phrase throws an index exception that the empty Catch swallows.
+    ''' After the last phrase the timer stops.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
@@ -236,6 +237,11 @@ Partial Public Class frmNovelConetnt
             Me.texteditorDetail.Select(Me.mIMove, Me.mSContent(Me.mIC).Length + 1)
             Me.texteditorDetail.SelectionColor = Color.Silver
             Me.mIC += 1
+            If Me.mIC >= Me.mSContent.Length Then
+                Me.Timer1.Enabled = False
+                Me.mIC = 0
+                Exit Sub
+            End If
             ' Longer phrases get 100 ms per character and short ones 200 ms, so 15 characters last
             ' 1500 ms while 10 characters last 2000 ms. An empty phrase yields interval 0, which
             ' Timer rejects with an exception.
@@ -244,9 +250,9 @@ Partial Public Class frmNovelConetnt
             Else
                 Me.Timer1.Interval = Me.mSContent(Me.mIC).Length * 200
             End If
-            ' IndexOf searches from the start of the whole text, so the offset is that of the
-            ' phrase's first occurrence.
-            Me.mIMove = Me.texteditorDetail.Text.IndexOf(Me.mSContent(Me.mIC))
+            ' IndexOf searches from the end of the previous phrase, so the offset is that of the
+            ' phrase's next occurrence.
+            Me.mIMove = Me.texteditorDetail.Text.IndexOf(Me.mSContent(Me.mIC), Me.mIMove + Me.mSContent(Me.mIC - 1).Length)
             Me.texteditorDetail.Select(Me.mIMove, Me.mSContent(Me.mIC).Length + 1)
             Me.texteditorDetail.SelectionColor = Color.Black
             Me.TextBox1.Focus()
@@ -312,7 +318,7 @@ Partial Public Class frmNovelConetnt
     ''' start in step. The interval box and label show only while checked.
     ''' </summary>
     Private Sub ToolStripSplitButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripSplitButton1.Click
-        If Not IsNumeric(ToolStripTextBox1.Text.Trim) Then
+        If Not IsNumeric(ToolStripTextBox1.Text.Trim) OrElse CDbl(ToolStripTextBox1.Text.Trim) <= 0 Then
             ToolStripTextBox1.Text = 60
         End If
         My.Settings.AD = Me.ToolStripTextBox1.Text.Trim
@@ -331,7 +337,7 @@ Partial Public Class frmNovelConetnt
     ''' start or stop the timer.
     ''' </summary>
     Private Sub ToolStripTextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.LostFocus
-        If Not IsNumeric(ToolStripTextBox1.Text.Trim) Then
+        If Not IsNumeric(ToolStripTextBox1.Text.Trim) OrElse CDbl(ToolStripTextBox1.Text.Trim) <= 0 Then
             ToolStripTextBox1.Text = 60
         End If
         My.Settings.AD = Me.ToolStripTextBox1.Text.Trim
@@ -396,6 +402,7 @@ Partial Public Class frmNovelConetnt
         Me.ToolStripButton9.Enabled = True
 
         Me.ToolStripButton9.Visible = False
+        Me.ToolStripSeparator12.Visible = False
         Me.texteditorDetail.ReadOnly = True
         Me.texteditorDetail.BackColor = My.Settings.TextBack
     End Sub
@@ -453,7 +460,7 @@ Partial Public Class frmNovelConetnt
             Else
                 If Not Me.ToolStripProgressBar1.Visible Then Me.ToolStripProgressBar1.Visible = True
                 ToolStripProgressBar1.Maximum = e.MaximumProgress
-                ToolStripProgressBar1.Value = e.CurrentProgress
+                ToolStripProgressBar1.Value = Math.Min(Math.Max(e.CurrentProgress, 0), e.MaximumProgress)
             End If
             ' The label shows a percentage computed in Double, so 50 of 200 shows 25%. S11 picks
             ' which caption prefix is shown.
@@ -560,6 +567,7 @@ Partial Public Class frmNovelConetnt
     ''' given regular font and given image 2 in the "  " column.
     ''' </summary>
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+        Dim frmRead As frmReadBook = Nothing
         Try
             If Me.DVList.Rows.Count < 1 Then Exit Sub
             If Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells("bold").Value = "1" Then
@@ -574,7 +582,7 @@ Partial Public Class frmNovelConetnt
             Me.ToolStripLabel1.Text = "  " & Me.DVList.Rows(Me.DVList.CurrentCell.RowIndex).Cells(1).Value.ToString.Replace(vbCr, "").Replace(vbLf, "") & "  ( " & Me.DVList.CurrentCell.RowIndex.ToString & " \ " & Me.DVList.RowCount.ToString & " ) "
             ' The reader gets the chapter text, the tab title, its own form and this form as
             ' MainData, and runs modally.
-            Dim frmRead = New frmReadBook
+            frmRead = New frmReadBook
             frmRead.ReadBook1.BackColor = My.Settings.ReadBackColor
             frmRead.booOK = True
             frmRead.ReadBook1.ReadList1.MainData = Me
@@ -585,7 +593,7 @@ Partial Public Class frmNovelConetnt
         Catch ex As Exception
             ShowStandardError(ex, "ToolStripButton3_Click")
         End Try
-        frmReadBook.Dispose()
+        If frmRead IsNot Nothing Then frmRead.Dispose()
     End Sub
 
     ''' <summary>
