@@ -7,6 +7,8 @@ Imports NovelDB_dao
 Partial Public Class frmNovelConetnt
     Inherits WeifenLuo.WinFormsUI.DockContent
 
+    Private mBoldFont As Font
+
     ''' <summary>
     ''' Makes a keyword literal inside a DataTable LIKE filter. Wildcard and bracket characters are
     ''' wrapped in brackets, and single quotes are doubled so the quoted string is not cut short.
@@ -43,8 +45,9 @@ Partial Public Class frmNovelConetnt
             If ds.Tables(0).Rows.Count <= 0 Then
                 Exit Sub
             End If
-            ' One bold font is made per call and shared by every bold row.
-            Dim myfont As New Font(DVList.DefaultCellStyle.Font, FontStyle.Bold)
+            ' One bold font is kept for the form and shared by every bold row.
+            If mBoldFont Is Nothing Then mBoldFont = New Font(DVList.DefaultCellStyle.Font, FontStyle.Bold)
+            Dim myfont As Font = mBoldFont
             Dim safeKeyWord As String = EscapeLikeValue(KeyWord)
 
             For Each DR As DataRow In ds.Tables(0).Select("BC_CONTENT like '%" & safeKeyWord & "%' or BC_TITLE like '%" & safeKeyWord & "%'")
@@ -137,6 +140,13 @@ Partial Public Class frmNovelConetnt
 
     Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
+    End Sub
+
+    Private Sub frmNovelConetnt_BoldFontDisposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If mBoldFont IsNot Nothing Then
+            mBoldFont.Dispose()
+            mBoldFont = Nothing
+        End If
     End Sub
 
 End Class
