@@ -171,6 +171,7 @@ Public Class frmNovelSearch
             Dim w As ComponentModel.BackgroundWorker = _
                 TryCast(sender, ComponentModel.BackgroundWorker)
             e.Result = GetSourceHtml(mUrlPashu8)
+            If w.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
@@ -195,11 +196,12 @@ Public Class frmNovelSearch
             If e.Error IsNot Nothing Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
+                If mUrlPashu8 <> "" Then m_AWSearchPashu8.RunWorkerAsync()
             Else
                 If PictureBox1.Visible Then PictureBox1.Visible = False
                 Dim mOut As String = ""
                 Dim mOutValue As String = "0"
-                If e.Result.ToString <> "" Then
+                If e.Result IsNot Nothing AndAlso e.Result.ToString <> "" Then
                     Dim oB As New VIPSearch.BookGet
                     mOut = oB.getBookInfo(mUrlPashu8, e.Result.ToString)
                     If mOut <> "" Then
@@ -243,6 +245,7 @@ Public Class frmNovelSearch
             Dim w As ComponentModel.BackgroundWorker = _
                 TryCast(sender, ComponentModel.BackgroundWorker)
             e.Result = GetSourceHtml(mUrl86zw)
+            If w.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
@@ -267,6 +270,7 @@ Public Class frmNovelSearch
             If e.Error IsNot Nothing Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
+                If mUrl86zw <> "" Then m_AWSearch86zw.RunWorkerAsync()
             Else
                 If PictureBox1.Visible Then PictureBox1.Visible = False
                 Dim mOut As String = ""
@@ -315,6 +319,7 @@ Public Class frmNovelSearch
             Dim w As ComponentModel.BackgroundWorker = _
                 TryCast(sender, ComponentModel.BackgroundWorker)
             e.Result = GetSourceHtml(mUrlzuilu)
+            If w.CancellationPending Then e.Cancel = True
         Catch ex As Exception
             ShowStandardError(ex, "bwAsyncSearch_DoWork frmmain")
         End Try
@@ -339,6 +344,7 @@ Public Class frmNovelSearch
             If e.Error IsNot Nothing Then
                 MessageBox.Show(e.Error.Message)
             ElseIf e.Cancelled Then
+                If mUrlzuilu <> "" Then m_AWSearchzuilu.RunWorkerAsync()
             Else
                 If PictureBox1.Visible Then PictureBox1.Visible = False
                 Dim mOut As String = ""
