@@ -59,7 +59,7 @@ Public Class frmPdfMake
             Dim worker As System.ComponentModel.BackgroundWorker = TryCast(sender, System.ComponentModel.BackgroundWorker)
             e.Result = Me.makePDF(_FileName)
         Catch ex As Exception
-            ShowStandardError(ex, "bwAsyncSearch_DoWork AutoUpdate")
+            Throw
         End Try
     End Sub
 
@@ -99,8 +99,10 @@ Public Class frmPdfMake
         Dim pdfDocument As Document = New Document(PageSize.A4, 50, 50, 50, 50) '实例化一个文档对象。第一个参数为幅面尺寸。接下来的4个参数是边距。
         pdfDocument.AddAuthor("QQ100000001") '设置作者。
         pdfDocument.AddCreationDate()
+        Dim pdfStream As FileStream = Nothing
         Try
-            Dim finalPdf As PdfWriter = PdfWriter.GetInstance(pdfDocument, New FileStream(strFile, FileMode.Create))
+            pdfStream = New FileStream(strFile, FileMode.Create)
+            Dim finalPdf As PdfWriter = PdfWriter.GetInstance(pdfDocument, pdfStream)
             pdfDocument.Open()
             ' The font file is the setting PdfFont, a CJK font collection with the face after the
             ' comma (",0" is the first face), and IDENTITY_H lets it encode Chinese text; the
@@ -137,9 +139,15 @@ Public Class frmPdfMake
             Next
         Catch obj As Exception
             System.Console.Error.WriteLine((obj.StackTrace))
+            Throw
+        Finally
+            ' Sits in the Finally so the document is closed even when writing a row fails.
+            Try
+                pdfDocument.Close()
+            Finally
+                If pdfStream IsNot Nothing Then pdfStream.Close()
+            End Try
         End Try
-        ' Sits after the Catch so the document is closed even when writing a row fails.
-        pdfDocument.Close()
         Return True
     End Function
 #End Region
