@@ -55,6 +55,7 @@ Public Class frmWeb
             ' The browser's own error page is detected by its text, and that tab is closed.
             If WebBrowser1.DocumentText.IndexOf("无法显示网页") > -1 Then
                 Me.Close()
+                Exit Sub
             End If
             TabText = Me.WebBrowser1.Document.Title
             Me.Text = TabText
@@ -93,14 +94,14 @@ Public Class frmWeb
     End Sub
 
     Private Sub WebBrowser1_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles WebBrowser1.ProgressChanged
-        ' Progress 0 hides the bar; otherwise the bar's maximum follows the browser's, so 50 of
+        ' Progress 0 or below hides the bar; otherwise the bar's maximum follows the browser's, so 50 of
         ' 200 shows as 25%.
-        If e.CurrentProgress = 0 Then
+        If e.CurrentProgress <= 0 Then
             If Me.ProgressBar1.Visible = True Then Me.ProgressBar1.Visible = False
         Else
             If Me.ProgressBar1.Visible = False Then Me.ProgressBar1.Visible = True
             Me.ProgressBar1.Maximum = CInt(e.MaximumProgress)
-            Me.ProgressBar1.Value = CInt(e.CurrentProgress)
+            Me.ProgressBar1.Value = CInt(Math.Min(e.CurrentProgress, e.MaximumProgress))
         End If
         Me.ProgressBar1.Text = (e.CurrentProgress / e.MaximumProgress * 100).ToString + "%"
     End Sub
