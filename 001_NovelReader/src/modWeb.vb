@@ -86,16 +86,20 @@ Module modWeb
         '获取WEB源文件
         Dim strHTML As String = ""
 
+        Dim myWebResponse As HttpWebResponse = Nothing
         Try
             Dim myWebRequest As HttpWebRequest = WebRequest.Create(SourcestrUrl)
             myWebRequest.Timeout = 200000
-            Dim myWebResponse As HttpWebResponse
             myWebResponse = myWebRequest.GetResponse()
             Dim ReceiveStream As Stream = myWebResponse.GetResponseStream()
             Dim sr As StreamReader = New StreamReader(ReceiveStream, System.Text.Encoding.Default)
             strHTML = sr.ReadToEnd()
             ReceiveStream.Close()
         Catch ex As Exception
+        Finally
+            If myWebResponse IsNot Nothing Then
+                myWebResponse.Close()
+            End If
         End Try
 
         Return strHTML
@@ -109,16 +113,20 @@ Module modWeb
         '获取WEB源文件
         Dim strHTML As String = ""
 
+        Dim myWebResponse As HttpWebResponse = Nothing
         Try
             Dim myWebRequest As HttpWebRequest = WebRequest.Create(SourcestrUrl)
             myWebRequest.Timeout = 200000
-            Dim myWebResponse As HttpWebResponse
             myWebResponse = myWebRequest.GetResponse()
             Dim ReceiveStream As Stream = myWebResponse.GetResponseStream()
             Dim sr As StreamReader = New StreamReader(ReceiveStream, System.Text.Encoding.UTF8)
             strHTML = sr.ReadToEnd()
             ReceiveStream.Close()
         Catch ex As Exception
+        Finally
+            If myWebResponse IsNot Nothing Then
+                myWebResponse.Close()
+            End If
         End Try
 
         Return strHTML
@@ -256,7 +264,7 @@ Module modWeb
         If strContent.Trim() <> "" Then
             Dim strBig As String = "<!-- v.*?v-->"
             Dim m As System.Text.RegularExpressions.MatchCollection = New Regex(strBig, RegexOptions.IgnoreCase).Matches(strContent)
-            strContent = m(m.Count - 1).Value.Replace("<!-- v", "").Replace("v-->", "")
+            strContent = If(m.Count > 0, m(m.Count - 1).Value.Replace("<!-- v", "").Replace("v-->", ""), "")
         End If
         Return strContent
     End Function
