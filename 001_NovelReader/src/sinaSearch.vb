@@ -119,9 +119,9 @@ Public Class SinaSearch
             Content = Content.ToLower
             Content = Content.Replace(vbCr, "")
             Content = Content.Replace(vbLf, "")
-            ' A page without the no-data message is parsed as a result list. A page that contains
-            ' it is read by the single-book branch.
-            If Content.IndexOf("对不起，没查询到任何数据") = -1 Then
+            ' A page without the no-data message is parsed as a result list when it has result
+            ' blocks, and otherwise by the single-book branch. A page that contains it adds nothing.
+            If Content.IndexOf("对不起，没查询到任何数据") = -1 AndAlso Content.IndexOf("<div class=""blkinfo"">") <> -1 Then
                 mPattern = "<div class=""blkinfo"">.*?</div>".ToLower
                 mRegex = New Regex(mPattern, RegexOptions.IgnoreCase)
                 mMatchCollection = mRegex.Matches(Content)
@@ -167,7 +167,7 @@ Public Class SinaSearch
                         End If
                     End If
                 Next
-            Else
+            ElseIf Content.IndexOf("对不起，没查询到任何数据") = -1 Then
                 Content = Content.Replace(vbCr, "")
                 Content = Content.Replace(vbLf, "")
                 ' Existing "▓" characters are removed first, so only the labels below split the
