@@ -140,6 +140,7 @@ Public Class BookGet
                     Dim strBook As String = mst
                     If strBook.Trim <> "" Then
                         Dim strL As String = ""
+                        strMr = ""
                         ' The href pattern requires a space right after the closing quote, so an
                         ' href that is the last attribute before ">" is not counted.
                         mys = "href="".*?"" ".ToLower
@@ -147,8 +148,8 @@ Public Class BookGet
                         iMatchCol = 0
                         iEnd = myMatchCollection.Count - 1
                         ' The loop body runs at most once, and only when the cell has four or more
-                        ' matching hrefs; it takes the fourth. When a cell has fewer, strMr keeps
-                        ' the link found for the previous cell, or "" for the first cell.
+                        ' matching hrefs; it takes the fourth. When a cell has fewer, strMr stays
+                        ' "", as it is cleared at the start of each cell.
                         For i = 3 To iEnd
                             strL = myMatchCollection(i).Value
                             strMr = getLink(myMatchCollection(i).Value)
@@ -216,7 +217,7 @@ Public Class BookGet
                         iMatchCol = 0
                         iEnd = myMatchCollection.Count - 1
                         strMr = myMatchCollection(2).Value.Replace("href=""", "")
-                        strMr = Microsoft.VisualBasic.Left(strMr, strMr.LastIndexOf("/")) & "/List.shtm"
+                        strMr = Microsoft.VisualBasic.Left(strMr, Math.Max(0, strMr.LastIndexOf("/"))) & "/List.shtm"
                         Dim myArray() As String = strRet.Split("|")
                         ' Needs at least seven fields in strRet. Field 2 leads the record, fields
                         ' 5, 0, 1, 3 and 4 fill the bracketed details, and field 6 becomes the
@@ -245,13 +246,14 @@ Public Class BookGet
                         Dim strBook As String = bookst
                         If strBook.Trim <> "" Then
                             Dim stm As String
+                            strMr = ""
                             myPattern = "href="".*?"">".ToLower
                             myMatchCollection = (New System.Text.RegularExpressions.Regex(myPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)).Matches(strBook)
                             iMatchCol = 0
                             iEnd = myMatchCollection.Count - 1
                             ' Runs at most once, and only if the row holds two or more hrefs; it
                             ' takes the second one, cut between 'href="' and '" target='. With
-                            ' fewer hrefs, strMr keeps the previous row's value.
+                            ' fewer hrefs, strMr stays "".
                             For i = 1 To iEnd
                                 stm = myMatchCollection(i).Value
                                 strMr = getMidString(stm, "href=""", """ target=")
@@ -336,6 +338,7 @@ Public Class BookGet
                     For Each bookst As String In BookList.Split("▓")
                         Dim strBook As String = bookst
                         If strBook.Trim <> "" Then
+                            strMr = ""
                             myPattern = "href="".*?"">".ToLower
                             myMatchCollection = (New System.Text.RegularExpressions.Regex(myPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)).Matches(strBook)
                             iMatchCol = 0
@@ -962,9 +965,11 @@ Public Class BookGet
                             ' the result, prefixed with "图：" and followed by a line break. The
                             ' block's text is appended after it.
                             If mString.IndexOf("src=""") > -1 Then
-                                strSplitResult = getMidString(mString, "src=""", ".jpg""") & ".jpg"
+                                strSplitResult = getMidString(mString, "src=""", ".jpg""")
+                                If strSplitResult <> "" Then strSplitResult = strSplitResult & ".jpg"
                                 If strSplitResult = "" Then
-                                    strSplitResult = getMidString(mString, "src=""", ".gif""") & ".gif"""
+                                    strSplitResult = getMidString(mString, "src=""", ".gif""")
+                                    If strSplitResult <> "" Then strSplitResult = strSplitResult & ".gif"
                                 End If
                                 If strSplitResult <> "" Then
                                     strSplitResult = "图：" & strSplitResult & vbCrLf
@@ -1742,7 +1747,7 @@ Public Class BookGet
                 strLink = myMatchCollection(myMatchCollection.Count - 1).Value
             End If
             If Not strLink = "" Then
-                strLink = Microsoft.VisualBasic.Left(strLink, strLink.LastIndexOf("/"))
+                strLink = Microsoft.VisualBasic.Left(strLink, Math.Max(0, strLink.LastIndexOf("/")))
             End If
             strLink = strLink.Replace("href=""", "")
         Catch ex As Exception
