@@ -3,6 +3,7 @@ Imports System.Collections.Specialized
 ''' <summary>
 ''' 人事异常异常类
 ''' </summary>
+<Serializable()>
 Public Class ACException
    Inherits ApplicationException
 
@@ -82,6 +83,7 @@ Public Class ACException
    ''' <param name="errorCode">消息代码</param>
    ''' <param name="innerException">异常对象</param>
    Public Sub New(ByVal sysParams As String(), ByVal errorCode As String, ByVal innerException As Exception)
+      MyBase.New(Nothing, innerException)
       Me.InitializeEnvironmentInformation()
       Me.m_message = ResourceCenter.ReadErrorMessage(sysParams, errorCode)
       Me.m_innerException = innerException
@@ -96,6 +98,7 @@ Public Class ACException
    ''' <param name="isPrefix">附加的错误消息放置在最前面（true），或者最后面（false）</param>
    ''' <param name="innerException">异常对象</param>
    Public Sub New(ByVal sysParams As String(), ByVal errorCode As String, ByVal errorMessage As String, ByVal isPrefix As Boolean, ByVal innerException As Exception)
+      MyBase.New(Nothing, innerException)
       Me.InitializeEnvironmentInformation()
       Me.m_message = ResourceCenter.ReadErrorMessage(sysParams, errorCode)
       If errorMessage Is Nothing Then
@@ -118,6 +121,7 @@ Public Class ACException
    ''' <param name="suffixErrorMessage">后缀错误消息</param>
    ''' <param name="innerException">异常对象</param>
    Public Sub New(ByVal sysParams As String(), ByVal errorCode As String, ByVal prefixErrorMessage As String, ByVal suffixErrorMessage As String, ByVal innerException As Exception)
+      MyBase.New(Nothing, innerException)
       Me.InitializeEnvironmentInformation()
       If prefixErrorMessage Is Nothing Then
          prefixErrorMessage = String.Empty
