@@ -29,7 +29,7 @@ Public Class AppDB
             End If
             Dim str As String
             For Each str In FieldAndValue
-                If str.IndexOf("〓") > 0 Then
+                If Not str Is Nothing AndAlso str.IndexOf("〓") > 0 Then
                     Dim fv() As String = str.Split("〓"c)
                     dr(fv(0)) = fv(1)
                 End If
@@ -182,7 +182,15 @@ Public Class AppDB
             fc.Add(fd)
             Dim strWhere As String = BuildSql.BuildAndSqlWhere(sysParams, fc)
             Dim sqlString As String = "select * from " & Table & " WHERE " & strWhere
-            Dim ds As DataSet = DbUtil.GetDataSetTable(sysParams, sqlString, Table)
+            Dim ds As DataSet = Nothing
+            Select Case sysParams(6)
+                Case "0"
+                    ds = DbUtil.GetDataSetTable(sysParams, sqlString, Table)
+                Case Else
+                    My.Settings.DBBase_localhost_WebService = sysParams(7)
+                    Dim ws As New DBBase.localhost.WebService
+                    ds = ws.GetDataSetTable(sysParams, sqlString, Table)
+            End Select
             If ds.Tables(0).Rows.Count > 0 Then
                 ds.Tables(0).Rows(0).BeginEdit()
                 Dim str As String
@@ -375,7 +383,7 @@ Public Class AppDB
             sql += " where " & strQuery
         End If
         If strFields <> "" Then
-            sql = Replace(sql, "*", strFields)
+            sql = Replace(sql, "*", strFields, 1, 1)
         End If
         Select Case sysParams(6)
             Case "0"
