@@ -111,14 +111,15 @@ Public Class ComboData
             strSql = "select * from " & strTable
         End If
 
+        Dim strCmd As String = strSql
         If strQuery <> "" Then
-            strSql = strSql & " where " & strQuery
+            strCmd = strCmd & " where " & strQuery
         End If
         If strFieldList <> "" Then
-            strSql = Replace(strSql, "*", strFieldList)
+            strCmd = Replace(strCmd, "*", strFieldList, 1, 1)
         End If
 
-        dataSet = AppDB.getDataSet(sysParams, strSql)
+        dataSet = AppDB.getDataSet(sysParams, strCmd)
 
         i = 0
         j = 0
@@ -157,6 +158,7 @@ Public Class ComboData
         booChange = False
 
         If booUnion = True Then
+            RemoveHandler comName.DropDownClosed, AddressOf comName_DropDownClosed
             AddHandler comName.DropDownClosed, AddressOf comName_DropDownClosed
         End If
 
@@ -188,6 +190,9 @@ Public Class ComboData
                     Exit For
                 End If
             Next
+            If i = comV.Items.Count Then
+                comV.SelectedIndex = 0
+            End If
         End If
     End Sub
 
