@@ -158,7 +158,7 @@ Public Class BuildSql
             strBuilder.Append("=")
             strBuilder.Append(GetFieldValue(fld.FldDataType, fld.FldValue.ToString, ""))
         Next
-        strBuilder.Remove(0, 5)
+        If strBuilder.Length > 0 Then strBuilder.Remove(0, 5)
         Return strBuilder.ToString.Trim
     End Function
 

@@ -223,12 +223,22 @@ Public Class DbUtil
             Dim objConnection As New OleDbConnection(conString)
             Dim objCommand As New OleDbCommand(sql, objConnection)
             objConnection.Open()
-            Return objCommand.ExecuteReader(CommandBehavior.CloseConnection)
+            Try
+                Return objCommand.ExecuteReader(CommandBehavior.CloseConnection)
+            Catch
+                objConnection.Close()
+                Throw
+            End Try
         Else
             Dim objConnection As New SqlConnection(conString)
             Dim objCommand As New SqlCommand(sql, objConnection)
             objConnection.Open()
-            Return objCommand.ExecuteReader(CommandBehavior.CloseConnection)
+            Try
+                Return objCommand.ExecuteReader(CommandBehavior.CloseConnection)
+            Catch
+                objConnection.Close()
+                Throw
+            End Try
         End If
     End Function
 
@@ -249,7 +259,7 @@ Public Class DbUtil
             objCommand.Connection = objConnection
             ' 指定链接对象
             For Each prameter As SqlParameter In paramCol
-                objCommand.Parameters.Add(prameter)
+                objCommand.Parameters.AddWithValue(prameter.ParameterName, prameter.Value)
             Next
             Try
                 objConnection.Open()
@@ -293,14 +303,18 @@ Public Class DbUtil
         If conString.IndexOf("Provider") >= 0 Then
             myConnection = New OleDbConnection(conString)
             myConnection.Open()
-            myDataAdapter = New OleDbDataAdapter
-            myCommand = New OleDbCommand(mySPName, myConnection)
-            myCommand.CommandType = CommandType.StoredProcedure
-            For Each parameter In paramCol
-                myCommand.Parameters.Add(parameter)
-            Next
-            myDataAdapter.SelectCommand = myCommand
-            myDataAdapter.Fill(oDs)
+            Try
+                myDataAdapter = New OleDbDataAdapter
+                myCommand = New OleDbCommand(mySPName, myConnection)
+                myCommand.CommandType = CommandType.StoredProcedure
+                For Each parameter In paramCol
+                    myCommand.Parameters.AddWithValue(parameter.ParameterName, parameter.Value)
+                Next
+                myDataAdapter.SelectCommand = myCommand
+                myDataAdapter.Fill(oDs)
+            Finally
+                myConnection.Close()
+            End Try
         Else
             Dim myDataAdapterSQL As SqlDataAdapter
             Dim myConnectionSQL As SqlConnection
@@ -308,14 +322,18 @@ Public Class DbUtil
             Dim parameterSQL As SqlParameter
             myConnectionSQL = New SqlConnection(conString)
             myConnectionSQL.Open()
-            myDataAdapterSQL = New SqlDataAdapter
-            myCommandSQL = New SqlCommand(mySPName, myConnectionSQL)
-            myCommandSQL.CommandType = CommandType.StoredProcedure
-            For Each parameterSQL In paramCol
-                myCommandSQL.Parameters.Add(parameterSQL)
-            Next
-            myDataAdapterSQL.SelectCommand = myCommandSQL
-            myDataAdapterSQL.Fill(oDs)
+            Try
+                myDataAdapterSQL = New SqlDataAdapter
+                myCommandSQL = New SqlCommand(mySPName, myConnectionSQL)
+                myCommandSQL.CommandType = CommandType.StoredProcedure
+                For Each parameterSQL In paramCol
+                    myCommandSQL.Parameters.Add(parameterSQL)
+                Next
+                myDataAdapterSQL.SelectCommand = myCommandSQL
+                myDataAdapterSQL.Fill(oDs)
+            Finally
+                myConnectionSQL.Close()
+            End Try
         End If
         Return oDs
     End Function
@@ -332,15 +350,19 @@ Public Class DbUtil
         If conString.IndexOf("Provider") >= 0 Then
             myConnection = New OleDbConnection(conString)
             myConnection.Open()
-            myDataAdapter = New OleDbDataAdapter
-            myCommand = New OleDbCommand(mySPName, myConnection)
-            myCommand.CommandType = CommandType.StoredProcedure
-            For Each parameter In paramCol
-                myCommand.Parameters.Add(parameter)
-            Next
-            myDataAdapter.SelectCommand = myCommand
-            startIndex = pageSize * (pageNo - 1)
-            myDataAdapter.Fill(oDs, startIndex, pageSize, tableName)
+            Try
+                myDataAdapter = New OleDbDataAdapter
+                myCommand = New OleDbCommand(mySPName, myConnection)
+                myCommand.CommandType = CommandType.StoredProcedure
+                For Each parameter In paramCol
+                    myCommand.Parameters.AddWithValue(parameter.ParameterName, parameter.Value)
+                Next
+                myDataAdapter.SelectCommand = myCommand
+                startIndex = pageSize * (pageNo - 1)
+                myDataAdapter.Fill(oDs, startIndex, pageSize, tableName)
+            Finally
+                myConnection.Close()
+            End Try
         Else
             Dim myDataAdapterSQL As SqlDataAdapter
             Dim myConnectionSQL As SqlConnection
@@ -348,15 +370,19 @@ Public Class DbUtil
             Dim parameterSQL As SqlParameter
             myConnectionSQL = New SqlConnection(conString)
             myConnectionSQL.Open()
-            myDataAdapterSQL = New SqlDataAdapter
-            myCommandSQL = New SqlCommand(mySPName, myConnectionSQL)
-            myCommandSQL.CommandType = CommandType.StoredProcedure
-            For Each parameterSQL In paramCol
-                myCommandSQL.Parameters.Add(parameterSQL)
-            Next
-            myDataAdapterSQL.SelectCommand = myCommandSQL
-            startIndex = pageSize * (pageNo - 1)
-            myDataAdapterSQL.Fill(oDs, startIndex, pageSize, tableName)
+            Try
+                myDataAdapterSQL = New SqlDataAdapter
+                myCommandSQL = New SqlCommand(mySPName, myConnectionSQL)
+                myCommandSQL.CommandType = CommandType.StoredProcedure
+                For Each parameterSQL In paramCol
+                    myCommandSQL.Parameters.Add(parameterSQL)
+                Next
+                myDataAdapterSQL.SelectCommand = myCommandSQL
+                startIndex = pageSize * (pageNo - 1)
+                myDataAdapterSQL.Fill(oDs, startIndex, pageSize, tableName)
+            Finally
+                myConnectionSQL.Close()
+            End Try
         End If
         Return oDs
     End Function
@@ -404,7 +430,9 @@ Public Class DbUtil
                     objConnection.Close()
                 Catch ex As DBConcurrencyException
                     objConnection.Close()
+                    Return False
                 Finally
+                    objConnection.Close()
                     objDataAdapter.Dispose()
                 End Try
             Next
@@ -439,7 +467,9 @@ Public Class DbUtil
                     objConnection.Close()
                 Catch ex As DBConcurrencyException
                     objConnection.Close()
+                    Return False
                 Finally
+                    objConnection.Close()
                     objDataAdapter.Dispose()
                 End Try
             Next
@@ -461,7 +491,7 @@ Public Class DbUtil
             sb.Append(GetFieldValue(fld.FldDataType, fld.FldValue.ToString, ""))
         Next
 
-        sb.Remove(0, 5)
+        If sb.Length > 0 Then sb.Remove(0, 5)
         Return sb.ToString().Trim()
     End Function
 
@@ -481,7 +511,7 @@ Public Class DbUtil
         If (stringValue.Trim() <> "") Then
             If (stringValue.Trim().Substring(0, 1) <> "(") Then
                 If datatype = FieldDataType.FldString OrElse datatype = FieldDataType.FldDateTime Then
-                    If (stringValue.Substring(1, stringValue.Length - 1).Trim().Substring(0, 1) <> "'") Then
+                    If (stringValue.Trim().Substring(0, 1) <> "'") Then
                         stringValue = "('" & stringValue.Trim().Replace("'", "''").Replace(",", "','") & "')"
                     End If
                 ElseIf datatype = FieldDataType.FldNumber Then
@@ -552,7 +582,7 @@ Public Class DbUtil
             sb.Append("<>")
             sb.Append(GetFieldValue(fld.FldDataType, fld.FldValue.ToString, ""))
         Next
-        sb.Remove(0, 5)
+        If sb.Length > 0 Then sb.Remove(0, 5)
 
         Return sb.ToString().Trim()
     End Function
