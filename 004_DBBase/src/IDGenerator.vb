@@ -29,6 +29,7 @@ Public Class IDGenerator
 		sqlQuery = "UPDATE TIDF"
 		sqlQuery &= " SET IDF_VALUE  = {0} "
 		sqlQuery &= " WHERE IDF_COL = '{1}' "
+		sqlQuery &= " AND IDF_VALUE + IDF_STEP = {0} "
 		sqlQuery = String.Format(sqlQuery, Sequence, Replace(ColID, "'", "''"))
 		Dim ws1 As localhost.WebService
 		Dim ApiFlag As String = SysParams(6)
