@@ -140,18 +140,19 @@ Public Class ListData
          End If
       End If
 
-      If strSql = "" Then
-         strSql = "select * from " & strTable
-      End If
-
-      If strQuery <> "" Then
-         strSql = strSql & " where " & strQuery
+      Dim strStatement As String = strSql
+      If strStatement = "" Then
+         strStatement = "select * from " & strTable
       End If
 
       If strFieldList <> "" Then
-         strSql = Replace(strSql, "*", strFieldList)
+         strStatement = Replace(strStatement, "*", strFieldList, 1, 1)
       End If
-      dataSet = AppDB.getDataSet(sysParams, strSql)
+
+      If strQuery <> "" Then
+         strStatement = strStatement & " where " & strQuery
+      End If
+      dataSet = AppDB.getDataSet(sysParams, strStatement)
 
       i = 0
       j = 0
@@ -174,6 +175,7 @@ Public Class ListData
       booChange = False
 
       If booUnion = True Then
+         RemoveHandler listName.SelectedIndexChanged, AddressOf comName_SelectedIndexChanged
          AddHandler listName.SelectedIndexChanged, AddressOf comName_SelectedIndexChanged
       End If
 
