@@ -87,7 +87,7 @@ Public Shared Function ReadWebErrorMessage(ByVal sysParams As String()) As Strin
  Dim strFirstNo As String = "02.001."
  Dim xn As XmlNode
  For j As Integer = 1 To 99
-	 errorMessageNo = "00000" & CStr(j)
+	 errorMessageNo = CStr(j).PadLeft(6, "0"c)
 	 errorMessageNo = strFirstNo & errorMessageNo
 	 xn = xd.SelectSingleNode("/" & RES_NAME_SPACE & "/" & sysParams(4) & "/Msg_" & errorMessageNo)
 	 If xn Is Nothing Then
@@ -97,7 +97,7 @@ Public Shared Function ReadWebErrorMessage(ByVal sysParams As String()) As Strin
 	 If (errorMessage Is Nothing Or errorMessage = "") Then
 		 errorMessage = "The TipMessage code is not fount!"
 	 End If
-	 strWebErrorMessage.Append("var _ERROR_" & errorMessageNo)
+	 strWebErrorMessage.Append("var _ERROR_" & errorMessageNo.Replace(".", "_") & " = """ & errorMessage.Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n") & """;" & vbCrLf)
  Next
  Return strWebErrorMessage.ToString()
 
