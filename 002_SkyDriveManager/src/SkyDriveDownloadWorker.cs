@@ -73,7 +73,7 @@ namespace SkyDriveManager
 
                         return;
                     }
-                    downloadUrl = getString("href=\"(.+?.livefilestore.com[^\"]+)\"");
+                    downloadUrl = getString("href=\"([^\"]+?.livefilestore.com[^\"]+)\"");
                     if (string.IsNullOrEmpty(downloadUrl))
                     {
                         OnReportMessage(1, "找不到下载连结");

@@ -215,7 +215,7 @@ namespace SkyDriveManager
             {
                 if (userStop)
                     return false;
-                string realUrl = GetHtml(url, "GET") ? decodeString(getString("href=\"(.+?.livefilestore.com[^\"]+)\"")) : "";
+                string realUrl = GetHtml(url, "GET") ? decodeString(getString("href=\"([^\"]+?.livefilestore.com[^\"]+)\"")) : "";
                 if (string.IsNullOrEmpty(realUrl))
                 {
                     OnReportMessage(1, "找不到下载连结: " + url);

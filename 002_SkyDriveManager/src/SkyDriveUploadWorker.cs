@@ -188,7 +188,7 @@ namespace SkyDriveManager
                     // The file page is scraped for the direct file-store link, which is decoded
                     // and then stripped of any ?download suffix, the reverse of what the download
                     // worker does.
-                    downloadUrl = getString("href=\"(.+?.livefilestore.com[^\"]+)\"");
+                    downloadUrl = getString("href=\"([^\"]+?.livefilestore.com[^\"]+)\"");
                     if (string.IsNullOrEmpty(downloadUrl))
                     {
                         OnReportMessage(1, "找不到下载连结");
@@ -283,7 +283,7 @@ namespace SkyDriveManager
                         return;
                     }
 
-                    downloadUrl = getString("href=\"(.+?.livefilestore.com[^\"]+)\"");
+                    downloadUrl = getString("href=\"([^\"]+?.livefilestore.com[^\"]+)\"");
                     if (string.IsNullOrEmpty(downloadUrl))
                     {
                         OnReportMessage(1, "找不到下载连结");
