@@ -446,10 +446,13 @@ namespace SkyDriveManager
 					else if (normal == false && locationString.IndexOf("login.srf?") != -1)
 					{
 						OnReportMessage(1, "出现登入页面, 重新登入...");
+						string savedPostData = postData;
 						if (!ReLogin())
 						{
+							postData = savedPostData;
 							return false;
 						}
+						postData = savedPostData;
 						return GetHtmlContent(url, method, formCookie(url));
 					}
 
@@ -1611,11 +1614,15 @@ namespace SkyDriveManager
 			{
 				string _cookie = m.ToString();
 				// The name is the carried-over character plus the text before the first "="; the
-				// value runs from that "=" up to the first ";".
+				// value runs from that "=" up to the first ";", or up to the closing comma when
+				// there is none.
 				string name = prevValue + _cookie.Substring(0, _cookie.IndexOf("="));
+				int valueEnd = _cookie.IndexOf(";");
+				if (valueEnd == -1)
+					valueEnd = _cookie.Length - 2;
 				string value = _cookie.Substring(
 					_cookie.IndexOf("=") + 1,
-					_cookie.IndexOf(";") - _cookie.IndexOf("=") - 1);
+					valueEnd - _cookie.IndexOf("=") - 1);
 				string domain = "";
 				// The domain is the text after "domain=", cut at the next comma or semicolon; a
 				// cookie without that attribute is stored with an empty domain, which formCookie
@@ -1702,9 +1709,10 @@ namespace SkyDriveManager
 		public string padPasswd(int lengthOfPasswd)
 		{
 			// Returns the start of a fixed padding text, shortened by the length of the account's
-			// stored password, so password plus padding keep the padding text's full length.
+			// stored password (to nothing when it is longer), so password plus padding keep the
+			// padding text's full length.
 			string padWord = "IfYouAreReadingThisYouHaveTooMuchFreeTime";
-			return padWord.Substring(0, padWord.Length - mAccountInstance.UserPassword.Length);
+			return padWord.Substring(0, padWord.Length - Math.Min(mAccountInstance.UserPassword.Length, padWord.Length));
 		}
 		#endregion
 
@@ -1822,11 +1830,11 @@ namespace SkyDriveManager
 					string _fileLink = mc[i].Value.Replace(bakInfo, "").Replace(bakInfo2, "");
 					string _fileName = _fileLink;
 					_fileName =
-						HttpUtility.UrlDecode(_fileName.Substring(
-						_fileName.LastIndexOf("/"), _fileName.Length - _fileName.LastIndexOf("/")));
+						HttpUtility.UrlDecode("/" + _fileName.Substring(
+						_fileName.LastIndexOf("/") + 1));
 
 
-					if (_fileName.IndexOf(".") > -1 & _fileName.Substring(0, 2) != "/.")
+					if (_fileName.IndexOf(".") > -1 && _fileName.Substring(0, 2) != "/.")
 					{
 						fileNameList.Add(_fileName.Replace("/", ""));
 						fileLinkList.Add(_fileLink);
@@ -2078,7 +2086,10 @@ namespace SkyDriveManager
 			normal = true;
 			string conLink = getString("URL=([^\"]+)");
 			if (!GetHtml(conLink, "GET"))
+			{
+				normal = false;
 				return false;
+			}
 			normal = false;
 
 			// Hidden fields from the returned form are URL-encoded and relayed unchanged in the
