@@ -347,9 +347,9 @@ namespace SkyDriveManager
         private void moveUpDownload()
         {
             ListView.SelectedIndexCollection c = myListView5.SelectedIndices;
-            // c[0] is read directly, so at least one row must be selected. If the first selected
+            // c[0] is read only when at least one row is selected. If the first selected
             // row is already at the top, nothing moves, and the block's spacing is kept.
-            if (c[0] > (0))
+            if (c.Count > 0 && c[0] > (0))
             {
                 for (int i = 0; i < c.Count; i++)
                 {
@@ -380,7 +380,7 @@ namespace SkyDriveManager
         private void moveUpUpload()
         {
             ListView.SelectedIndexCollection c = myListView3.SelectedIndices;
-            if (c[0] > (0))
+            if (c.Count > 0 && c[0] > (0))
             {
                 for (int i = 0; i < c.Count; i++)
                 {
@@ -403,7 +403,7 @@ namespace SkyDriveManager
         private void moveUpCompletedUpload()
         {
             ListView.SelectedIndexCollection c = myListView9.SelectedIndices;
-            if (c[0] > (0))
+            if (c.Count > 0 && c[0] > (0))
             {
                 for (int i = 0; i < c.Count; i++)
                 {
@@ -427,7 +427,7 @@ namespace SkyDriveManager
         private void moveUpLogin()
         {
             ListView.SelectedIndexCollection c = myListView1.SelectedIndices;
-            if (c[0] > (0))
+            if (c.Count > 0 && c[0] > (0))
             {
                 for (int i = 0; i < c.Count; i++)
                 {
@@ -453,7 +453,7 @@ namespace SkyDriveManager
         private void moveUpDelete()
         {
             ListView.SelectedIndexCollection c = myListView11.SelectedIndices;
-            if (c[0] > (0))
+            if (c.Count > 0 && c[0] > (0))
             {
                 for (int i = 0; i < c.Count; i++)
                 {
@@ -509,7 +509,7 @@ namespace SkyDriveManager
             int selectedCount = c.Count;
             // If the first selected row is already at row 0, the whole operation is skipped, even
             // when other selected rows sit lower.
-            if (c[0] > (0))
+            if (selectedCount > 0 && c[0] > (0))
             {
                 int index = 0;
                 for (int i = 0; i < selectedCount; i++)
@@ -541,7 +541,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView3.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[0] > (0))
+            if (selectedCount > 0 && c[0] > (0))
             {
                 int index = 0;
                 for (int i = 0; i < selectedCount; i++)
@@ -567,7 +567,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView9.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[0] > (0))
+            if (selectedCount > 0 && c[0] > (0))
             {
                 int index = 0;
                 for (int i = 0; i < selectedCount; i++)
@@ -594,7 +594,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView1.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[0] > (0))
+            if (selectedCount > 0 && c[0] > (0))
             {
                 int index = 0;
                 for (int i = 0; i < selectedCount; i++)
@@ -623,7 +623,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView11.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[0] > (0))
+            if (selectedCount > 0 && c[0] > (0))
             {
                 int index = 0;
                 for (int i = 0; i < selectedCount; i++)
@@ -674,7 +674,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView5.SelectedIndices;
             // If the last selected row is already the final row, nothing moves.
-            if (c[c.Count - 1] < virtualDownloadItemList.Count - 1)
+            if (c.Count > 0 && c[c.Count - 1] < virtualDownloadItemList.Count - 1)
             {
                 // Going from the bottom selected row upward keeps adjacent selections together.
                 // With {1,2} selected, row 2 moves to 3 first, then row 1 moves to 2; going upward
@@ -704,7 +704,7 @@ namespace SkyDriveManager
         private void moveDownUpload()
         {
             ListView.SelectedIndexCollection c = myListView3.SelectedIndices;
-            if (c[c.Count - 1] < virtualUploadItemList.Count - 1)
+            if (c.Count > 0 && c[c.Count - 1] < virtualUploadItemList.Count - 1)
             {
                 for (int i = c.Count - 1; i >= 0; i--)
                 {
@@ -727,7 +727,7 @@ namespace SkyDriveManager
         private void moveDownCompletedUpload()
         {
             ListView.SelectedIndexCollection c = myListView9.SelectedIndices;
-            if (c[c.Count - 1] < completedUploadedList.Count - 1)
+            if (c.Count > 0 && c[c.Count - 1] < completedUploadedList.Count - 1)
             {
                 for (int i = c.Count - 1; i >= 0; i--)
                 {
@@ -750,7 +750,7 @@ namespace SkyDriveManager
         private void moveDownLogin()
         {
             ListView.SelectedIndexCollection c = myListView1.SelectedIndices;
-            if (c[c.Count - 1] < accountInstanceList.Count - 1)
+            if (c.Count > 0 && c[c.Count - 1] < accountInstanceList.Count - 1)
             {
                 for (int i = c.Count - 1; i >= 0; i--)
                 {
@@ -776,7 +776,7 @@ namespace SkyDriveManager
         private void moveDownDelete()
         {
             ListView.SelectedIndexCollection c = myListView11.SelectedIndices;
-            if (c[c.Count - 1] < virtualDeleteItemList.Count - 1)
+            if (c.Count > 0 && c[c.Count - 1] < virtualDeleteItemList.Count - 1)
             {
                 for (int i = c.Count - 1; i >= 0; i--)
                 {
@@ -827,7 +827,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView5.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[c.Count - 1] < virtualDownloadItemList.Count - 1)
+            if (selectedCount > 0 && c[c.Count - 1] < virtualDownloadItemList.Count - 1)
             {
                 int index = 0;
                 // Rows are taken from the lowest selected one upward. Each is inserted just above
@@ -861,7 +861,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView3.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[c.Count - 1] < virtualUploadItemList.Count - 1)
+            if (selectedCount > 0 && c[c.Count - 1] < virtualUploadItemList.Count - 1)
             {
                 int index = 0;
                 for (int i = selectedCount - 1; i >= 0; i--)
@@ -887,7 +887,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView9.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[c.Count - 1] < completedUploadedList.Count - 1)
+            if (selectedCount > 0 && c[c.Count - 1] < completedUploadedList.Count - 1)
             {
                 int index = 0;
                 for (int i = selectedCount - 1; i >= 0; i--)
@@ -914,7 +914,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView1.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[c.Count - 1] < accountInstanceList.Count - 1)
+            if (selectedCount > 0 && c[c.Count - 1] < accountInstanceList.Count - 1)
             {
                 int index = 0;
                 for (int i = selectedCount - 1; i >= 0; i--)
@@ -943,7 +943,7 @@ namespace SkyDriveManager
         {
             ListView.SelectedIndexCollection c = myListView11.SelectedIndices;
             int selectedCount = c.Count;
-            if (c[c.Count - 1] < virtualDeleteItemList.Count - 1)
+            if (selectedCount > 0 && c[c.Count - 1] < virtualDeleteItemList.Count - 1)
             {
                 int index = 0;
                 for (int i = selectedCount - 1; i >= 0; i--)
@@ -1233,9 +1233,14 @@ namespace SkyDriveManager
                 // The stream is opened for reading only, and the file is closed right after
                 // deserialising.
                 FileStream fs = new FileStream(configPath, FileMode.Open);
-                _config = (config)xmlSerializer.Deserialize(fs);
-
-                fs.Close();              
+                try
+                {
+                    _config = (config)xmlSerializer.Deserialize(fs);
+                }
+                finally
+                {
+                    fs.Close();
+                }
             }else
             {
                 // CreateNew would throw on an existing file; it runs only on the branch where
