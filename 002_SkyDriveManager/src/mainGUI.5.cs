@@ -1086,6 +1086,7 @@ namespace SkyDriveManager
                 myListView11.VirtualListSize = myListView11.VirtualListSize + deleteList.Count;
                 myListView11.Refresh();
             }
+            newDeleteGUI.Dispose();
         }
     }
 }
