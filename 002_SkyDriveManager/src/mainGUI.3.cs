@@ -1099,19 +1099,28 @@ namespace SkyDriveManager
                 // The view's row count is set to zero before the job's log is emptied and the
                 // cached row list is replaced, so the view and its data end up empty together.
                 myListView2.VirtualListSize = 0;
-                accountInstanceList[list1Index].clearLogMessages();
+                if (list1Index != -1)
+                {
+                    accountInstanceList[list1Index].clearLogMessages();
+                }
                 accountLoginLogItem = new List<ListViewItem>();
             }
             else if (myListView4.Focused)
             {
                 myListView4.VirtualListSize = 0;
-                virtualUploadItemList[list3Index].clearLogMessages();
+                if (list3Index != -1)
+                {
+                    virtualUploadItemList[list3Index].clearLogMessages();
+                }
                 uploadLogItem = new List<ListViewItem>();
             }
             else if (myListView6.Focused)
             {
                 myListView6.VirtualListSize = 0;
-                virtualDownloadItemList[list5Index].clearLogMessages();
+                if (list5Index != -1)
+                {
+                    virtualDownloadItemList[list5Index].clearLogMessages();
+                }
                 downloadLogItem = new List<ListViewItem>();
             }
             else if (myListView8.Focused)

@@ -296,6 +296,14 @@ namespace SkyDriveManager
                     // their worker has reported completion, and the view shrinks by one row.
                     virtualDeleteItemList.RemoveAt(index);
                     myListView11.VirtualListSize -= 1;
+                    if (list11Index > index)
+                    {
+                        list11Index--;
+                    }
+                    else if (list11Index == index)
+                    {
+                        list11Index = -1;
+                    }
                 }
 
                 //save queue
@@ -367,13 +375,22 @@ namespace SkyDriveManager
             }
             // FileMode.Create replaces any existing file. The stream is closed right after saving
             // so the next save can open the file again.
-            FileStream fs = new FileStream(deleteQueuePath, FileMode.Create);
-            _xmlDoc.Save(fs);
-            fs.Close();
+            FileStream fs = null;
+            try
+            {
+                fs = new FileStream(deleteQueuePath, FileMode.Create);
+                _xmlDoc.Save(fs);
+            }
+            finally
+            {
+                if (fs != null)
+                {
+                    fs.Close();
+                }
 
-            statusLabel.Text = "";
-
-            savingDeleteQueue = false;
+                statusLabel.Text = "";
+                savingDeleteQueue = false;
+            }
         }
         private void loadDeleteQueue()
         {
@@ -671,7 +688,10 @@ namespace SkyDriveManager
             // Zeroes the view first so it stops asking for rows, then clears the log of the job at
             // list11Index.
             myListView12.VirtualListSize = 0;
-            virtualDeleteItemList[list11Index].clearLogMessages();
+            if (list11Index != -1)
+            {
+                virtualDeleteItemList[list11Index].clearLogMessages();
+            }
             deleteLogItem = new List<ListViewItem>();
         }
         //------------------------------
@@ -919,6 +939,14 @@ namespace SkyDriveManager
                     // worker has reported completion.
                     virtualDownloadItemList.RemoveAt(index);
                     myListView5.VirtualListSize -= 1;
+                    if (list5Index > index)
+                    {
+                        list5Index--;
+                    }
+                    else if (list5Index == index)
+                    {
+                        list5Index = -1;
+                    }
                 }
 
                 //save queue
@@ -1008,13 +1036,22 @@ namespace SkyDriveManager
 
             }
             // Replaces the existing file and closes the stream once the document is written.
-            FileStream fs = new FileStream(downloadQueuePath, FileMode.Create);
-            _xmlDoc.Save(fs);
-            fs.Close();
+            FileStream fs = null;
+            try
+            {
+                fs = new FileStream(downloadQueuePath, FileMode.Create);
+                _xmlDoc.Save(fs);
+            }
+            finally
+            {
+                if (fs != null)
+                {
+                    fs.Close();
+                }
 
-            statusLabel.Text = "";
-
-            savingDownloadQueue = false;
+                statusLabel.Text = "";
+                savingDownloadQueue = false;
+            }
         }
         private void loadDownloadQueue()
         {

@@ -336,6 +336,11 @@ namespace SkyDriveManager {
                     if (virtualUploadItemList[_Index].Delete) {
                         virtualUploadItemList.RemoveAt(_Index);
                         myListView3.VirtualListSize -= 1;
+                        if (list3Index > _Index) {
+                            list3Index--;
+                        } else if (list3Index == _Index) {
+                            list3Index = -1;
+                        }
                     } else if (success && _config.AutoMoveCompleteUpload) {
                         // With auto-move on, a successful job gets a new InstanceID from
                         // completedUploadObjectCounter, so completed jobs are numbered in their
@@ -352,6 +357,8 @@ namespace SkyDriveManager {
                             list3Index = -1;
                             myListView4.VirtualListSize=0;
                             uploadLogItem = new List<ListViewItem>();
+                        } else if (list3Index > _Index) {
+                            list3Index--;
                         }
 
                         // Each list loses or gains exactly one row, so both virtual sizes change

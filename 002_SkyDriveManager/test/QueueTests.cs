@@ -6,6 +6,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using SkyDriveServer;
 using Xunit;
@@ -218,6 +219,8 @@ namespace SkyDriveManager.Tests
             Click(gui, "toolStripMenuItem35");
             deleteInstance job = Get<List<deleteInstance>>(gui, "virtualDeleteItemList").Single();
             WaitFor(() => job.Status > 2);
+            // 清除日志 on the delete log with no job selected
+            typeof(mainGUI).GetMethod("clearDeleteLog", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(gui, null);
             gui.Close();
 
             Assert.Equal(3, job.Status);
