@@ -720,11 +720,22 @@ namespace SkyDriveManager
 
                 queueXml.DocumentElement.AppendChild(jobNode);
             }
-            FileStream file = new FileStream(completedUploadQueuePath, FileMode.Create);
-            queueXml.Save(file);
-            file.Close();
-            statusLabel.Text = "";
-            savingCompletedUploadQueue = false;
+            FileStream file = null;
+            try
+            {
+                file = new FileStream(completedUploadQueuePath, FileMode.Create);
+                queueXml.Save(file);
+            }
+            finally
+            {
+                if (file != null)
+                {
+                    file.Close();
+                }
+
+                statusLabel.Text = "";
+                savingCompletedUploadQueue = false;
+            }
         }
 
         /// <summary>

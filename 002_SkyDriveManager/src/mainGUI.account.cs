@@ -376,12 +376,22 @@ namespace SkyDriveManager
                 _account.AppendChild(_description);
                 accountXml.DocumentElement.AppendChild(_account);
             }
-            FileStream fs = new FileStream(accountDataPath, FileMode.Create);
-            accountXml.Save(fs);
-            fs.Close();
+            FileStream fs = null;
+            try
+            {
+                fs = new FileStream(accountDataPath, FileMode.Create);
+                accountXml.Save(fs);
+            }
+            finally
+            {
+                if (fs != null)
+                {
+                    fs.Close();
+                }
 
-            statusLabel.Text = "";
-            savingAccountData = false;
+                statusLabel.Text = "";
+                savingAccountData = false;
+            }
         }
 
         private void loadAccountData()

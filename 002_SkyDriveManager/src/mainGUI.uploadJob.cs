@@ -453,12 +453,18 @@ namespace SkyDriveManager {
             }
             // FileMode.Create truncates an existing file, so the file holds only the current
             // queue.
-            FileStream fs = new FileStream(uploadQueuePath, FileMode.Create);
-            myQueueXml.Save(fs);
-            fs.Close();
+            FileStream fs = null;
+            try {
+                fs = new FileStream(uploadQueuePath, FileMode.Create);
+                myQueueXml.Save(fs);
+            } finally {
+                if (fs != null) {
+                    fs.Close();
+                }
 
-            statusLabel.Text = "";
-            savingUploadQueue = false;
+                statusLabel.Text = "";
+                savingUploadQueue = false;
+            }
         }
 
         private void loadUploadQueue() {
