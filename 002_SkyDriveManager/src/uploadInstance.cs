@@ -472,23 +472,23 @@ namespace SkyDriveManager
             {
                 // Reads the private fields directly, which the static delegates can do because
                 // they are members of the same class.
-                return a1.url.CompareTo(a2.url);
+                return String.Compare(a1.url, a2.url);
             };
         public static Comparison<uploadInstance>
             urlComparisonDescending = delegate(uploadInstance a1, uploadInstance a2)
             {
-                return a2.url.CompareTo(a1.url);
+                return String.Compare(a2.url, a1.url);
             };
 
         public static Comparison<uploadInstance>
             realUrlComparisonAscending = delegate(uploadInstance a1, uploadInstance a2)
             {
-                return a1.realUrl.CompareTo(a2.realUrl);
+                return String.Compare(a1.realUrl, a2.realUrl);
             };
         public static Comparison<uploadInstance>
             realUrlComparisonDescending = delegate(uploadInstance a1, uploadInstance a2)
             {
-                return a2.realUrl.CompareTo(a1.realUrl);
+                return String.Compare(a2.realUrl, a1.realUrl);
             };
         #endregion
     }
