@@ -299,22 +299,20 @@ Public Class BookGetDown
                 G_Main.PropertiesWindow.Show(G_Main.DockPanel, WeifenLuo.WinFormsUI.DockState.DockRight)
             End If
 
-            Dim fastp() As String
-            fastp = sysParams
             ' The record's site id and file type are empty, fields 7 and 8 are the constants "0"
             ' and "", field 9 comes from sysParams(1), and field 10 is the current time in the
             ' current culture's format.
-            Dim d_fastp1 As String = "" '站内id
-            Dim d_fastp2 As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("名称").Value.ToString '文件名
-            Dim d_fastp3 As String = "" ''文件类型
-            Dim d_fastp4 As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("格式").Value.ToString '文件格式
-            Dim d_fastp5 As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("link").Tag.ToString '下载地址
-            Dim d_fastp6 As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("大小").Value.ToString '文件大小
-            Dim d_fastp7 As String = "0"
-            Dim d_fastp8 As String = ""
-            Dim d_fastp9 As String = sysParams(1)
-            Dim d_fastp10 As String = Now.ToString
-            Dim DS = Database.DataDowith_TDOWNLOAD(fastp, d_fastp1, d_fastp2, d_fastp3, d_fastp4, d_fastp5, d_fastp6, d_fastp7, d_fastp8, d_fastp9, d_fastp10)
+            Dim dId As String = "" '站内id
+            Dim dName As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("名称").Value.ToString '文件名
+            Dim dType As String = "" ''文件类型
+            Dim dFormat As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("格式").Value.ToString '文件格式
+            Dim dLink As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("link").Tag.ToString '下载地址
+            Dim dSize As String = DVList.Rows(DVList.CurrentCell.RowIndex).Cells("大小").Value.ToString '文件大小
+            Dim dStatus As String = "0"
+            Dim dFile As String = ""
+            Dim dUser As String = sysParams(1)
+            Dim dDate As String = Now.ToString
+            Dim DS = Database.DataDowith_TDOWNLOAD(sysParams, dId, dName, dType, dFormat, dLink, dSize, dStatus, dFile, dUser, dDate)
             ' The first row of the returned DataSet carries D_ID, the new record's id, which the
             ' downloader row stores.
             Dim R_ID As String = DS.Tables(0).Rows(0).Item("D_ID").ToString
