@@ -215,14 +215,14 @@ namespace SkyDriveManager
 				statisticsValue = Math.Round((double)_realBytesPerSecond / 1024, 2);
 				bytesPerSecondString = statisticsValue.ToString() + "KB/s";
 			}
-			// Despite its name, this holds the bytes still to come; dividing by the rounded speed
-			// gives seconds, so 10,000,000 bytes left at 500,000 B/s gives 20.
-			double totalTime = mDownloadInstance.TotalSize - _totalBytesRead;
+			// Dividing the bytes still to come by the rounded speed gives seconds, so 10,000,000
+			// bytes left at 500,000 B/s gives 20.
+			double remainingBytes = mDownloadInstance.TotalSize - _totalBytesRead;
 			double remainingTime;
 			// Before any byte has been counted the speed is zero, and the fixed value 362439 is
 			// sent as the remaining time.
 			if (bytesPerSecond != 0)
-				remainingTime = totalTime / (long)Math.Round((double)_realBytesPerSecond, 0);
+				remainingTime = remainingBytes / (long)Math.Round((double)_realBytesPerSecond, 0);
 			else
 				remainingTime = 362439;
 
@@ -1011,10 +1011,10 @@ namespace SkyDriveManager
 				statisticsValue = Math.Round((double)_realBytesPerSecond / 1024, 2);
 				bytesPerSecondString = statisticsValue.ToString() + "KB/s";
 			}
-			double totalTime = mUploadInstance.TotalSize - _bytesTotal;
+			double remainingBytes = mUploadInstance.TotalSize - _bytesTotal;
 			double remainingTime;
 			if (bytesPerSecond != 0)
-				remainingTime = totalTime / (long)Math.Round((double)_realBytesPerSecond, 0);
+				remainingTime = remainingBytes / (long)Math.Round((double)_realBytesPerSecond, 0);
 			else
 				remainingTime = 362439;
 
@@ -1121,7 +1121,7 @@ namespace SkyDriveManager
 		}
 
 		/// <summary>
-		/// Cleared by AsyncrReadCallBack3 after an asynchronous write finishes, whether or not it
+		/// Cleared by asyncWriteCallback after an asynchronous write finishes, whether or not it
 		/// succeeded.
 		/// </summary>
 		private bool asyncrProcess;
@@ -1129,7 +1129,7 @@ namespace SkyDriveManager
 		/// Completes a BeginWrite on requestStream. On failure it reports the error unless the user
 		/// stopped, then aborts the request and closes every upload stream and ti2.
 		/// </summary>
-		private void AsyncrReadCallBack3(IAsyncResult myIar)
+		private void asyncWriteCallback(IAsyncResult myIar)
 		{
 			try
 			{
