@@ -1,6 +1,6 @@
 /*
  * The drive pages that 002_SkyDriveManager's upload, download and delete workers use, in the page
- * shapes they parse (catalog §4):
+ * shapes they parse:
  *   feed.aspx/<folder>    the folder's files as an RSS feed, <title>name</title> then <link> to the
  *                         file page (signed in);
  *   upload.aspx/<folder>  POST: the multipart upload form (__VIEWSTATE, canary, hiddenInput,
