@@ -244,14 +244,7 @@ Public Class BookGetDown
                             End If
                             ' Continuing the example, after row 2 completes mRow is 3, which
                             ' exceeds RowCount-1 (2), so the chain stops.
-                            If mRow <= Me.DVList.RowCount - 1 Then
-                                mType = "download"
-                                _URL = Me.DVList.Rows(mRow).Cells("link").Value.ToString
-                                mRow = mRow + 1
-                                Me.DVList.Rows(mRow - 1).Cells("状态").Value = ImageListFlag.Images(8)
-                                '重新启动一个同样进程搜索下载
-                                startRunBGSearch()
-                            End If
+                            resolveNextRow()
                     End Select
                 ElseIf mType <> "" AndAlso mRow > 0 Then
                     Me.DVList.Rows(mRow - 1).Cells("状态").Value = ImageListFlag.Images(10)
@@ -269,6 +262,7 @@ Public Class BookGetDown
             _URL = Me.DVList.Rows(mRow).Cells("link").Value.ToString
             mRow = mRow + 1
             Me.DVList.Rows(mRow - 1).Cells("状态").Value = ImageListFlag.Images(8)
+            '重新启动一个同样进程搜索下载
             startRunBGSearch()
         End If
     End Sub
