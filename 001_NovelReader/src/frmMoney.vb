@@ -411,8 +411,9 @@ Public Class frmMoney
             ' The key is wrapped in % for a substring match over IC_TYPE, IC_NAME, IC_REMARK and
             ' IC_PAYTYPE. The unioned IC_ID sets bring in a matching header, the headers of
             ' matching children, and children whose header matches. Headers must be in the result
-            ' because getMoneyList only shows children under a header it has loaded.
-            Me.getMoneyList(sysParams, 1, " and IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE (IC_CLASS=10 and (IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%'))) or  IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE IC_ID in (SELECT ID_MAIN_ID FROM TIC_CRM WHERE IC_CLASS=11 and ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')))) or IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')) and ID_MAIN_ID in (SELECT IC_ID FROM TIC_CRM WHERE (IC_CLASS=10 and (IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')))) or IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')) and ID_MAIN_ID in (SELECT IC_ID FROM TIC_CRM WHERE IC_ID in (SELECT ID_MAIN_ID FROM TIC_CRM WHERE IC_CLASS=11 and ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')))))")
+            ' because getMoneyList only shows children under a header it has loaded. The four sets
+            ' are bracketed together so the period filter before them applies to all of them.
+            Me.getMoneyList(sysParams, 1, " and (IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE (IC_CLASS=10 and (IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%'))) or  IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE IC_ID in (SELECT ID_MAIN_ID FROM TIC_CRM WHERE IC_CLASS=11 and ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')))) or IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')) and ID_MAIN_ID in (SELECT IC_ID FROM TIC_CRM WHERE (IC_CLASS=10 and (IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')))) or IC_ID in (SELECT IC_ID FROM TIC_CRM WHERE ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%')) and ID_MAIN_ID in (SELECT IC_ID FROM TIC_CRM WHERE IC_ID in (SELECT ID_MAIN_ID FROM TIC_CRM WHERE IC_CLASS=11 and ((IC_TYPE LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_REMARK LIKE '%" & strKey & "%') OR (IC_NAME LIKE '%" & strKey & "%') OR (IC_PAYTYPE LIKE '%" & strKey & "%'))))))")
         Else
             Me.getMoneyList(sysParams, 1, "")
         End If
@@ -507,15 +508,18 @@ Public Class frmMoney
             Case "tomonth"
                 sqlStr = sqlStr & " and IC_DATE_MONTH='" & Format(Now, "yyyyMM") & "' "
             Case "tomquarter"
-                sqlStr = sqlStr & " and IC_DATE_YEAR='" & Format(Now, "yyyy") & "' "
+                ' The quarter's first and last months: any day in October to December gives
+                ' 202610 to 202612.
+                sqlStr = sqlStr & " and IC_DATE_MONTH>='" & Format(Now, "yyyy") & Format(((Now.Month - 1) \ 3) * 3 + 1, "00") & "' and IC_DATE_MONTH<='" & Format(Now, "yyyy") & Format(((Now.Month - 1) \ 3) * 3 + 3, "00") & "' "
             Case "toyear"
                 sqlStr = sqlStr & " and IC_DATE_YEAR='" & Format(Now, "yyyy") & "' "
             Case "week"
-                sqlStr = sqlStr & " and IC_UPDATE_DAY='" & Format(Now, "yyyyMMdd") & "' "
+                ' Today and the six days before it.
+                sqlStr = sqlStr & " and IC_UPDATE_DAY>='" & Format(Now.AddDays(-6), "yyyyMMdd") & "' "
             Case "month"
                 sqlStr = sqlStr & " and IC_UPDATE_MONTH='" & Format(Now, "yyyyMM") & "' "
             Case "quarter"
-                sqlStr = sqlStr & " and IC_UPDATE_YEAR='" & Format(Now, "yyyy") & "' "
+                sqlStr = sqlStr & " and IC_UPDATE_MONTH>='" & Format(Now, "yyyy") & Format(((Now.Month - 1) \ 3) * 3 + 1, "00") & "' and IC_UPDATE_MONTH<='" & Format(Now, "yyyy") & Format(((Now.Month - 1) \ 3) * 3 + 3, "00") & "' "
             Case "year"
                 sqlStr = sqlStr & " and IC_UPDATE_YEAR='" & Format(Now, "yyyy") & "' "
         End Select
