@@ -233,8 +233,8 @@ Public Class frmMoneyAdd
     End Sub
 
     ''' <summary>
-    ''' Commits the income or expense choice to column 2. Totals are not recomputed here; they
-    ''' refresh when an amount is next committed.
+    ''' Commits the income or expense choice to column 2 and recomputes the totals, as the row's
+    ''' amount moves to the other side.
     ''' </summary>
     Private Sub PowerComboBox3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles PowerComboBox3.LostFocus
         Try
@@ -244,6 +244,7 @@ Public Class frmMoneyAdd
             End If
             DVMoney.Rows(DVMoney.CurrentCell.RowIndex).Cells(DVMoney.CurrentCell.ColumnIndex).Value = PowerComboBox3.Text
             PowerComboBox3.Visible = False
+            sumMoney()
         Catch ex As Exception
 
         End Try
@@ -481,12 +482,13 @@ Public Class frmMoneyAdd
 
     ''' <summary>
     ''' Deletes the row holding the current cell after removing any overlay editor; with no current
-    ''' cell the exception is swallowed. Totals are not recomputed here.
+    ''' cell the exception is swallowed. The totals are recomputed without the row.
     ''' </summary>
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         Try
             DVMoney.Controls.Clear()
             DVMoney.Rows.RemoveAt(DVMoney.CurrentCell.RowIndex)
+            sumMoney()
         Catch ex As System.Exception
 
         End Try
@@ -653,6 +655,7 @@ Public Class frmMoneyAdd
         Try
             DVMoney.Controls.Clear()
             DVMoney.Rows.RemoveAt(DVMoney.CurrentCell.RowIndex)
+            sumMoney()
         Catch ex As System.Exception
 
         End Try

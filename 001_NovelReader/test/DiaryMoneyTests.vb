@@ -105,10 +105,52 @@ Public Class DiaryMoneyTests
                 Assert.Equal(460.0, CDbl(edited("IC_MONEY")))
                 Assert.Equal(edited("IC_ID").ToString, money.DVList.CurrentRow.Cells("IC_ID").Value.ToString)
 
+                ' a deleted row, and then a row turned from income to expense, change the totals, and so the stored
+                ' header's net amount
+                Dim nets As New List(Of String)
+                For Each change As Action(Of frmMoneyAdd) In {Sub(add As frmMoneyAdd)
+                                                                 add.DVMoney.CurrentCell = add.DVMoney.Rows(1).Cells(1)
+                                                                 Raise(add, "LinkLabel2_LinkClicked", add.LinkLabel2, New LinkLabelLinkClickedEventArgs(add.LinkLabel2.Links(0)))
+                                                             End Sub, Sub(add As frmMoneyAdd) EditCell(add, 0, 2, "支出")}
+                    Answer("frmMoneyAdd", Sub(f)
+                                              change(CType(f, frmMoneyAdd))
+                                              CType(f, frmMoneyAdd).OK.PerformClick()
+                                          End Sub)
+                    money.TBModify.PerformClick()
+                    nets.Add(String.Join(",", Query("SELECT IC_MONEY FROM TIC_CRM WHERE IC_ID<>'OLD1' AND IC_CLASS=10").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0)).ToString)))
+                Next
+                Assert.Equal({"500", "-500"}, nets)
+
                 AnswerMsgBox(DialogResult.Yes)
                 money.ToolStripButton3.PerformClick()
                 Assert.Equal({"OLD1"}, Query("SELECT IC_ID FROM TIC_CRM").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
                 Assert.Equal(0, money.DVList.RowCount)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Money_SearchAndPeriodsKeepToTheirDates()
+        Dim quarterStart As New Date(Today.Year, ((Today.Month - 1) \ 3) * 3 + 1, 1)
+        Dim days As New Dictionary(Of String, Date) From {{"TODAY", Today}, {"LASTYEAR", Today.AddYears(-1)}, {"LASTQUARTER", quarterStart.AddDays(-1)}, {"THREEDAYS", Today.AddDays(-3)}}
+        ' each record is a header with one row, both noted 午餐, dated and updated on its day
+        NewDatabase(days.SelectMany(Function(d) {"", d.Key}.Select(Function(main) String.Format("INSERT INTO TIC_CRM (IC_ID, ID_MAIN_ID, IC_CLASS, IC_NAME, IC_REMARK, IC_FLAG, IC_MONEY, IC_VOUCHER, IC_PAYTYPE, IC_ATTACHMENT, IC_DATE, IC_DATE_MONTH, IC_DATE_YEAR, IC_UPDATE_DAY, IC_UPDATE_MONTH, IC_UPDATE_YEAR) VALUES ('{0}{1}', '{1}', {2}, '未报销', '午餐', '-1', 5, 0, '现金', '', '{3:yyyy-MM-dd} 00:00:00', '{3:yyyyMM}', '{3:yyyy}', '{3:yyyyMMdd}', '{3:yyyyMM}', '{3:yyyy}')", If(main = "", d.Key, "C"), main, If(main = "", 10, 11), d.Value))).ToArray)
+        Run(Sub()
+                Dim frm As frmMain = StartMain()
+                frm.HelpGoButton.PerformClick()
+                Dim money As frmMoney = frm.MdiChildren.OfType(Of frmMoney).Single
+                Dim shown As Func(Of List(Of String)) = Function() money.DVList.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("IC_ID").Value.ToString).ToList
+                ' a search under this month's records
+                money.ToolStripTextBox1.Text = "午餐"
+                money.TBQuery.PerformClick()
+                Assert.Contains("TODAY", shown())
+                Assert.DoesNotContain("LASTYEAR", shown())
+                For Each item As ToolStripItem In {money.TomquarterToolStripMenuItem, money.QuarterToolStripMenuItem, money.WeekToolStripMenuItem}
+                    Raise(money, "ToolStripDropDownButton1_DropDownItemClicked", money.ToolStripDropDownButton1, New ToolStripItemClickedEventArgs(item))
+                    Assert.Contains("TODAY", shown())
+                    Assert.DoesNotContain(If(item Is money.WeekToolStripMenuItem, "LASTYEAR", "LASTQUARTER"), shown())
+                Next
+                Assert.Contains("THREEDAYS", shown())
                 frm.Close()
             End Sub)
     End Sub
