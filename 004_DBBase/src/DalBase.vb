@@ -406,17 +406,17 @@ Public Class DalBase
      '获取列表
      Public Overridable Function GetList(ByVal sysParams() As String) As DataSet
          m_ActiveField = GetActiveField(sysParams)
-         m_RecordIDField = GetHSsystemField(sysParams)
+         m_HSsystemField = GetHSsystemField(sysParams)
          Dim sqlstrTmp As String = ""
          If m_ActiveField.Trim <> "" Then
              sqlstrTmp = m_sqlSelect.Trim & " WHERE " & m_ActiveField & " = 'Y'"
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " AND " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " AND " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          Else
              sqlstrTmp = m_sqlSelect.Trim
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " WHERE " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
          Return AppDB.getDataSet(sysParams, sqlstrTmp, m_tableName, "", "", "")
@@ -425,17 +425,17 @@ Public Class DalBase
      '获取列表
      Public Overridable Function GetList(ByVal sysParams() As String, ByVal colNames As String) As DataSet
          m_ActiveField = GetActiveField(sysParams)
-         m_RecordIDField = GetHSsystemField(sysParams)
+         m_HSsystemField = GetHSsystemField(sysParams)
          Dim sqlstrTmp As String = ""
          If m_ActiveField.Trim <> "" Then
              sqlstrTmp = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & m_ActiveField & " = 'Y'"
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " AND " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " AND " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          Else
              sqlstrTmp = m_sqlSelect.Trim.Replace("*", " " & colNames & " ")
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " WHERE " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
          Return AppDB.getDataSet(sysParams, sqlstrTmp, m_tableName, "", "", "")
@@ -445,17 +445,17 @@ Public Class DalBase
      '获取列表
      Public Overridable Function GetList(ByVal sysParams() As String, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
          m_ActiveField = GetActiveField(sysParams)
-         m_RecordIDField = GetHSsystemField(sysParams)
+         m_HSsystemField = GetHSsystemField(sysParams)
          Dim sqlstrTmp As String = ""
          If m_ActiveField.Trim <> "" Then
              sqlstrTmp = m_sqlSelect.Trim & " WHERE " & m_ActiveField & " = 'Y'"
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " AND " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " AND " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          Else
              sqlstrTmp = m_sqlSelect.Trim
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " WHERE " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
          Return DbUtil.GetDataSetPageNo(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo)
@@ -464,17 +464,17 @@ Public Class DalBase
      '获取列表
      Public Overridable Function GetList(ByVal sysParams() As String, ByVal colNames As String, ByVal pageSize As Integer, ByVal pageNo As Integer) As DataSet
          m_ActiveField = GetActiveField(sysParams)
-         m_RecordIDField = GetHSsystemField(sysParams)
+         m_HSsystemField = GetHSsystemField(sysParams)
          Dim sqlstrTmp As String = ""
          If m_ActiveField.Trim <> "" Then
              sqlstrTmp = m_sqlSelect.Trim.Replace("*", " " & colNames & " ") & " WHERE " & m_ActiveField & " = 'Y'"
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " AND " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " AND " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          Else
              sqlstrTmp = m_sqlSelect.Trim.Replace("*", " " & colNames & " ")
-             If m_RecordIDField.Trim <> "" Then
-                 sqlstrTmp = sqlstrTmp & " WHERE " & m_RecordIDField & " in (" & GetHSsystem(sysParams) & ")"
+             If m_HSsystemField.Trim <> "" Then
+                 sqlstrTmp = sqlstrTmp & " WHERE " & m_HSsystemField & " in (" & GetHSsystem(sysParams) & ")"
              End If
          End If
          Return DbUtil.GetDataSetPageNo(sysParams, sqlstrTmp, m_tableName, pageSize, pageNo)
@@ -527,7 +527,8 @@ Public Class DalBase
          Dim ds As DataSet
          Dim sqlStr As String = "SELECT * FROM " + m_tableName + " WHERE " + DbUtil.BuildAndSqlWhere(sysParams, fieldCollection)
          ds = AppDB.getDataSet(sysParams, sqlStr, m_tableName, "", "", "")
-         Dim dRow As DataRow = ds.Tables(0).Rows(0)
+         ' Keys that match no row leave nothing to check.
+         Dim dRow As DataRow = If(ds.Tables(0).Rows.Count > 0, ds.Tables(0).Rows(0), Nothing)
          Dim result As CheckedCollection = New CheckedCollection
          Return result
      End Function

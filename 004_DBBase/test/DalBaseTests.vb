@@ -46,6 +46,12 @@ Public Class DalBaseTests
 
         Assert.True(dal.Delete(sp, Key("D00000001")))
         Assert.Equal(3, dal.GetRecordCount(sp))
+
+        ' A list read between adds leaves the next add its record id; a key that matches no row deletes nothing.
+        Assert.Equal(3, dal.GetList(sp).Tables(0).Rows.Count)
+        Queue(dal, sp, "e.txt")
+        Assert.True(dal.Delete(sp, Key("D00000009")))
+        Assert.Equal(New Object() {"D00000002", "D00000003", "D00000004", "D00000005"}, Rows(sp, "select D_ID from TDOWNLOAD order by D_ID").Cast(Of DataRow).Select(Function(r) r(0)).ToArray)
     End Sub
 
     <Fact>
