@@ -46,6 +46,11 @@ Public Class frmAllRead
         ' count.
         mSavePage += 1
         Me.AllRead1.Label3.Text = mSavePage.ToString
+        ' The phrases kept for a restart belong to the pages shown before, so highlighting starts
+        ' again at the first phrase of the new first page.
+        mPage = 0
+        mIMove = 1
+        mIC = 0
         ' A caret at or past the end means the chapter is used up. The source form's
         ' ToolStripButton4 handler is invoked, then its title and editor text are taken as the new
         ' chapter. With no book tab behind the reader, the end of the text is the end.
@@ -183,8 +188,8 @@ Public Class frmAllRead
 
     ''' <summary>
     ''' Starts or restarts highlight reading on the page chosen by mPage, at phrase mIC. Because
-    ''' Stop keeps mIC, restarting resumes at the same phrase. Timer1_Tick also calls this to set up
-    ''' each new page.
+    ''' Stop keeps mIC, restarting resumes at the same phrase, unless the pages were turned in
+    ''' between. Timer1_Tick also calls this to set up each new page.
     ''' </summary>
     Private Sub ToolStripStatusLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel3.Click
         ToolStripStatusLabel10.Visible = True
@@ -232,11 +237,12 @@ Public Class frmAllRead
             Me.AllRead1.RichTextBox2.SelectionColor = System.Drawing.Color.Black
         End If
         ' Shorter phrases get twice the time per character. With Bak8 100, a 12-character phrase
-        ' lasts 12 × 80 = 960 ms and a 6-character phrase 6 × 160 = 960 ms.
+        ' lasts 12 × 80 = 960 ms and a 6-character phrase 6 × 160 = 960 ms. The empty phrase between
+        ' two marks in a row gets 1 ms, as a timer interval must be above 0.
         If mSContent(mIC).Length > 10 Then
-            Timer1.Interval = mSContent(mIC).Length * (CInt(My.Settings.Bak8) - 20)
+            Timer1.Interval = Math.Max(1, mSContent(mIC).Length * (CInt(My.Settings.Bak8) - 20))
         Else
-            Timer1.Interval = mSContent(mIC).Length * ((2 * CInt(My.Settings.Bak8)) - 40)
+            Timer1.Interval = Math.Max(1, mSContent(mIC).Length * ((2 * CInt(My.Settings.Bak8)) - 40))
         End If
     End Sub
     ''' <summary>
@@ -281,9 +287,9 @@ Public Class frmAllRead
             ' After a page switch the phrase list was just rebuilt, and phrase 0 is measured and
             ' lit again here.
             If mSContent(mIC).Length > 10 Then
-                Timer1.Interval = mSContent(mIC).Length * (CInt(My.Settings.Bak8) - 20)
+                Timer1.Interval = Math.Max(1, mSContent(mIC).Length * (CInt(My.Settings.Bak8) - 20))
             Else
-                Timer1.Interval = mSContent(mIC).Length * ((2 * CInt(My.Settings.Bak8)) - 40)
+                Timer1.Interval = Math.Max(1, mSContent(mIC).Length * ((2 * CInt(My.Settings.Bak8)) - 40))
             End If
 
 
