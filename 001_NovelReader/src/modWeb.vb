@@ -200,15 +200,16 @@ Module modWeb
     End Function
     ''' <summary>
     ''' This makes two HTTP requests: GetEncoding fetches the page to pick the charset, then the
-    ''' page is fetched again and decoded with it. The name from GetEncoding is resolved before the
-    ''' Try, so Encoding.GetEncoding runs outside the error handling.
+    ''' page is fetched again and decoded with it. A charset name the runtime does not know fails
+    ''' like any other error here and gives an empty string.
     ''' </summary>
     Public Function GetHtml(ByVal url As String) As String
         Dim request As HttpWebRequest = Nothing
         Dim response As HttpWebResponse = Nothing
         Dim sr As StreamReader = Nothing
-        Dim encoding As Encoding = System.Text.Encoding.GetEncoding(GetEncoding(url))
+        Dim encoding As Encoding
         Try
+            encoding = System.Text.Encoding.GetEncoding(GetEncoding(url))
             request = CType(WebRequest.Create(url), HttpWebRequest)
             request.UserAgent = "Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.2;)"
             request.Timeout = 20000

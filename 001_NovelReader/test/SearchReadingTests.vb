@@ -301,6 +301,13 @@ Public Class SearchReadingTests
     End Sub
 
     <Fact>
+    Public Sub GetHtml_APageThatNamesAnUnknownCharsetGivesNoText()
+        UseSiteStandIn()
+        Lay("http://www.shulou.com/book/1.htm", "<html><head><meta charset=""no-such-set""></head><body>正文</body></html>")
+        Assert.Equal("", modWeb.GetHtml("http://www.shulou.com/book/1.htm"))
+    End Sub
+
+    <Fact>
     Public Sub TianYaTab_ReadsTheThreadPageByPage()
         NewDatabase()
         Dim post As String = "<div><span>作者：</span>{0} 日期：2009-7-7 19:35:4{1}</div><div>{2}</div>"
