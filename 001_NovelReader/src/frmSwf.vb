@@ -202,6 +202,9 @@ Public Class frmSwf : Inherits WeifenLuo.WinFormsUI.DockContent
                             downloader.DownloadPath = dFolder & strFile
                             iImage += 1
                             downloader.TryDownload()
+                        Else
+                            ' An address this loader can't fetch is passed over.
+                            iImage += 1
                         End If
                         ' Rebuilding the player after the 3rd, 9th and 16th start shows the early
                         ' pictures before the whole list is done. The file just started may not be
@@ -377,8 +380,8 @@ Public Class frmSwf : Inherits WeifenLuo.WinFormsUI.DockContent
     End Sub
 
     Private Sub ToolStripButton3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton3.Click
-        ' Needs iniSwf to have run first, because the player field starts as Nothing.
-        myAxShockwaveFlash1.Forward()
+        ' The player field is Nothing until iniSwf has run, and then there is nothing to move.
+        If myAxShockwaveFlash1 IsNot Nothing Then myAxShockwaveFlash1.Forward()
     End Sub
 
     Private Sub ToolStripButton4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton4.Click

@@ -68,18 +68,24 @@ Public Class NewsAndAdsTests
     End Sub
 
     <Fact>
-    Public Sub Slideshow_DownloadsThePicturesOfTwoPagesWritesTheXmlForThePlayerSwitchesModeAndGoesFullScreen()
+    Public Sub Slideshow_DownloadsThePicturesOfThePagesPassingOverASecureAddressWritesTheXmlForThePlayerSwitchesModeAndGoesFullScreen()
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory & "swf/1/"
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Dim sets As String = "http://ent.daqi.com/editor/huandeng/ent_huandeng/1/"
         Lay(sets & "1.html", "<p><img src=""http://img.daqi.example/p/a1.jpg"" border=""0"" alt=""""></p>")
         Lay(sets & "2.html", "<p><img src=""http://img.daqi.example/p/a2.jpg"" border=""0"" alt=""""></p>")
-        Lay(sets & "3.html", "<p>完</p>")
+        ' a secure address, which the loader passes over, comes before the last picture
+        Lay(sets & "3.html", "<p><img src=""https://img.daqi.example/p/a3.jpg"" border=""0"" alt=""""></p>")
+        Lay(sets & "4.html", "<p><img src=""http://img.daqi.example/p/a4.jpg"" border=""0"" alt=""""></p>")
+        Lay(sets & "5.html", "<p>完</p>")
         Lay("http://img.daqi.example/p/a1.jpg", "picture one")
         Lay("http://img.daqi.example/p/a2.jpg", "picture two")
+        Lay("http://img.daqi.example/p/a4.jpg", "picture four")
         OnMainWindow({"ent.daqi.com", "img.daqi.example"}, Sub(frm As frmMain)
             Dim swf As frmSwf = OpenNews(frm).Swf1
-            Assert.True(WaitFor(Function() File.Exists(folder & "images/a2.jpg") AndAlso Not swf.Timer1.Enabled))
+            ' the next-picture button before any player is built does nothing
+            swf.ToolStripButton3.PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(folder & "images/a2.jpg") AndAlso File.Exists(folder & "images/a4.jpg") AndAlso Not swf.Timer1.Enabled))
             Assert.Equal("picture one", File.ReadAllText(folder & "images/a1.jpg"))
             Assert.True(File.Exists(folder & "monoslideshow.swf"))
             swf.ToolStripButton1.PerformClick()
