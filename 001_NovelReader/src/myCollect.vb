@@ -200,7 +200,8 @@ Public Class myCollect
                     ' with "del" to mark rows, and CellContentClick compares it with "opentxt".
                     DVList.Rows(DVList.RowCount - 1).Cells(0).Tag = MyDataRow("B_BIGTYPE").ToString
                 Next
-                Me.DVList.CurrentCell = DVList.Rows(0).Cells(1)
+                ' A filter that matches no row leaves the grid empty and no current cell.
+                If DVList.RowCount > 0 Then Me.DVList.CurrentCell = DVList.Rows(0).Cells(1)
             End If
         End If
     End Sub

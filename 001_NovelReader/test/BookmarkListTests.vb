@@ -32,6 +32,18 @@ Public Class BookmarkListTests
     End Sub
 
     <Fact>
+    Public Sub TypeFilter_ThatMatchesNoBookLeavesTheListEmpty()
+        NewDatabase(Book("B01", "书签", 1, "2026-01-01 10:00:00"))
+        Run(Sub()
+                Dim frm As frmMain = StartMain()
+                Assert.True(WaitFor(Function() frm.MyCollect1.DVList.RowCount = 1))
+                frm.MyCollect1.getColletcList("B_TYPE='电子书'")
+                Assert.Equal(0, frm.MyCollect1.DVList.RowCount)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NameOfAWebBook_OpensItsBookTabOnce()
         NewDatabase(Book("B01", "斗破苍穹 天蚕土豆", 1, "2026-01-01 10:00:00", "http://www.pashu.org/book/7/"))
         Run(Sub()
