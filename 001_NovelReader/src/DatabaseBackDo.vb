@@ -65,7 +65,7 @@ Public Class DatabaseBackDo
           e.Result = DBBase.AppDB.AddNew(sysParams, mTable, mKey, mValue, True)
         Case "Re_Tuser_add","T_OnLine_Desk"
           e.Result = DBBase.AppDB.AddNew(sysParamsRe, mTable, mKey, mValue, True)
-        Case "ChapUpdate_select", "frmNovelConetnt_select","getQuipDS"
+        Case "ChapUpdate_select", "frmNovelConetnt_select","getQuipDS", "getZuiBang"
           e.Result = DBBase.AppDB.getDataSet(sysParams, mSql)
         Case "frmNovelConetnt_getChap", "Niubb", "SinaSearch", "shulou", "frmNovelConetnt_getChapText","frmNovelConetnt_getChapTextValue"
           ' The URL decides the fetch: "douban" is checked before "shulou", so a URL containing

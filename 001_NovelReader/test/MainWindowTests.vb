@@ -38,6 +38,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ZuiBangJob_GivesTheMainWindowItsRows()
+        NewDatabase()
+        Run(Sub()
+                Dim frm As frmMain = StartMain()
+                Dim job As New DatabaseBackDo With {.mType = "getZuiBang", .mSql = "SELECT '斗破苍穹' AS USER_REMARK, '读者' AS USER_NAME"}
+                job.startRunBGSearch()
+                Assert.True(WaitFor(Function() frm.mZuiAiBang IsNot Nothing, 5))
+                Assert.Equal("斗破苍穹|读者", String.Join("|", frm.mZuiAiBang.Tables(0).Rows(0).ItemArray))
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ToolBar_EachButtonOpensItsTabOnce()
         NewDatabase()
         Run(Sub()
