@@ -1385,7 +1385,8 @@ Public Class DataMain
             ' The insert runs through DatabaseBackDo's own startRunBGSearch; failures before that
             ' point are written to ApplicationLog rather than shown.
             Dim aDBBack As New DatabaseBackDo
-            aDBBack.mType = "add"
+            aDBBack.mType = "DataMain_add"
+            aDBBack.mDVlist = Me.DVList
 
             aDBBack.mTable = "TBOOK_CONTENT"
             aDBBack.mKey = "BC_ID"

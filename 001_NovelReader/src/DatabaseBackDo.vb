@@ -61,7 +61,7 @@ Public Class DatabaseBackDo
       '定制后台所要执行的工作
 
       Select Case mType
-        Case "add", "ChapUpdate_add"
+        Case "add", "ChapUpdate_add", "DataMain_add"
           e.Result = DBBase.AppDB.AddNew(sysParams, mTable, mKey, mValue, True)
         Case "Re_Tuser_add","T_OnLine_Desk"
           e.Result = DBBase.AppDB.AddNew(sysParamsRe, mTable, mKey, mValue, True)
@@ -131,6 +131,14 @@ Public Class DatabaseBackDo
             ' The insert result is expected to be a DataSet whose first table's first row holds
             ' the new BC_ID, which is written into the "id" cell of row mRow.
             mDVlist.Rows(mRow).Cells("id").Value = CType(e.Result, DataSet).Tables(0).Rows(0).Item("BC_ID").ToString
+          Case "DataMain_add"
+            ' A DataMain save inserts many chapters at once. Each new BC_ID goes to the grid row
+            ' with the same sort key, so the next save skips the rows stored here.
+            For Each dr As DataRow In CType(e.Result, DataSet).Tables(0).Rows
+              For Each row As DataGridViewRow In mDVlist.Rows
+                If row.Cells("sort").Value.ToString = dr.Item("BC_SORT").ToString Then row.Cells("id").Value = dr.Item("BC_ID").ToString
+              Next
+            Next
           Case "ChapUpdate_select" '章节更新列表数据
             ' mUpdate is reset to 0 before the list is rebuilt from the query result.
             myChapUpdate.mUpdate = 0
