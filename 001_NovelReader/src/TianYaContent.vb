@@ -77,6 +77,7 @@ Public Class TianYaContent
             ElseIf (e.Cancelled) Then
             Else
                 Dim strResult As String = ""
+                Dim strNext As String = ""
 
                 If e.Result.ToString() <> "" Then
                     Dim strHtml As String = ""
@@ -84,6 +85,9 @@ Public Class TianYaContent
                     strResult = objBook.TianYaContent(mSearchUrl, e.Result.ToString, strHtml)
 
                     If strResult <> "" Then
+                        ' The fourth field of the first record is the thread's next page, as
+                        ' DataMain reads it.
+                        strNext = strResult.Split("▓")(3)
                         Dim iRows As Integer = 1
                         ' Entries are split on "▓" and fields on "|"; entries without "|" are
                         ' skipped. Field 0 picks the icon: "L" gives image 2, "J" image 1,
@@ -113,12 +117,12 @@ Public Class TianYaContent
                 End If
 
                 ' Counted even when a page gave no rows, so fetches run for pages 1 to 5 and the
-                ' sixth completion stops.
+                ' sixth completion stops; a page with no next page stops too.
                 mIPage += 1
 
                 ''读取5页，目录只有这些
-                If mIPage <= 5 Then
-                    mSearchUrl = "http://www.tianya.cn/publicforum/content/culture/1/302366.shtml"
+                If mIPage <= 5 AndAlso strNext <> "" Then
+                    mSearchUrl = strNext
                     ' The worker is not busy inside its own completion handler, so this starts a
                     ' new run rather than cancelling.
                     startRunBGSearch()
