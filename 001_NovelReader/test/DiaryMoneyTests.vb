@@ -23,7 +23,7 @@ Public Class DiaryMoneyTests
     End Sub
 
     Private Shared Function Crm(ByVal id As String, ByVal mainId As String, ByVal cls As Integer, ByVal type As String, ByVal flag As String, ByVal money As Double, ByVal day As Date) As String
-        Return String.Format("INSERT INTO TIC_CRM (IC_ID, ID_MAIN_ID, IC_CLASS, IC_TYPE, IC_NAME, IC_REMARK, IC_FLAG, IC_MONEY, IC_VOUCHER, IC_PAYTYPE, IC_ATTACHMENT, IC_DATE, IC_DATE_MONTH) VALUES ('{0}', '{1}', {2}, '{3}', '未报销', '', '{4}', {5}, 0, '现金', '', '{6:yyyy-MM-dd} 00:00:00', '{6:yyyyMM}')", id, mainId, cls, type, flag, money, day)
+        Return String.Format("INSERT INTO TIC_CRM (IC_ID, ID_MAIN_ID, IC_CLASS, IC_TYPE, IC_NAME, IC_REMARK, IC_FLAG, IC_MONEY, IC_VOUCHER, IC_PAYTYPE, IC_ATTACHMENT, IC_DATE, IC_DATE_MONTH, IC_DATE_YEAR, IC_UPDATE_DAY, IC_UPDATE_MONTH, IC_UPDATE_YEAR) VALUES ('{0}', '{1}', {2}, '{3}', '未报销', '', '{4}', {5}, 0, '现金', '', '{6:yyyy-MM-dd} 00:00:00', '{6:yyyyMM}', '{6:yyyy}', '{6:yyyyMMdd}', '{6:yyyyMM}', '{6:yyyy}')", id, mainId, cls, type, flag, money, day)
     End Function
 
     <Fact>
@@ -133,8 +133,8 @@ Public Class DiaryMoneyTests
     Public Sub Money_SearchAndPeriodsKeepToTheirDates()
         Dim quarterStart As New Date(Today.Year, ((Today.Month - 1) \ 3) * 3 + 1, 1)
         Dim days As New Dictionary(Of String, Date) From {{"TODAY", Today}, {"LASTYEAR", Today.AddYears(-1)}, {"LASTQUARTER", quarterStart.AddDays(-1)}, {"THREEDAYS", Today.AddDays(-3)}}
-        ' each record is a header with one row, both noted 午餐, dated and updated on its day
-        NewDatabase(days.SelectMany(Function(d) {"", d.Key}.Select(Function(main) String.Format("INSERT INTO TIC_CRM (IC_ID, ID_MAIN_ID, IC_CLASS, IC_NAME, IC_REMARK, IC_FLAG, IC_MONEY, IC_VOUCHER, IC_PAYTYPE, IC_ATTACHMENT, IC_DATE, IC_DATE_MONTH, IC_DATE_YEAR, IC_UPDATE_DAY, IC_UPDATE_MONTH, IC_UPDATE_YEAR) VALUES ('{0}{1}', '{1}', {2}, '未报销', '午餐', '-1', 5, 0, '现金', '', '{3:yyyy-MM-dd} 00:00:00', '{3:yyyyMM}', '{3:yyyy}', '{3:yyyyMMdd}', '{3:yyyyMM}', '{3:yyyy}')", If(main = "", d.Key, "C"), main, If(main = "", 10, 11), d.Value))).ToArray)
+        ' each record is a header with one row, both of the type 午餐, dated and updated on its day
+        NewDatabase(days.SelectMany(Function(d) {Crm(d.Key, "", 10, "午餐", "0", 5, d.Value), Crm("C" & d.Key, d.Key, 11, "午餐", "-1", 5, d.Value)}).ToArray)
         Run(Sub()
                 Dim frm As frmMain = StartMain()
                 frm.HelpGoButton.PerformClick()
